@@ -1,0 +1,41 @@
+using Microsoft.PointOfService;
+
+namespace ObdeRo.App_Code
+{
+    public class CashDrawerClass
+    {
+
+        PosExplorer explorer;
+        public static CashDrawer myCashDrawer;
+
+        /// <summary>
+        /// Each new instance replaces the static drawer, so the latest constructed instance decides
+        /// which device OpenCashDrawer uses.
+        /// </summary>
+        public CashDrawerClass()
+        {
+
+
+            explorer = new PosExplorer();
+            DeviceInfo CashDrawer = explorer.GetDevice(AlnorexGlobleMth.GetCashDrawer());
+          
+            myCashDrawer = (Microsoft.PointOfService.CashDrawer)explorer.CreateInstance(CashDrawer);
+        }
+
+        public static void OpenCashDrawer()
+        {
+            // The order open, claim, enable, act, disable, release, close follows the POS for .NET
+            // device lifecycle; claim waits up to 1000 ms.
+            myCashDrawer.Open();
+            myCashDrawer.Claim(1000);
+            myCashDrawer.DeviceEnabled = true;
+            myCashDrawer.OpenDrawer();
+            myCashDrawer.DeviceEnabled = false;
+            myCashDrawer.Release();
+            myCashDrawer.Close();
+        }
+   
+
+    }
+
+}

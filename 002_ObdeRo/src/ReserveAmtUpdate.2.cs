@@ -1,0 +1,330 @@
+using ObdeRo.App_Code;
+using System;
+using System.ComponentModel;
+using System.Windows.Forms;
+
+namespace ObdeRo
+{
+    public partial class ReserveAmtUpdate : System.Windows.Forms.UserControl
+    {
+        /// <summary>
+        /// Created on first access and then reused. The constructor is still public, so an instance
+        /// made with new is separate from this one.
+        /// </summary>
+        public static ReserveAmtUpdate Instance
+        {
+            get 
+            {
+
+                if (_instance == null)
+                    _instance = new ReserveAmtUpdate();
+                return _instance;
+               
+            }
+        }
+
+        /// <summary> 
+        /// Required designer variable.
+        /// </summary>
+        private System.ComponentModel.IContainer components = null;
+
+        /// <summary>
+        /// These fields mirror the boxes only during a click; each handler overwrites them from the
+        /// text before using them.
+        /// </summary>
+        public double TotalCashInHand = 0;
+        public double TotalCashInHandIn = 0;
+        public int CurrCounter = 0;
+
+        public double TotalCashInHandOut = 0;
+        public double TotalCashInHandFullOut = 0;
+        public int CurrCounterOut = 0;
+
+        public ReserveAmtUpdate()
+        {
+            InitializeComponent();
+        }
+
+        private void ReserveAmtUpdate_Load(object sender, EventArgs e)
+        {
+            ResetInCounter();
+            ResetOutCounter();
+            ResetBasicDatas();
+            SetMaxCounts();
+        }
+
+        private void Counter_Increament(object sender, EventArgs e)
+        {
+            try
+            {
+                // Both totals are re-read from their text boxes on every click, so the boxes, not
+                // these fields, hold the running state. Text of exactly "\r\n" counts as zero. Any
+                // other text that is not a number in the current culture throws and ends in the
+                // alert below.
+                TotalCashInHand = (TBUpdationAmtIn.Text == "\r\n") ? 0 : Convert.ToDouble(TBUpdationAmtIn.Text);
+                TotalCashInHandIn = (TBUpdatedAmt.Text == "\r\n") ? 0 : Convert.ToDouble(TBUpdatedAmt.Text);
+
+                // One handler serves every increase button and picks the denomination by the
+                // button's Name, so a renamed button matches no case and changes nothing. A sender
+                // that is not a Button throws, and the catch shows the alert.
+                Button BtnId = (Button)sender;
+                switch (BtnId.Name)
+                {
+                    case "BtnIncrease_100":
+                        // An empty count box counts as zero. Each count is read from its own box
+                        // on every click, so CurrCounter only ever holds the count of the last
+                        // denomination touched.
+                        CurrCounter = (TBCount_100.Text == "") ? 0 : Convert.ToInt32(TBCount_100.Text);
+                        // Both totals move by the same amount, so the gap between them stays the
+                        // same while counting up. With 40 and 140, one more 20 gives 60 and 160.
+                        TotalCashInHand += 100;
+                        TotalCashInHandIn += 100;
+                        CurrCounter++;
+                        TBCount_100.Text = CurrCounter.ToString();
+                        TBUpdationAmtIn.Text = TotalCashInHand.ToString();
+                        TBUpdatedAmt.Text = TotalCashInHandIn.ToString();
+                        break;
+                    case "BtnIncrease_50":
+                        CurrCounter = (TBCount_50.Text == "") ? 0 : Convert.ToInt32(TBCount_50.Text);
+                        TotalCashInHand += 50;
+                        TotalCashInHandIn += 50;
+                        CurrCounter++;
+                        TBCount_50.Text = CurrCounter.ToString();
+                        TBUpdationAmtIn.Text = TotalCashInHand.ToString();
+                        TBUpdatedAmt.Text = TotalCashInHandIn.ToString();
+                        break;
+                    case "BtnIncrease_20":
+                        CurrCounter = (TBCount_20.Text == "") ? 0 : Convert.ToInt32(TBCount_20.Text);
+                        TotalCashInHand += 20;
+                        TotalCashInHandIn += 20;
+                        CurrCounter++;
+                        TBCount_20.Text = CurrCounter.ToString();
+                        TBUpdationAmtIn.Text = TotalCashInHand.ToString();
+                        TBUpdatedAmt.Text = TotalCashInHandIn.ToString();
+                        break;
+                    case "BtnIncrease_10":
+                        CurrCounter = (TBCount_10.Text == "") ? 0 : Convert.ToInt32(TBCount_10.Text);
+                        TotalCashInHand += 10;
+                        TotalCashInHandIn += 10;
+                        CurrCounter++;
+                        TBCount_10.Text = CurrCounter.ToString();
+                        TBUpdationAmtIn.Text = TotalCashInHand.ToString();
+                        TBUpdatedAmt.Text = TotalCashInHandIn.ToString();
+                        break;
+                    case "BtnIncrease_5":
+                        CurrCounter = (TBCount_5.Text == "") ? 0 : Convert.ToInt32(TBCount_5.Text);
+                        TotalCashInHand += 5;
+                        TotalCashInHandIn += 5;
+                        CurrCounter++;
+                        TBCount_5.Text = CurrCounter.ToString();
+                        TBUpdationAmtIn.Text = TotalCashInHand.ToString();
+                        TBUpdatedAmt.Text = TotalCashInHandIn.ToString();
+                        break;
+                    case "BtnIncrease_1":
+                        CurrCounter = (TBCount_1.Text == "") ? 0 : Convert.ToInt32(TBCount_1.Text);
+                        TotalCashInHand += 1;
+                        TotalCashInHandIn += 1;
+                        CurrCounter++;
+                        TBCount_1.Text = CurrCounter.ToString();
+                        TBUpdationAmtIn.Text = TotalCashInHand.ToString();
+                        TBUpdatedAmt.Text = TotalCashInHandIn.ToString();
+                        break;
+                    case "BtnIncrease_Quarter":
+                        CurrCounter = (TBCount_Quarter.Text == "") ? 0 : Convert.ToInt32(TBCount_Quarter.Text);
+                        // In .NET Framework, double.ToString() keeps at most 15 significant
+                        // digits, and the next click parses that text back. Rounding from the coin
+                        // amounts therefore starts afresh each click: 0.1 + 0.2 shows as 0.3, and
+                        // 0.3 is what the next click reads.
+                        TotalCashInHand += .25;
+                        TotalCashInHandIn += .25;
+                        CurrCounter++;
+                        TBCount_Quarter.Text = CurrCounter.ToString();
+                        TBUpdationAmtIn.Text = TotalCashInHand.ToString();
+                        TBUpdatedAmt.Text = TotalCashInHandIn.ToString();
+                        break;
+                    case "BtnIncrease_Dime":
+                        CurrCounter = (TBCount_Dime.Text == "") ? 0 : Convert.ToInt32(TBCount_Dime.Text);
+                        TotalCashInHand += .10;
+                        TotalCashInHandIn += .10;
+                        CurrCounter++;
+                        TBCount_Dime.Text = CurrCounter.ToString();
+                        TBUpdationAmtIn.Text = TotalCashInHand.ToString();
+                        TBUpdatedAmt.Text = TotalCashInHandIn.ToString();
+                        break;
+                    case "BtnIncrease_Nickle":
+                        CurrCounter = (TBCount_Nickle.Text == "") ? 0 : Convert.ToInt32(TBCount_Nickle.Text);
+                        TotalCashInHand += .05;
+                        TotalCashInHandIn += .05;
+                        CurrCounter++;
+                        TBCount_Nickle.Text = CurrCounter.ToString();
+                        TBUpdationAmtIn.Text = TotalCashInHand.ToString();
+                        TBUpdatedAmt.Text = TotalCashInHandIn.ToString();
+                        break;
+                    case "BtnIncrease_Penny":
+                        CurrCounter = (TBCount_Penny.Text == "") ? 0 : Convert.ToInt32(TBCount_Penny.Text);
+                        TotalCashInHand += .01;
+                        TotalCashInHandIn += .01;
+                        CurrCounter++;
+                        TBCount_Penny.Text = CurrCounter.ToString();
+                        TBUpdationAmtIn.Text = TotalCashInHand.ToString();
+                        TBUpdatedAmt.Text = TotalCashInHandIn.ToString();
+                        break;
+                }
+            }
+            catch (Exception ex)
+            {
+                // Nothing is rethrown. Every case reads and parses before it writes any box, so a
+                // click that throws leaves all boxes unchanged.
+                AlnorexGlobleMth.ShowAlertBox("Error", ex.Message);
+            }
+        }
+
+        private void Counter_Decreament(object sender, EventArgs e)
+        {
+            try
+            {
+                TotalCashInHand = (TBUpdationAmtIn.Text == "\r\n") ? 0 : Convert.ToDouble(TBUpdationAmtIn.Text);
+                TotalCashInHandIn = (TBUpdatedAmt.Text == "\r\n") ? 0 : Convert.ToDouble(TBUpdatedAmt.Text);
+
+                // The denomination is picked by the button's Name, as in the increase handler; a
+                // name with no case leaves every box as it was.
+                Button BtnId = (Button)sender;
+                switch (BtnId.Name)
+                {
+                    case "BtnDecrease_100":
+                        CurrCounter = (TBCount_100.Text == "") ? 0 : Convert.ToInt32(TBCount_100.Text);
+                        // A press takes a note off only while its count is above zero, so the
+                        // count never goes below zero. Each total is checked on its own. A total
+                        // already at zero or less stays put while the count still falls, so with a
+                        // count of 1, TBUpdationAmtIn at 0 and TBUpdatedAmt at 100, one press
+                        // gives 0, 0 and 0. A total above zero but below the note's value still
+                        // drops, so 0.5 less 1 gives -0.5.
+                        if (TotalCashInHand > 0 && CurrCounter > 0)
+                            TotalCashInHand -= 100;
+                        if (TotalCashInHandIn > 0 && CurrCounter > 0)
+                            TotalCashInHandIn -= 100;
+                        if (CurrCounter > 0)
+                            CurrCounter--;
+                        TBCount_100.Text = CurrCounter.ToString();
+                        TBUpdationAmtIn.Text = TotalCashInHand.ToString();
+                        TBUpdatedAmt.Text = TotalCashInHandIn.ToString();
+                        break;
+                    case "BtnDecrease_50":
+                        CurrCounter = (TBCount_50.Text == "") ? 0 : Convert.ToInt32(TBCount_50.Text);
+                        if (TotalCashInHand > 0 && CurrCounter > 0)
+                            TotalCashInHand -= 50;
+                        if (TotalCashInHandIn > 0 && CurrCounter > 0)
+                            TotalCashInHandIn -= 50;
+                        if (CurrCounter > 0)
+                            CurrCounter--;
+                        TBCount_50.Text = CurrCounter.ToString();
+                        TBUpdationAmtIn.Text = TotalCashInHand.ToString();
+                        TBUpdatedAmt.Text = TotalCashInHandIn.ToString();
+                        break;
+                    case "BtnDecrease_20":
+                        CurrCounter = (TBCount_20.Text == "") ? 0 : Convert.ToInt32(TBCount_20.Text);
+                        if (TotalCashInHand > 0 && CurrCounter > 0)
+                            TotalCashInHand -= 20;
+                        if (TotalCashInHandIn > 0 && CurrCounter > 0)
+                            TotalCashInHandIn -= 20;
+                        if (CurrCounter > 0)
+                            CurrCounter--;
+                        TBCount_20.Text = CurrCounter.ToString();
+                        TBUpdationAmtIn.Text = TotalCashInHand.ToString();
+                        TBUpdatedAmt.Text = TotalCashInHandIn.ToString();
+                        break;
+                    case "BtnDecrease_10":
+                        CurrCounter = (TBCount_10.Text == "") ? 0 : Convert.ToInt32(TBCount_10.Text);
+                        if (TotalCashInHand > 0 && CurrCounter > 0)
+                            TotalCashInHand -= 10;
+                        if (TotalCashInHandIn > 0 && CurrCounter > 0)
+                            TotalCashInHandIn -= 10;
+                        if (CurrCounter > 0)
+                            CurrCounter--;
+                        TBCount_10.Text = CurrCounter.ToString();
+                        TBUpdationAmtIn.Text = TotalCashInHand.ToString();
+                        TBUpdatedAmt.Text = TotalCashInHandIn.ToString();
+                        break;
+                    case "BtnDecrease_5":
+                        CurrCounter = (TBCount_5.Text == "") ? 0 : Convert.ToInt32(TBCount_5.Text);
+                        if (TotalCashInHand > 0 && CurrCounter > 0)
+                            TotalCashInHand -= 5;
+                        if (TotalCashInHandIn > 0 && CurrCounter > 0)
+                            TotalCashInHandIn -= 5;
+                        if (CurrCounter > 0)
+                            CurrCounter--;
+                        TBCount_5.Text = CurrCounter.ToString();
+                        TBUpdationAmtIn.Text = TotalCashInHand.ToString();
+                        TBUpdatedAmt.Text = TotalCashInHandIn.ToString();
+                        break;
+                    case "BtnDecrease_1":
+                        CurrCounter = (TBCount_1.Text == "") ? 0 : Convert.ToInt32(TBCount_1.Text);
+                        if (TotalCashInHand > 0 && CurrCounter > 0)
+                            TotalCashInHand -= 1;
+                        if (TotalCashInHandIn > 0 && CurrCounter > 0)
+                            TotalCashInHandIn -= 1;
+                        if (CurrCounter > 0)
+                            CurrCounter--;
+                        TBCount_1.Text = CurrCounter.ToString();
+                        TBUpdationAmtIn.Text = TotalCashInHand.ToString();
+                        TBUpdatedAmt.Text = TotalCashInHandIn.ToString();
+                        break;
+                    case "BtnDecrease_Quarter":
+                        CurrCounter = (TBCount_Quarter.Text == "") ? 0 : Convert.ToInt32(TBCount_Quarter.Text);
+                        if (TotalCashInHand > 0 && CurrCounter > 0)
+                            TotalCashInHand -= .25;
+                        if (TotalCashInHandIn > 0 && CurrCounter > 0)
+                            TotalCashInHandIn -= .25;
+                        if (CurrCounter > 0)
+                            CurrCounter--;
+                        TBCount_Quarter.Text = CurrCounter.ToString();
+                        TBUpdationAmtIn.Text = TotalCashInHand.ToString();
+                        TBUpdatedAmt.Text = TotalCashInHandIn.ToString();
+                        break;
+                    case "BtnDecrease_Dime":
+                        CurrCounter = (TBCount_Dime.Text == "") ? 0 : Convert.ToInt32(TBCount_Dime.Text);
+                        if (TotalCashInHand > 0 && CurrCounter > 0)
+                            TotalCashInHand -= .10;
+                        if (TotalCashInHandIn > 0 && CurrCounter > 0)
+                            TotalCashInHandIn -= .10;
+                        if (CurrCounter > 0)
+                            CurrCounter--;
+                        TBCount_Dime.Text = CurrCounter.ToString();
+                        TBUpdationAmtIn.Text = TotalCashInHand.ToString();
+                        TBUpdatedAmt.Text = TotalCashInHandIn.ToString();
+                        break;
+                    case "BtnDecrease_Nickle":
+                        CurrCounter = (TBCount_Nickle.Text == "") ? 0 : Convert.ToInt32(TBCount_Nickle.Text);
+                        if (TotalCashInHand > 0 && CurrCounter > 0)
+                            TotalCashInHand -= .05;
+                        if (TotalCashInHandIn > 0 && CurrCounter > 0)
+                            TotalCashInHandIn -= .05;
+                        if (CurrCounter > 0)
+                            CurrCounter--;
+                        TBCount_Nickle.Text = CurrCounter.ToString();
+                        TBUpdationAmtIn.Text = TotalCashInHand.ToString();
+                        TBUpdatedAmt.Text = TotalCashInHandIn.ToString();
+                        break;
+                    case "BtnDecrease_Penny":
+                        CurrCounter = (TBCount_Penny.Text == "") ? 0 : Convert.ToInt32(TBCount_Penny.Text);
+                        if (TotalCashInHand > 0 && CurrCounter > 0)
+                            TotalCashInHand -= .01;
+                        if (TotalCashInHandIn > 0 && CurrCounter > 0)
+                            TotalCashInHandIn -= .01;
+                        if (CurrCounter > 0)
+                            CurrCounter--;
+                        TBCount_Penny.Text = CurrCounter.ToString();
+                        TBUpdationAmtIn.Text = TotalCashInHand.ToString();
+                        TBUpdatedAmt.Text = TotalCashInHandIn.ToString();
+                        break;
+                }
+            }
+            catch (Exception ex)
+            {
+                // As with increases, a failed parse leaves every box as it was and only shows the
+                // message.
+                AlnorexGlobleMth.ShowAlertBox("Error", ex.Message);
+            }
+        }
+    }
+}
