@@ -20,8 +20,6 @@ Public Structure ProgramVersion
     ''' throws, and fields after the fourth are ignored.
     ''' </summary>
     Sub New(Version As String)
-        Me = New ProgramVersion
-
         'Check for mono
         Version = Version.ToLower
         If Version.Contains("mono") Then
@@ -99,9 +97,10 @@ Public Structure ProgramVersion
         Dim VerX() As String = X.VersionNumber.Split(CChar("."))
         Dim VerY() As String = Y.VersionNumber.Split(CChar("."))
 
-        For I As Integer = 0 To VerX.Length - 1
-            If VerY.Length <= I Then Return False
-            If CInt(VerX(I)) <> CInt(VerY(I)) Then Return (CInt(VerX(I)) - CInt(VerY(I))) > 0
+        ' A missing part counts as 0, so 1.2.1 > 1.2 and 1.2 equals 1.2.0.
+        For I As Integer = 0 To Math.Max(VerX.Length, VerY.Length) - 1
+            Dim PartX As Integer = If(I < VerX.Length, CInt(VerX(I)), 0), PartY As Integer = If(I < VerY.Length, CInt(VerY(I)), 0)
+            If PartX <> PartY Then Return PartX > PartY
         Next
         Return False
     End Operator
@@ -117,9 +116,9 @@ Public Structure ProgramVersion
         Dim VerX() As String = X.VersionNumber.Split(CChar("."))
         Dim VerY() As String = Y.VersionNumber.Split(CChar("."))
 
-        For I As Integer = 0 To VerX.Length - 1
-            If VerY.Length <= I Then Return True
-            If CInt(VerX(I)) <> CInt(VerY(I)) Then Return (CInt(VerX(I)) - CInt(VerY(I))) < 0
+        For I As Integer = 0 To Math.Max(VerX.Length, VerY.Length) - 1
+            Dim PartX As Integer = If(I < VerX.Length, CInt(VerX(I)), 0), PartY As Integer = If(I < VerY.Length, CInt(VerY(I)), 0)
+            If PartX <> PartY Then Return PartX < PartY
         Next
         Return False
     End Operator

@@ -95,7 +95,7 @@ Public Module modEncryption
     Public Function Decrypt_RSA(Data As String, PrivateKey As String) As String
         Try
             If Data = "" Then Return ""
-            Return Decrypt_RSA(Data.Base64ToBytes(), PrivateKey).ToChrW
+            Return Decrypt_RSA(Data.Base64ToBytes(), PrivateKey).GetString(Encoding.UTF8)
         Catch ex As Exception
             Throw Logger.LogException_LogOnly(ex, "")
         End Try
@@ -186,7 +186,7 @@ Public Module modEncryption
             RijndaelKey.Mode = CipherMode.CBC
 
             Dim Encryptor = RijndaelKey.CreateEncryptor()
-            Dim DataToEnc = System.Text.Encoding.ASCII.GetBytes(Data)
+            Dim DataToEnc = System.Text.Encoding.UTF8.GetBytes(Data)
             Dim IV = RijndaelKey.IV
             Dim EncryptedData = Encryptor.TransformFinalBlock(DataToEnc, 0, DataToEnc.Length)
             Dim FinalEncryptedData(RijndaelKey.IV.Length + EncryptedData.Length - 1) As Byte
@@ -220,7 +220,7 @@ Public Module modEncryption
             RijdnaelKey.Mode = CipherMode.CBC
             Dim Decryptor = RijdnaelKey.CreateDecryptor()
             Dim DataToDecrypt = Decryptor.TransformFinalBlock(EncryptedData, 0, EncryptedData.Length)
-            Return System.Text.Encoding.ASCII.GetString(DataToDecrypt)
+            Return System.Text.Encoding.UTF8.GetString(DataToDecrypt)
         Catch ex As Exception
             Throw Logger.LogException_LogOnly(ex, "")
         End Try
@@ -288,6 +288,11 @@ Public Module modEncryption
                BDK_IsEncryptedSwipeData(Data) OrElse
                BDK_IsEncryptedTLVData(Data)
 
+    End Function
+
+    ''' <summary>Encrypted swipe data: a '*' followed by hex.</summary>
+    Public Function BDK_IsEncryptedSwipeData(Data As String) As Boolean
+        Return IsEncryptedSwipe(Data)
     End Function
 
     Public Function BDK_IsEncryptedTLVData(Data As String) As Boolean

@@ -943,7 +943,8 @@ Partial Public Module solvodexCore
 
     Public Function solvodexDropDownBoxEx(Prompt As String, ComboBoxKeyValuePairs As solvodexDictionary, ShowCheckBox As Boolean, Optional SelectText As String = "Select", Optional CheckBoxText As String = "", Optional Title As String = "", Optional DefaultSelectedValue As String = "", Optional FormHeight As Integer = 150, Optional LabelHeight As Integer = 15, Optional TopMost As Boolean = False, Optional FormWidth As Integer = 310) As String
         Dim Value As String = ""
-        ComboBoxKeyValuePairs.TryGetValue(solvodexDropDownBoxEx(Prompt, ComboBoxKeyValuePairs.Keys.ToArray(), ShowCheckBox, SelectText, CheckBoxText, Title, DefaultSelectedValue, FormHeight, LabelHeight, TopMost, True, False, FormWidth), Value)
+        ' solvodexDictionary.TryGetValue(a, b) is its two-key lookup, not Dictionary's (key, ByRef value).
+        Value = ComboBoxKeyValuePairs.TryGetValue(solvodexDropDownBoxEx(Prompt, ComboBoxKeyValuePairs.Keys.ToArray(), ShowCheckBox, SelectText, CheckBoxText, Title, DefaultSelectedValue, FormHeight, LabelHeight, TopMost, True, False, FormWidth))
         Return Nz(Value, "")
     End Function
 

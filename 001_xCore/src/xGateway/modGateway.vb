@@ -6,28 +6,9 @@ Namespace xGateway
   Public Module modGateway
 
     ' X1, W5, W8, B1, CDN
-    Private Const xGatewayURL_X1 As String = "https://x1.gateway.example/"
-    Private Const xGatewayURL_X2 As String = "https://x2.gateway.example/"
-    Private Const xGatewayURL_B1 As String = "https://b1.gateway.example/"
+    ' The addresses in use come from My.Settings (My/Settings.settings); these two are unused.
     Private Const xGatewayURL_B1_GB As String = "https://b1.secondary.example/"
-    Private Const xGatewayURL_W8 As String = "https://w8.gateway.example/"
-    Private Const xGatewayURL_LB1 As String = "https://lb1.gateway.example/"
-    Private Const xGatewayURL_STG1 As String = "https://stg1.gateway.example/"
-    Private Const xGatewayURL_E2 As String = "https://e2.gateway.example/"
-    Private Const xGatewayURL_W2 As String = "https://w2.gateway.example/"
-    Private Const xGatewayURL_W2S As String = "https://w2s.gateway.example/"
-    Private Const xGatewayURL_API As String = "https://api.gateway.example/"
-    Private Const xGatewayURL_DEV_API As String = "https://devapi.gateway.example/"
-    Private Const xGatewayURL_TST_API As String = "https://tstapi.gateway.example/"
-    Private Const xGatewayURL_CDN As String = "https://cdn.gateway.example/"
-    Private Const xGatewayURL_DEV_CDN As String = "https://devcdn.gateway.example/"
-    Private Const xGatewayURL_TST_CDN As String = "https://tstcdn.gateway.example/"
-
-    Private Const xGatewayURL_OB_CDN As String = "http://ob-cdn.gateway.example/"
-    Private Const xGatewayURL_OB1_59433 As String = "https://ob1.gateway.example:59443/"
-    Private Const xGatewayURL_OB2_59433 As String = "https://ob2.gateway.example:59443/"
     Private Const xGatewayURL_STG1_59433 As String = "https://stg1.gateway.example:59433/"
-    Private Const xGatewayURL_X1_60443 As String = "https://x1.gateway.example:60443/"
 
     ''' <summary>Gets the transaction status.</summary>
     Public Function ExceptionResponse(ByVal Ex As Exception) As solvodexDictionary
@@ -91,7 +72,7 @@ Namespace xGateway
       Select Case DataEnvironment
         ' DataEnvironment has no other case, so this always returns the OB1 port 59443 gateway
         ' address.
-        Case Else : Return xGatewayURL_OB1_59433 & "gateway"
+        Case Else : Return My.Settings.xGatewayURL_OB1_59433 & "gateway"
       End Select
     End Function
     ''' <summary>Gets the Settle web service URL.</summary>
@@ -145,47 +126,47 @@ Namespace xGateway
         Case eHost.X1
           ' On framework v4.0, when TLS 1.2 cannot be configured, the OB1 host on port 59443 is
           ' used instead. AndAlso short-circuits, so TryConfigureTls12 is only attempted on v4.0.
-          If (Framework() = "v4.0" AndAlso Not TryConfigureTls12()) Then Return xGatewayURL_OB1_59433 & Path
-          Return xGatewayURL_X2 & Path
+          If (Framework() = "v4.0" AndAlso Not TryConfigureTls12()) Then Return My.Settings.xGatewayURL_OB1_59433 & Path
+          Return My.Settings.xGatewayURL_X1 & Path
         Case eHost.X2
-          If (Framework() = "v4.0" AndAlso Not TryConfigureTls12()) Then Return xGatewayURL_OB1_59433 & Path
-          Return xGatewayURL_X2 & Path
+          If (Framework() = "v4.0" AndAlso Not TryConfigureTls12()) Then Return My.Settings.xGatewayURL_OB1_59433 & Path
+          Return My.Settings.xGatewayURL_X2 & Path
         Case eHost.B1
-          If (Framework() = "v4.0" AndAlso Not TryConfigureTls12()) Then Return xGatewayURL_OB2_59433 & Path
-          Return xGatewayURL_B1 & Path
+          If (Framework() = "v4.0" AndAlso Not TryConfigureTls12()) Then Return My.Settings.xGatewayURL_OB2_59433 & Path
+          Return My.Settings.xGatewayURL_B1 & Path
         ' W5 and W8 share the W8 address.
         Case eHost.W5, eHost.W8
-          If (Framework() = "v4.0" AndAlso Not TryConfigureTls12()) Then Return xGatewayURL_OB2_59433 & Path
-          Return xGatewayURL_W8 & Path
+          If (Framework() = "v4.0" AndAlso Not TryConfigureTls12()) Then Return My.Settings.xGatewayURL_OB2_59433 & Path
+          Return My.Settings.xGatewayURL_W8 & Path
         Case eHost.STG1
           ' The result of TryConfigureTls12 is ignored here, so STG1 has no fallback host and
           ' always returns the stg1 address.
           If (Framework() = "v4.0") Then TryConfigureTls12()
-          Return xGatewayURL_STG1 & Path
+          Return My.Settings.xGatewayURL_STG1 & Path
         Case eHost.E2
-          If (Framework() = "v4.0" AndAlso Not TryConfigureTls12()) Then Return xGatewayURL_OB2_59433 & Path
-          Return xGatewayURL_E2 & Path
+          If (Framework() = "v4.0" AndAlso Not TryConfigureTls12()) Then Return My.Settings.xGatewayURL_OB2_59433 & Path
+          Return My.Settings.xGatewayURL_E2 & Path
         Case eHost.W2
-          If (Framework() = "v4.0" AndAlso Not TryConfigureTls12()) Then Return xGatewayURL_OB1_59433 & Path
-          Return xGatewayURL_W2 & Path
+          If (Framework() = "v4.0" AndAlso Not TryConfigureTls12()) Then Return My.Settings.xGatewayURL_OB1_59433 & Path
+          Return My.Settings.xGatewayURL_W2 & Path
         Case eHost.W2S
-          If (Framework() = "v4.0" AndAlso Not TryConfigureTls12()) Then Return xGatewayURL_OB1_59433 & Path
-          Return xGatewayURL_W2S & Path
+          If (Framework() = "v4.0" AndAlso Not TryConfigureTls12()) Then Return My.Settings.xGatewayURL_OB1_59433 & Path
+          Return My.Settings.xGatewayURL_W2S & Path
         ' The API, DEV and TST hosts, LB1 and X1_STANDBY never attempt TLS configuration or
         ' fallback.
-        Case eHost.API : Return xGatewayURL_API & Path
-        Case eHost.DEV_API : Return xGatewayURL_DEV_API & Path
-        Case eHost.TST_API : Return xGatewayURL_TST_API & Path
+        Case eHost.API : Return My.Settings.xGatewayURL_API & Path
+        Case eHost.DEV_API : Return My.Settings.xGatewayURL_DEV_API & Path
+        Case eHost.TST_API : Return My.Settings.xGatewayURL_TST_API & Path
         Case eHost.CDN
-          If (Framework() = "v4.0" AndAlso Not TryConfigureTls12()) Then Return xGatewayURL_OB_CDN & Path
-          Return xGatewayURL_CDN & Path
-        Case eHost.DEV_CDN : Return xGatewayURL_DEV_CDN & Path
-        Case eHost.TST_CDN : Return xGatewayURL_TST_CDN & Path
-        Case eHost.LB1 : Return xGatewayURL_LB1 & Path
+          If (Framework() = "v4.0" AndAlso Not TryConfigureTls12()) Then Return My.Settings.xGatewayURL_OB_CDN & Path
+          Return My.Settings.xGatewayURL_CDN & Path
+        Case eHost.DEV_CDN : Return My.Settings.xGatewayURL_DEV_CDN & Path
+        Case eHost.TST_CDN : Return My.Settings.xGatewayURL_TST_CDN & Path
+        Case eHost.LB1 : Return My.Settings.xGatewayURL_LB1 & Path
         ' With no host, Path is returned unchanged, so the caller must pass a complete address.
         Case eHost.None
           Return Path
-        Case eHost.X1_STANDBY : Return xGatewayURL_X1_60443 & Path
+        Case eHost.X1_STANDBY : Return My.Settings.xGatewayURL_X1_60443 & Path
         ' Any eHost member without a case here throws, so a new member needs its own case.
         Case Else : Throw New Exception("Host type not supported")
       End Select

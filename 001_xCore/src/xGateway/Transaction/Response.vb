@@ -303,7 +303,7 @@ Public Class Response
                 .xVersion = xVersion
                 .xSoftwareName = xSoftwareName
                 .xSoftwareVersion = xSoftwareVersion
-                .xCommandType = xGateway.Transaction.EnumCommandType.Trn_Signature
+                .xCommandType = xGateway.EnumCommandType.Trn_Signature
                 ' xRefNum is a string here but the request needs a number. It falls back to 0 when
                 ' it can't be converted.
                 .xRefNum = NzLng(xRefNum, 0L)

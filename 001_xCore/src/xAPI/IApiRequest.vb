@@ -1,0 +1,5 @@
+Namespace xAPI
+''' <summary>A request body posted as JSON by ApiHttpClient.</summary>
+Public Interface IApiRequest
+End Interface
+End Namespace

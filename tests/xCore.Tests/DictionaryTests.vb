@@ -1,0 +1,92 @@
+Imports System.IO
+
+''' <summary>The key/value dictionary, settings files and serial framing.</summary>
+Public Class DictionaryTests
+
+    <Theory>
+    <InlineData("a=1&b=x%20y", "a=1&b=x+y")>
+    <InlineData("a+b=x%26y&c=", "a+b=x%26y&c=")>
+    <InlineData("", "")>
+    Public Sub QueryText_RoundTrips(Text As String, Expected As String)
+        Dim D As New xCore.solvodexDictionary(Text)
+        Assert.Equal(Expected, D.ToString())
+        Assert.Equal(D.ToString(), New xCore.solvodexDictionary(D.ToString()).ToString())
+    End Sub
+
+    <Fact>
+    Public Sub EmptyZeroFalse_AreDroppedOnRequest()
+        Dim D As New xCore.solvodexDictionary("a=1&b=0&c=0.00&d=false&e=&f=x")
+        Assert.Equal("a=1&f=x", D.ToString(True))
+    End Sub
+
+    <Fact>
+    Public Sub TryGetValue_TakesTheFirstKeyPresent()
+        Dim D As New xCore.solvodexDictionary("Primary=1&Second=2")
+        Assert.Equal("2", D.TryGetValue("second", "primary"))
+        Assert.Equal("1", D.TryGetValue("Missing", "primary"))
+        Assert.Equal("", D.TryGetValue("Missing"))
+    End Sub
+
+    <Fact>
+    Public Sub DuplicateKey_WithOtherValue_Throws()
+        Dim D As New xCore.solvodexDictionary("Key", "a")
+        D.Add("KEY", "A")
+        Assert.Throws(Of xCore.xDuplicateKeyException)(Sub() D.Add("key", "b"))
+        Assert.Equal(1, D.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Settings_SaveThenLoad_KeepsValues()
+        Dim FileName As String = Path.Combine(Path.GetTempPath(), "xCore-settings-" & Guid.NewGuid().ToString("N") & ".csv")
+        Try
+            Dim Saved As New xCore.solvodexCore.SettingsBase With {.Merchant_DBA = "Joe's Diner, Main St", .RequireCVV = False, .FormHeight = 300}
+            Saved.AdditionalParameters.Add("Extra", "1")
+            Saved.Save(FileName)
+
+            Dim Loaded As New xCore.solvodexCore.SettingsBase
+            Loaded.Load(FileName)
+
+            Assert.Equal("Joe's Diner, Main St", Loaded.Merchant_DBA)
+            Assert.False(Loaded.RequireCVV)
+            Assert.Equal(300, Loaded.FormHeight)
+            Assert.Equal("1", Loaded.AdditionalParameters("Extra"))
+        Finally
+            File.Delete(FileName)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Framing_AddsAndChecksStxEtxLrc()
+        Dim Framed As Byte() = xCore.solvodexCore.STX_ETX_LRC(New Byte() {&H41, &H42, &H43})
+
+        Assert.Equal(New Byte() {2, &H41, &H42, &H43, 3, &H41 Xor &H42 Xor &H43 Xor 3}, Framed)
+        Assert.True(xCore.solvodexCore.IsSTX_ETX_LRC(Framed))
+        Assert.Equal(New Byte() {&H41, &H42, &H43}, xCore.solvodexCore.RemoveSTX_ETX_LRC(Framed))
+
+        Framed(2) = &H44
+        Assert.False(xCore.solvodexCore.IsSTX_ETX_LRC(Framed))
+        Assert.Equal("Invalid Data Framing", Assert.Throws(Of Exception)(Function() xCore.solvodexCore.RemoveSTX_ETX_LRC(Framed)).Message)
+    End Sub
+
+    <Theory>
+    <InlineData("1.2.1", "1.2", 1)>
+    <InlineData("1.2", "1.2.1", -1)>
+    <InlineData("1.10", "1.9", 1)>
+    <InlineData("1.2.0", "1.2", 0)>
+    Public Sub Versions_CompareByNumericParts(X As String, Y As String, Expected As Integer)
+        Dim VX As New xCore.ProgramVersion(X & "_x86_v4.5")
+        Dim VY As New xCore.ProgramVersion(Y & "_x86_v4.5")
+
+        Assert.Equal(Expected > 0, VX > VY)
+        Assert.Equal(Expected < 0, VX < VY)
+        Assert.Equal(Expected, xCore.VersionComparer.Comparer.Compare(X, Y))
+    End Sub
+
+    <Fact>
+    Public Sub Versions_ParseReleaseTypeAndRefuseMixedBuilds()
+        Dim Rc As New xCore.ProgramVersion("1.2.3_x86_v4.0-rc")
+        Assert.Equal("Release Candidate", Rc.FriendlyReleaseType)
+        Assert.Equal("1.2.3_x86_v4.0-rc", Rc.ToString())
+        Assert.Throws(Of InvalidOperationException)(Function() Rc > New xCore.ProgramVersion("1.2.3_x86_v4.0"))
+    End Sub
+End Class
