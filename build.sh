@@ -9,7 +9,7 @@ dotnet build tests/ObdeRo.Tests/ObdeRo.Tests.csproj -nologo -v q || exit 1
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
 passed=0; failed=0
 for t in tests/xCore.Tests/bin/Debug/xCore.Tests.dll tests/ObdeRo.Tests/bin/Debug/ObdeRo.Tests.dll; do
-  out=$(cd "$(dirname "$t")" && xvfb-run -a mono "$runner" "$(basename "$t")" -noappdomain -parallel none 2>&1)
+  out=$(cd "$(dirname "$t")" && xvfb-run -a mono "$runner" "$(basename "$t")" -parallel none 2>&1)
   echo "$out"
   line=$(echo "$out" | grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" | tail -1)
   if [ -z "$line" ]; then failed=$((failed+1)); continue; fi

@@ -580,6 +580,31 @@ namespace ObdeRo
                 MaxCountPenny = 0;
             }
        }
+
+        /// <summary>
+        /// In Safe and Reserve mode, checks every Out count against the stored count of that note
+        /// or coin (SetMaxCounts) and names the first one that is over. The register keeps no
+        /// note counts, so Register and SelfRegister always pass.
+        /// </summary>
+        private bool OutCountsWithinMax()
+        {
+            if (InOutMode != "Safe" && InOutMode != "Reserve")
+                return true;
+            SetMaxCounts();
+            int[] max = { MaxCount100, MaxCount50, MaxCount20, MaxCount10, MaxCount5, MaxCount1, MaxCountQuarter, MaxCountDime, MaxCountNickel, MaxCountPenny };
+            TextBox[] boxes = { TBCountOut_100, TBCountOut_50, TBCountOut_20, TBCountOut_10, TBCountOut_5, TBCountOut_1, TBCountOut_Quarter, TBCountOut_Dime, TBCountOut_Nickel, TBCountOut_Penny };
+            for (int i = 0; i < boxes.Length; i++)
+            {
+                int count;
+                int.TryParse(boxes[i].Text, out count);
+                if (count > max[i])
+                {
+                    MessageBox.Show("You Can Not Select More then  " + max[i] + "  Because it is Max Quantity which can not be exceeed....");
+                    return false;
+                }
+            }
+            return true;
+        }
        #endregion
       }
    }

@@ -38,8 +38,8 @@ namespace ObdeRo
                             // have already been applied at that point, but no total or Enabled
                             // flag has been written.
                             intCount = Convert.ToInt32(TBCountOut_100.Text);
-                            // Only "Reserve", "Safe" and "Register" are matched here. In any other
-                            // mode the increase and decrease buttons are still enabled and
+                            // "Reserve", "Safe", "Register" and "SelfRegister" are matched here. In any
+                            // other mode the increase and decrease buttons are still enabled and
                             // recoloured, but the totals stay unchanged and the count box stays
                             // enabled. The next press then runs this locking branch again rather
                             // than the undo branch.
@@ -88,6 +88,7 @@ namespace ObdeRo
                                     #endregion
                                     break;
                                 case "Register":
+                                case "SelfRegister":
                                     #region "Heading"
                                     OutAMT = Convert.ToDecimal(TBUpdationAmtOut.Text);
                                     InAMT = Convert.ToDecimal(TBUpdatedAmt.Text);
@@ -177,6 +178,7 @@ namespace ObdeRo
                                     #endregion
                                     break;
                                 case "Register":
+                                case "SelfRegister":
                                     #region "Heading"
                                     OutAMT = Convert.ToDecimal(TBUpdationAmtOut.Text);
                                     InAMT = Convert.ToDecimal(TBUpdatedAmt.Text);
@@ -253,6 +255,7 @@ namespace ObdeRo
                                     #endregion
                                     break;
                                 case "Register":
+                                case "SelfRegister":
                                     #region "Heading"
                                     OutAMT = Convert.ToDecimal(TBUpdationAmtOut.Text);
                                     InAMT = Convert.ToDecimal(TBUpdatedAmt.Text);
@@ -329,6 +332,7 @@ namespace ObdeRo
                                     #endregion
                                     break;
                                 case "Register":
+                                case "SelfRegister":
                                     #region "Heading"
                                     OutAMT = Convert.ToDecimal(TBUpdationAmtOut.Text);
                                     InAMT = Convert.ToDecimal(TBUpdatedAmt.Text);
@@ -405,6 +409,7 @@ namespace ObdeRo
                                     #endregion
                                     break;
                                 case "Register":
+                                case "SelfRegister":
                                     #region "Heading"
                                     OutAMT = Convert.ToDecimal(TBUpdationAmtOut.Text);
                                     InAMT = Convert.ToDecimal(TBUpdatedAmt.Text);
@@ -482,6 +487,7 @@ namespace ObdeRo
                                     #endregion
                                     break;
                                 case "Register":
+                                case "SelfRegister":
                                     #region "Heading"
                                     OutAMT = Convert.ToDecimal(TBUpdationAmtOut.Text);
                                     InAMT = Convert.ToDecimal(TBUpdatedAmt.Text);
@@ -563,6 +569,7 @@ namespace ObdeRo
                                     #endregion
                                     break;
                                 case "Register":
+                                case "SelfRegister":
                                     #region "Heading"
                                     OutAMT = Convert.ToDecimal(TBUpdationAmtOut.Text);
                                     InAMT = Convert.ToDecimal(TBUpdatedAmt.Text);
@@ -649,6 +656,7 @@ namespace ObdeRo
                                     #endregion
                                     break;
                                 case "Register":
+                                case "SelfRegister":
                                     #region "Heading"
                                     OutAMT = Convert.ToDecimal(TBUpdationAmtOut.Text);
                                     InAMT = Convert.ToDecimal(TBUpdatedAmt.Text);
@@ -733,6 +741,7 @@ namespace ObdeRo
                                     #endregion
                                     break;
                                 case "Register":
+                                case "SelfRegister":
                                     #region "Header"
                                     OutAMT = Convert.ToDecimal(TBUpdationAmtOut.Text);
                                     InAMT = Convert.ToDecimal(TBUpdatedAmt.Text);
@@ -818,6 +827,7 @@ namespace ObdeRo
                                     #endregion
                                     break;
                                 case "Register":
+                                case "SelfRegister":
                                     #region "Header"
                                     OutAMT = Convert.ToDecimal(TBUpdationAmtOut.Text);
                                     InAMT = Convert.ToDecimal(TBUpdatedAmt.Text);
@@ -944,6 +954,9 @@ namespace ObdeRo
             // in that case nothing is inserted or synced.
             if (TBReason.Text.Trim() != "")
             {
+                // Safe and Reserve cannot give out more notes or coins than they hold.
+                if (!OutCountsWithinMax())
+                    return;
                 // Both totals are parsed before any record is written. This is outside any try, so
                 // a non-numeric total throws out of the click handler before the insert runs.
                 decimal TBUpdationAmtInVal = Convert.ToDecimal(TBUpdationAmtIn.Text);

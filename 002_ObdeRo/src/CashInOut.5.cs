@@ -639,5 +639,20 @@ namespace ObdeRo
             InOutMode = "SelfRegister";
             ResetBasicDatas();
         }
+
+        private void btnFromSafe_Click(object sender, EventArgs e)
+        {
+            btnFromSafe.BackColor = Color.FromArgb(0, 141, 53);
+            btnFromSafe.ForeColor = Color.White;
+            BtnFromReserve.BackColor = Color.Transparent;
+            BtnFromReserve.ForeColor = Color.FromArgb(0, 141, 53);
+            BtnFromRegister.BackColor = Color.Transparent;
+            BtnFromRegister.ForeColor = Color.FromArgb(0, 141, 53);
+            btnFromSelf.BackColor = Color.Transparent;
+            btnFromSelf.ForeColor = Color.FromArgb(0, 141, 53);
+            // Back to the starting mode, as on Load.
+            InOutMode = "Safe";
+            ResetBasicDatas();
+        }
     }
 }

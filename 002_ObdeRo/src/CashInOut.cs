@@ -7,7 +7,11 @@ namespace ObdeRo
 {
     public partial class CashInOut : Form
     {
-        private System.ComponentModel.IContainer components = null;
+        /// <summary>
+        /// Where the cash goes to or comes from: "Safe", "Reserve", "Register" or "SelfRegister".
+        /// Load starts in "Safe"; the From buttons switch it.
+        /// </summary>
+        private string InOutMode = "";
 
         /// <summary>
         /// These fields hold the working values for the "in" side. They are reloaded from the text

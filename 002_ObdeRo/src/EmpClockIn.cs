@@ -151,8 +151,7 @@ namespace ObdeRo
                 }
                 else
                 {
-                    string SearchByPIN = "SELECT * FROM [Employee] WHERE PINNO='" + EscapeSql(PINNo.Trim()) + "'";
-                    DataTable DTRecord = SQLCEHelper.GetDTRecord(SearchByPIN);
+                    DataTable DTRecord = GetEmployeeByPIN(PINNo);
                     if (DTRecord.Rows.Count > 0)
                         PinDataProcessCE(DTRecord);
                     else
@@ -173,232 +172,15 @@ namespace ObdeRo
         {
             if (DTRecord.Rows.Count > 0)
             {
-                string empShift = "";
-                string thisDay = System.DateTime.Now.DayOfWeek.ToString();
-
-                int WeekNumber = GetWeekNumberOfMonth(System.DateTime.Now.Date);
-
-                string todayShift = "";
-
-                string empLoginId = DTRecord.Rows[0]["ID"].ToString();
-                empShift = "SELECT * FROM [EmployeeShiftSetting] WHERE EmpID='" + empLoginId + "'";
-                DataTable empShiftDt = SQLCEHelper.GetDTRecord(empShift);
-
-                if (empShiftDt.Rows.Count > 0)
+                bool todayIsWeekOff;
+                string todayShift = GetTodayShift(DTRecord.Rows[0]["ID"].ToString(), out todayIsWeekOff);
+                if (todayIsWeekOff)
                 {
-                    string weekOff = empShiftDt.Rows[0]["WeekOff"].ToString();
-                    string[] wArray = weekOff.Split(',');
-                    bool todayIsWeekOff = false;
-                    for (int i = 0; i < wArray.Length; i++)
-                    {
-                        if (wArray[i].ToString() != "" && wArray[i] != null)
-                        {
-                            if (wArray[i].ToString() == thisDay.ToUpper())
-                                todayIsWeekOff = true;
-                        }
-                    }
-                    if (todayIsWeekOff)
-                    {
-                        string error = "Today Is Your Off You Can Not Login";
+                    string error = "Today Is Your Off You Can Not Login";
 
-                        AlnorexGlobleMth.ShowAlertBox("Error", error);
-                        TBPIN.Focus();
-                    }
-                    else
-                    {
-                        switch (thisDay.ToUpper())
-                        {
-                            case "SUNDAY":
-                                if (empShiftDt.Rows[0]["SunAll"].ToString() != "0")
-                                {
-                                    todayShift = empShiftDt.Rows[0]["SunAll"].ToString();
-                                }
-                                else
-                                {
-                                    switch (WeekNumber)
-                                    {
-                                        case 1:
-                                            todayShift = empShiftDt.Rows[0]["SunIst"].ToString();
-                                            break;
-                                        case 2:
-                                            todayShift = empShiftDt.Rows[0]["SunIInd"].ToString();
-                                            break;
-                                        case 3:
-                                            todayShift = empShiftDt.Rows[0]["SunIIIrd"].ToString();
-                                            break;
-                                        case 4:
-                                            todayShift = empShiftDt.Rows[0]["SunIVth"].ToString();
-                                            break;
-                                        case 5:
-                                            todayShift = empShiftDt.Rows[0]["SunVth"].ToString();
-                                            break;
-                                    }
-                                }
-                                break;
-                            case "MONDAY":
-                                if (empShiftDt.Rows[0]["MonAll"].ToString() != "0")
-                                {
-                                    todayShift = empShiftDt.Rows[0]["MonAll"].ToString();
-                                }
-                                else
-                                {
-                                    switch (WeekNumber)
-                                    {
-                                        case 1:
-                                            todayShift = empShiftDt.Rows[0]["MonIst"].ToString();
-                                            break;
-                                        case 2:
-                                            todayShift = empShiftDt.Rows[0]["MonIInd"].ToString();
-                                            break;
-                                        case 3:
-                                            todayShift = empShiftDt.Rows[0]["MonIIIrd"].ToString();
-                                            break;
-                                        case 4:
-                                            todayShift = empShiftDt.Rows[0]["MonIVth"].ToString();
-                                            break;
-                                        case 5:
-                                            todayShift = empShiftDt.Rows[0]["MonVth"].ToString();
-                                            break;
-                                    }
-                                }
-                                break;
-                            case "TUESDAY":
-                                if (empShiftDt.Rows[0]["TueAll"].ToString() != "0")
-                                {
-                                    todayShift = empShiftDt.Rows[0]["TueAll"].ToString();
-                                }
-                                else
-                                {
-                                    switch (WeekNumber)
-                                    {
-                                        case 1:
-                                            todayShift = empShiftDt.Rows[0]["TueIst"].ToString();
-                                            break;
-                                        case 2:
-                                            todayShift = empShiftDt.Rows[0]["TueIInd"].ToString();
-                                            break;
-                                        case 3:
-                                            todayShift = empShiftDt.Rows[0]["TueIIIrd"].ToString();
-                                            break;
-                                        case 4:
-                                            todayShift = empShiftDt.Rows[0]["TueIVth"].ToString();
-                                            break;
-                                        case 5:
-                                            todayShift = empShiftDt.Rows[0]["TueVth"].ToString();
-                                            break;
-                                    }
-                                }
-                                break;
-                            case "WEDNESDAY":
-                                if (empShiftDt.Rows[0]["WedAll"].ToString() != "0")
-                                {
-                                    todayShift = empShiftDt.Rows[0]["WedAll"].ToString();
-                                }
-                                else
-                                {
-                                    switch (WeekNumber)
-                                    {
-                                        case 1:
-                                            todayShift = empShiftDt.Rows[0]["WedIst"].ToString();
-                                            break;
-                                        case 2:
-                                            todayShift = empShiftDt.Rows[0]["WedIInd"].ToString();
-                                            break;
-                                        case 3:
-                                            todayShift = empShiftDt.Rows[0]["WedIIIrd"].ToString();
-                                            break;
-                                        case 4:
-                                            todayShift = empShiftDt.Rows[0]["WedIVth"].ToString();
-                                            break;
-                                        case 5:
-                                            todayShift = empShiftDt.Rows[0]["WedVth"].ToString();
-                                            break;
-                                    }
-                                }
-                                break;
-                            case "THURSDAY":
-                                if (empShiftDt.Rows[0]["ThuAll"].ToString() != "0")
-                                {
-                                    todayShift = empShiftDt.Rows[0]["ThuAll"].ToString();
-                                }
-                                else
-                                {
-                                    switch (WeekNumber)
-                                    {
-                                        case 1:
-                                            todayShift = empShiftDt.Rows[0]["ThuIst"].ToString();
-                                            break;
-                                        case 2:
-                                            todayShift = empShiftDt.Rows[0]["ThuIInd"].ToString();
-                                            break;
-                                        case 3:
-                                            todayShift = empShiftDt.Rows[0]["ThuIIIrd"].ToString();
-                                            break;
-                                        case 4:
-                                            todayShift = empShiftDt.Rows[0]["ThuIVth"].ToString();
-                                            break;
-                                        case 5:
-                                            todayShift = empShiftDt.Rows[0]["ThuVth"].ToString();
-                                            break;
-                                    }
-                                }
-                                break;
-                            case "FRIDAY":
-                                if (empShiftDt.Rows[0]["FriAll"].ToString() != "0")
-                                {
-                                    todayShift = empShiftDt.Rows[0]["FriAll"].ToString();
-                                }
-                                else
-                                {
-                                    switch (WeekNumber)
-                                    {
-                                        case 1:
-                                            todayShift = empShiftDt.Rows[0]["FriIst"].ToString();
-                                            break;
-                                        case 2:
-                                            todayShift = empShiftDt.Rows[0]["FriIInd"].ToString();
-                                            break;
-                                        case 3:
-                                            todayShift = empShiftDt.Rows[0]["FriIIIrd"].ToString();
-                                            break;
-                                        case 4:
-                                            todayShift = empShiftDt.Rows[0]["FriIVth"].ToString();
-                                            break;
-                                        case 5:
-                                            todayShift = empShiftDt.Rows[0]["FriVth"].ToString();
-                                            break;
-                                    }
-                                }
-                                break;
-                            case "SATURDAY":
-                                if (empShiftDt.Rows[0]["SatAll"].ToString() != "0")
-                                {
-                                    todayShift = empShiftDt.Rows[0]["SatAll"].ToString();
-                                }
-                                else
-                                {
-                                    switch (WeekNumber)
-                                    {
-                                        case 1:
-                                            todayShift = empShiftDt.Rows[0]["SatIst"].ToString();
-                                            break;
-                                        case 2:
-                                            todayShift = empShiftDt.Rows[0]["SatIInd"].ToString();
-                                            break;
-                                        case 3:
-                                            todayShift = empShiftDt.Rows[0]["SatIIIrd"].ToString();
-                                            break;
-                                        case 4:
-                                            todayShift = empShiftDt.Rows[0]["SatIVth"].ToString();
-                                            break;
-                                        case 5:
-                                            todayShift = empShiftDt.Rows[0]["SatVth"].ToString();
-                                            break;
-                                    }
-                                }
-                                break;
-                        }
-                    }
+                    AlnorexGlobleMth.ShowAlertBox("Error", error);
+                    TBPIN.Focus();
+                    return;
                 }
 
                 if (todayShift == SessionVariables.WorkingShift)
@@ -425,6 +207,236 @@ namespace ObdeRo
                 LBLPINError.Text = "Invalid PIN No";
                 TBPIN.Focus();
             }
+        }
+
+        /// <summary>
+        /// Today's shift code of the employee from EmployeeShiftSetting ("" when none is set);
+        /// also used by the front page at login.
+        /// </summary>
+        internal static string GetTodayShift(string empLoginId, out bool todayIsWeekOff)
+        {
+            todayIsWeekOff = false;
+            string empShift = "";
+            string thisDay = System.DateTime.Now.DayOfWeek.ToString();
+
+            int WeekNumber = GetWeekNumberOfMonth(System.DateTime.Now.Date);
+
+            string todayShift = "";
+
+            empShift = "SELECT * FROM [EmployeeShiftSetting] WHERE EmpID='" + empLoginId + "'";
+            DataTable empShiftDt = SQLCEHelper.GetDTRecord(empShift);
+
+            if (empShiftDt.Rows.Count > 0)
+            {
+                string weekOff = empShiftDt.Rows[0]["WeekOff"].ToString();
+                string[] wArray = weekOff.Split(',');
+                todayIsWeekOff = false;
+                for (int i = 0; i < wArray.Length; i++)
+                {
+                    if (wArray[i].ToString() != "" && wArray[i] != null)
+                    {
+                        if (wArray[i].ToString() == thisDay.ToUpper())
+                            todayIsWeekOff = true;
+                    }
+                }
+                if (!todayIsWeekOff)
+                {
+                    switch (thisDay.ToUpper())
+                    {
+                        case "SUNDAY":
+                            if (empShiftDt.Rows[0]["SunAll"].ToString() != "0")
+                            {
+                                todayShift = empShiftDt.Rows[0]["SunAll"].ToString();
+                            }
+                            else
+                            {
+                                switch (WeekNumber)
+                                {
+                                    case 1:
+                                        todayShift = empShiftDt.Rows[0]["SunIst"].ToString();
+                                        break;
+                                    case 2:
+                                        todayShift = empShiftDt.Rows[0]["SunIInd"].ToString();
+                                        break;
+                                    case 3:
+                                        todayShift = empShiftDt.Rows[0]["SunIIIrd"].ToString();
+                                        break;
+                                    case 4:
+                                        todayShift = empShiftDt.Rows[0]["SunIVth"].ToString();
+                                        break;
+                                    case 5:
+                                        todayShift = empShiftDt.Rows[0]["SunVth"].ToString();
+                                        break;
+                                }
+                            }
+                            break;
+                        case "MONDAY":
+                            if (empShiftDt.Rows[0]["MonAll"].ToString() != "0")
+                            {
+                                todayShift = empShiftDt.Rows[0]["MonAll"].ToString();
+                            }
+                            else
+                            {
+                                switch (WeekNumber)
+                                {
+                                    case 1:
+                                        todayShift = empShiftDt.Rows[0]["MonIst"].ToString();
+                                        break;
+                                    case 2:
+                                        todayShift = empShiftDt.Rows[0]["MonIInd"].ToString();
+                                        break;
+                                    case 3:
+                                        todayShift = empShiftDt.Rows[0]["MonIIIrd"].ToString();
+                                        break;
+                                    case 4:
+                                        todayShift = empShiftDt.Rows[0]["MonIVth"].ToString();
+                                        break;
+                                    case 5:
+                                        todayShift = empShiftDt.Rows[0]["MonVth"].ToString();
+                                        break;
+                                }
+                            }
+                            break;
+                        case "TUESDAY":
+                            if (empShiftDt.Rows[0]["TueAll"].ToString() != "0")
+                            {
+                                todayShift = empShiftDt.Rows[0]["TueAll"].ToString();
+                            }
+                            else
+                            {
+                                switch (WeekNumber)
+                                {
+                                    case 1:
+                                        todayShift = empShiftDt.Rows[0]["TueIst"].ToString();
+                                        break;
+                                    case 2:
+                                        todayShift = empShiftDt.Rows[0]["TueIInd"].ToString();
+                                        break;
+                                    case 3:
+                                        todayShift = empShiftDt.Rows[0]["TueIIIrd"].ToString();
+                                        break;
+                                    case 4:
+                                        todayShift = empShiftDt.Rows[0]["TueIVth"].ToString();
+                                        break;
+                                    case 5:
+                                        todayShift = empShiftDt.Rows[0]["TueVth"].ToString();
+                                        break;
+                                }
+                            }
+                            break;
+                        case "WEDNESDAY":
+                            if (empShiftDt.Rows[0]["WedAll"].ToString() != "0")
+                            {
+                                todayShift = empShiftDt.Rows[0]["WedAll"].ToString();
+                            }
+                            else
+                            {
+                                switch (WeekNumber)
+                                {
+                                    case 1:
+                                        todayShift = empShiftDt.Rows[0]["WedIst"].ToString();
+                                        break;
+                                    case 2:
+                                        todayShift = empShiftDt.Rows[0]["WedIInd"].ToString();
+                                        break;
+                                    case 3:
+                                        todayShift = empShiftDt.Rows[0]["WedIIIrd"].ToString();
+                                        break;
+                                    case 4:
+                                        todayShift = empShiftDt.Rows[0]["WedIVth"].ToString();
+                                        break;
+                                    case 5:
+                                        todayShift = empShiftDt.Rows[0]["WedVth"].ToString();
+                                        break;
+                                }
+                            }
+                            break;
+                        case "THURSDAY":
+                            if (empShiftDt.Rows[0]["ThuAll"].ToString() != "0")
+                            {
+                                todayShift = empShiftDt.Rows[0]["ThuAll"].ToString();
+                            }
+                            else
+                            {
+                                switch (WeekNumber)
+                                {
+                                    case 1:
+                                        todayShift = empShiftDt.Rows[0]["ThuIst"].ToString();
+                                        break;
+                                    case 2:
+                                        todayShift = empShiftDt.Rows[0]["ThuIInd"].ToString();
+                                        break;
+                                    case 3:
+                                        todayShift = empShiftDt.Rows[0]["ThuIIIrd"].ToString();
+                                        break;
+                                    case 4:
+                                        todayShift = empShiftDt.Rows[0]["ThuIVth"].ToString();
+                                        break;
+                                    case 5:
+                                        todayShift = empShiftDt.Rows[0]["ThuVth"].ToString();
+                                        break;
+                                }
+                            }
+                            break;
+                        case "FRIDAY":
+                            if (empShiftDt.Rows[0]["FriAll"].ToString() != "0")
+                            {
+                                todayShift = empShiftDt.Rows[0]["FriAll"].ToString();
+                            }
+                            else
+                            {
+                                switch (WeekNumber)
+                                {
+                                    case 1:
+                                        todayShift = empShiftDt.Rows[0]["FriIst"].ToString();
+                                        break;
+                                    case 2:
+                                        todayShift = empShiftDt.Rows[0]["FriIInd"].ToString();
+                                        break;
+                                    case 3:
+                                        todayShift = empShiftDt.Rows[0]["FriIIIrd"].ToString();
+                                        break;
+                                    case 4:
+                                        todayShift = empShiftDt.Rows[0]["FriIVth"].ToString();
+                                        break;
+                                    case 5:
+                                        todayShift = empShiftDt.Rows[0]["FriVth"].ToString();
+                                        break;
+                                }
+                            }
+                            break;
+                        case "SATURDAY":
+                            if (empShiftDt.Rows[0]["SatAll"].ToString() != "0")
+                            {
+                                todayShift = empShiftDt.Rows[0]["SatAll"].ToString();
+                            }
+                            else
+                            {
+                                switch (WeekNumber)
+                                {
+                                    case 1:
+                                        todayShift = empShiftDt.Rows[0]["SatIst"].ToString();
+                                        break;
+                                    case 2:
+                                        todayShift = empShiftDt.Rows[0]["SatIInd"].ToString();
+                                        break;
+                                    case 3:
+                                        todayShift = empShiftDt.Rows[0]["SatIIIrd"].ToString();
+                                        break;
+                                    case 4:
+                                        todayShift = empShiftDt.Rows[0]["SatIVth"].ToString();
+                                        break;
+                                    case 5:
+                                        todayShift = empShiftDt.Rows[0]["SatVth"].ToString();
+                                        break;
+                                }
+                            }
+                            break;
+                    }
+                }
+            }
+
+            return todayShift;
         }
 
         private static int GetWeekNumberOfMonth(DateTime date)
@@ -466,32 +478,57 @@ namespace ObdeRo
             }
         }
 
+        /// <summary>
+        /// The Employee row(s) of a PIN; also used by the front page at login.
+        /// </summary>
+        internal static DataTable GetEmployeeByPIN(string PINNo)
+        {
+            string SearchByPIN = "SELECT * FROM [Employee] WHERE PINNO='" + EscapeSql(PINNo.Trim()) + "'";
+            return SQLCEHelper.GetDTRecord(SearchByPIN);
+        }
+
+        /// <summary>
+        /// The six LoggedEmp values of the employee with this PIN and password, or null when they
+        /// do not match; also used by the front page at login.
+        /// </summary>
+        internal static string[] GetEmpRecord(string PINNo, string Pass)
+        {
+            string[] EmpRec = new string[6];
+            string SearchByPIN = "SELECT * FROM [Employee] WHERE PINNO = '" + EscapeSql(PINNo.Trim()) + "' AND Password = '" + EscapeSql(Pass.Trim()) + "'";
+            DataTable DTRecord = SQLCEHelper.GetDTRecord(SearchByPIN);
+            if (DTRecord.Rows.Count > 0)
+            {
+                //: EmpRec[0] = Employee ID
+                //: EmpRec[1] = PIN No
+                //: EmpRec[2] = Cashier Name
+                //: EmpRec[3] = Designation
+                //: EmpRec[4] = "True"
+                //: EmpRec[5] = "False"
+
+                int EmpID = Convert.ToInt32(DTRecord.Rows[0]["ID"].ToString());
+                int EmpDesignation = Convert.ToInt32(DTRecord.Rows[0]["Designation"].ToString());
+
+                EmpRec[0] = EmpID.ToString();
+                EmpRec[1] = DTRecord.Rows[0]["PINNo"].ToString();
+                EmpRec[2] = AlnorexGlobleMth.GetCashierName(EmpID);
+                EmpRec[3] = AlnorexGlobleMth.GetDesignationName(EmpDesignation);
+                EmpRec[4] = "True";
+                EmpRec[5] = "False";
+                return EmpRec;
+            }
+            return null;
+        }
+
         private void ProcessPassData(string Pass, string PINNo)
         {
             try
             {
                 if (Pass.Length > 0)
                 {
-                    string SearchByPIN = "SELECT * FROM [Employee] WHERE PINNO = '" + EscapeSql(PINNo.Trim()) + "' AND Password = '" + EscapeSql(Pass.Trim()) + "'";
-                    DataTable DTRecord = SQLCEHelper.GetDTRecord(SearchByPIN);
-                    if (DTRecord.Rows.Count > 0)
+                    string[] Found = GetEmpRecord(PINNo, Pass);
+                    if (Found != null)
                     {
-                        //: EmpRec[0] = Employee ID
-                        //: EmpRec[1] = PIN No
-                        //: EmpRec[2] = Cashier Name
-                        //: EmpRec[3] = Designation
-                        //: EmpRec[4] = "True"
-                        //: EmpRec[5] = "False"
-
-                        int EmpID = Convert.ToInt32(DTRecord.Rows[0]["ID"].ToString());
-                        int EmpDesignation = Convert.ToInt32(DTRecord.Rows[0]["Designation"].ToString());
-
-                        EmpRec[0] = EmpID.ToString();
-                        EmpRec[1] = DTRecord.Rows[0]["PINNo"].ToString();
-                        EmpRec[2] = AlnorexGlobleMth.GetCashierName(EmpID);
-                        EmpRec[3] = AlnorexGlobleMth.GetDesignationName(EmpDesignation);
-                        EmpRec[4] = "True";
-                        EmpRec[5] = "False";
+                        EmpRec = Found;
 
                         LBLPassError.Text = "Login Success";
                         TBPass.Text = "";

@@ -109,9 +109,9 @@ namespace ObdeRo
                         newMail.Subject = "Manager Panel Access Reason";
                         newMail.Body = message;
                         newMail.BodyEncoding = System.Text.Encoding.UTF8;
-                        SmtpClient smtpClient = new SmtpClient("smtp.gmail.com", 587);
+                        SmtpClient smtpClient = new SmtpClient(System.Configuration.ConfigurationManager.AppSettings["MailServer"], Convert.ToInt32(System.Configuration.ConfigurationManager.AppSettings["MailPort"]));
                         NetworkCredential loginInfo = new NetworkCredential("alerts@store.example", "<SMTP_PASSWORD>");
-                        smtpClient.EnableSsl = true;
+                        smtpClient.EnableSsl = Convert.ToBoolean(System.Configuration.ConfigurationManager.AppSettings["MailEnableSsl"]);
                         smtpClient.UseDefaultCredentials = false;
                         smtpClient.Credentials = loginInfo;
                         try

@@ -151,14 +151,14 @@ namespace ObdeRo
                                         DataTable dtLogging = LoggedEmp.TempEmpDT;
                                         if (dtLogging.Rows.Count > 0)
                                         {
-                                            for (int j = 0; j < dtLogging.Rows.Count; j++)
+                                            for (int j = dtLogging.Rows.Count - 1; j >= 0; j--)
                                             {
                                                 string strGetEmpRegister = "SELECT * FROM EmployeeRegister WHERE ClockOutStatus='0' AND EmpID='" + dtLogging.Rows[j]["ID"].ToString() + "' AND ShiftID='" + ShiftID + "' AND OT='" + false + "' Order By ID DESC ";
                                                 DataTable dtGetEmpRegister = SQLCEHelper.GetDTRecord(strGetEmpRegister);
                                                 if (dtGetEmpRegister.Rows.Count > 0)
                                                 { 
                                                     //Update EmpRegister 
-                                                    string strUpdateEmployeeRegister = "UPDATE [EmployeeRegister]  SET ClockOutTime='" + DateTime.Now.ToString("HH:mm:ss") + "', ClockOutStatus='" + true + "' WHERE EmpID='" + dtLogging.Rows[j]["ID"].ToString() + "'";
+                                                    string strUpdateEmployeeRegister = "UPDATE [EmployeeRegister]  SET ClockOutTime='" + DateTime.Now.ToString("HH:mm:ss") + "', ClockOutStatus='" + true + "' WHERE ID='" + dtGetEmpRegister.Rows[0]["ID"].ToString() + "'";
                                                     int ReturnEmpRegister = SQLCEHelper.UpdateRecord(strUpdateEmployeeRegister);
                                                     if (ReturnEmpRegister > 0)
                                                         LoggedEmp.DeletDTTable(dtLogging.Rows[j]["ID"].ToString());//DELETE FROM DTLOGGIN EMPLOYEE USING ID
@@ -171,7 +171,7 @@ namespace ObdeRo
                                                     DataTable dtGetEmpRegisterTimeIn = SQLCEHelper.GetDTRecord(strGetEmpRegisterTimeIn);
                                                     if (dtGetEmpRegisterTimeIn.Rows.Count > 0)
                                                     {
-                                                        string strUpdateEmpRegister = "UPDATE [EmployeeRegister]  SET ClockOutTime='" + DateTime.Now.ToString("HH:mm:ss") + "', ClockOutStatus='" + true + "',OT='" + false + "' WHERE EmpID='" + dtLogging.Rows[j]["ID"].ToString() + "'";
+                                                        string strUpdateEmpRegister = "UPDATE [EmployeeRegister]  SET ClockOutTime='" + DateTime.Now.ToString("HH:mm:ss") + "', ClockOutStatus='" + true + "',OT='" + false + "' WHERE ID='" + dtGetEmpRegisterTimeIn.Rows[0]["ID"].ToString() + "'";
                                                         int ReturnEmpRegister = SQLCEHelper.UpdateRecord(strUpdateEmpRegister);
                                                         if (ReturnEmpRegister > 0)
                                                             LoggedEmp.DeletDTTable(dtLogging.Rows[j]["ID"].ToString());//DELETE FROM DTLOGGIN EMPLOYEE USING ID
@@ -812,7 +812,7 @@ namespace ObdeRo
         #endregion
 
         #region REPORT EVENTS
-        private void PrintSODReceipt()
+        internal void PrintSODReceipt()
         {
             this.reportViewer1.ProcessingMode = ProcessingMode.Local;
             this.reportViewer1.LocalReport.ReportPath = @"RDLCReports\RegisterReceipt.rdlc";
@@ -835,7 +835,7 @@ namespace ObdeRo
             pageIndex = 0;
             Print();
         }
-        RegisterReceiptDataSet GetComData()
+        internal RegisterReceiptDataSet GetComData()
         {
             using (RegisterReceiptDataSet dset = new RegisterReceiptDataSet())
             {
@@ -863,7 +863,7 @@ namespace ObdeRo
                 return dset;
             }
         }
-        RegisterReceiptDataSet GetSODDetails()
+        internal RegisterReceiptDataSet GetSODDetails()
         {
             using (RegisterReceiptDataSet dset = new RegisterReceiptDataSet())
             {

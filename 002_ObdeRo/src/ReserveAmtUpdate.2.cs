@@ -23,6 +23,23 @@ namespace ObdeRo
             }
         }
 
+        private static ReserveAmtUpdate _instance;
+
+        /// <summary>
+        /// Stored note and coin counts of the reserve, loaded by SetMaxCounts (the same fields as
+        /// in CashInOut).
+        /// </summary>
+        public int MaxCount100 = 0;
+        public int MaxCount50 = 0;
+        public int MaxCount20 = 0;
+        public int MaxCount10 = 0;
+        public int MaxCount5 = 0;
+        public int MaxCount1 = 0;
+        public int MaxCountQuarter = 0;
+        public int MaxCountDime = 0;
+        public int MaxCountNickel = 0;
+        public int MaxCountPenny = 0;
+
         /// <summary> 
         /// Required designer variable.
         /// </summary>
@@ -45,6 +62,7 @@ namespace ObdeRo
             InitializeComponent();
         }
 
+#if LEGACY_RESERVE_UI // repeats a member of ReserveAmtUpdate.cs, which is the copy built
         private void ReserveAmtUpdate_Load(object sender, EventArgs e)
         {
             ResetInCounter();
@@ -326,5 +344,6 @@ namespace ObdeRo
                 AlnorexGlobleMth.ShowAlertBox("Error", ex.Message);
             }
         }
+#endif
     }
 }

@@ -10,6 +10,7 @@ namespace ObdeRo
     public partial class ReserveAmtUpdate : UserControl
     {
 
+#if LEGACY_RESERVE_UI // repeats a member of ReserveAmtUpdate.cs, which is the copy built
         /// <summary>
         /// Toggles one denomination's count box between editing and locked, and keeps both running
         /// totals in step. Locking adds count times the face value to TBUpdationAmtIn and
@@ -501,6 +502,7 @@ namespace ObdeRo
                 AlnorexGlobleMth.ShowAlertBox("Error", _err.Message);
             }
         }
+#endif
 
         /// <summary>
         /// Loads the stored quantity of each denomination from ReserveAmt. Removals in
@@ -546,6 +548,7 @@ namespace ObdeRo
             }
         }
 
+#if LEGACY_RESERVE_UI // repeats a member of ReserveAmtUpdate.cs, which is the copy built
         /// <summary>
         /// Handles one click on a removal button. It moves one unit of the denomination out of the
         /// reserve. The removed total (TBUpdationAmtOut) rises by the face value and the updated
@@ -784,5 +787,6 @@ namespace ObdeRo
             }
 
         }
+#endif
     }
 }

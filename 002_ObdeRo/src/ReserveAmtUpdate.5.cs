@@ -7,6 +7,7 @@ namespace ObdeRo
 {
     public partial class ReserveAmtUpdate : UserControl
     {
+#if LEGACY_RESERVE_UI // repeats a member of ReserveAmtUpdate.cs, which is the copy built
         private void CounterOut_Enable(object sender, EventArgs e)
         {
             try
@@ -552,6 +553,7 @@ namespace ObdeRo
             else
                 MessageBox.Show("Reason Compulsary.....");
         }
+#endif
 
         private static string SqlText(string value)
         {

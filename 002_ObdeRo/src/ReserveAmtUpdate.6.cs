@@ -232,6 +232,7 @@ namespace ObdeRo
         #endregion
 
         #region Reset
+#if LEGACY_RESERVE_UI // repeats a member of ReserveAmtUpdate.cs, which is the copy built
         /// <summary>
         /// Cancel clears both counting panels and reloads the stored total, leaving the screen as
         /// it is on a fresh open.
@@ -242,6 +243,7 @@ namespace ObdeRo
             ResetOutCounter();
             ResetBasicDatas();
         }
+#endif
 
         /// <summary>
         /// Each box is set to "0" rather than cleared, because UpdateReserveAmount cannot parse an

@@ -121,7 +121,7 @@ namespace ObdeRo
             {
                 if (PnlIn.Visible == true)
                 {
-                    if (TBPreAmt.Text == TBUpdationAmtIn.Text)
+                    if (TBPreAmt.Text == TBUpdatedAmt.Text)
                     {
                         if (Message.ShowDialog() == DialogResult.OK)
                         {
@@ -807,8 +807,8 @@ namespace ObdeRo
         /// <summary>
         /// Saves the pending count to the reserve fund. The visible panel picks the direction:
         /// PnlIn adds, otherwise the count is removed, and the trailing false sent to OReserveTran
-        /// marks the removal. The entered amount is read from TBUpdationAmtIn or TBUpdationAmtOut,
-        /// not from the per-denomination boxes. An existing current record for that direction is
+        /// marks the removal. The entered amount is read from TBUpdatedAmt (the In count's sum) or
+        /// TBUpdationAmtOut, not from the per-denomination boxes. An existing current record for that direction is
         /// updated; if there is none, a new one is created. Both paths finish with Update, which
         /// writes the log line and refreshes the screen.
         /// </summary>
@@ -822,7 +822,7 @@ namespace ObdeRo
             ReserveDomain ORetrieveReserve = new ReserveDomain();
             if (PnlIn.Visible == true)
             {
-                double.TryParse(TBUpdationAmtIn.Text, out double UpdationAmtIn);
+                double.TryParse(TBUpdatedAmt.Text, out double UpdationAmtIn);
                 if (ORetrieveReserve.RetrieveReserveFund(InOutStatus.IsIn_Current))
                 {
                     OReserveTran.UpdateReserveFund(Convert.ToDecimal(UpdationAmtIn), TBUpdationReason.Text, employee);
@@ -887,13 +887,11 @@ namespace ObdeRo
                 sContent += "|" + "Reason for updating cashier reserve fund " + "No Specific Reason";
             }
             sContent += sSpace;
-            if (File.Exists(sFilePath) == true)
+            Directory.CreateDirectory(Path.GetDirectoryName(Path.GetFullPath(sFilePath)));
+            using (StreamWriter sw = File.AppendText(sFilePath))
             {
-                using (StreamWriter sw = File.AppendText(sFilePath))
-                {
-                    sw.Write(sContent);
-                    sw.Close();
-                }
+                sw.Write(sContent);
+                sw.Close();
             }
             if (CrashOut == "added")
             {

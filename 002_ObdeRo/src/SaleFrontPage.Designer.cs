@@ -139,7 +139,7 @@ namespace ObdeRo
             this.menuStrip1.Size = new System.Drawing.Size(129, 58);
             this.menuStrip1.TabIndex = 17;
             this.menuStrip1.Text = "Alex Morgan";
-            this.menuStrip1.Visible = false;
+            this.menuStrip1.Visible = true;
             // 
             // PurchaseToolStripMenuItem
             // 

@@ -582,7 +582,7 @@ namespace ObdeRo
             try
             {
                 string InsertQ1 = "INSERT INTO EmployeeLockTiming (ShiftID,EmpID,Date,LockInTime,LockOutTime,LockOutStatus,NotWorkingTime,Status)" +
-                " VALUES ('" + SessionVariables.WorkingShift + "','" + SessionVariables.EmpID + "','" + DateTime.Now.ToString("MM/dd/yyyy") + "'," +
+                " VALUES ('" + SessionVariables.WorkingShift + "','" + LockEmpID + "','" + DateTime.Now.ToString("MM/dd/yyyy") + "'," +
                 "'" + DateTime.Now.ToString("HH:mm:ss") + "','','" + false + "','','" + true + "')";
                 int r = SQLCEHelper.InsertRecord(InsertQ1);
             }
@@ -815,10 +815,10 @@ namespace ObdeRo
                     decimal Gratuity = Convert.ToDecimal(0.00);
                     decimal TotalTax = Convert.ToDecimal(0.00);
 
-                    decimal Vat = Convert.ToDecimal(0.00);
-                    decimal Card = Convert.ToDecimal(0.00);
+                    decimal GiftCard = Convert.ToDecimal(0.00);
+                    decimal Cash = Convert.ToDecimal(0.00);
                     decimal Cheque = Convert.ToDecimal(0.00);
-                    decimal Points = Convert.ToDecimal(0.00);
+                    decimal Card = Convert.ToDecimal(0.00);
 
                     for (int r = 0; r < dtSOx.Rows.Count; r++)
                     {
@@ -836,11 +836,11 @@ namespace ObdeRo
 
                         if (dtSOx.Rows[r]["PayMode"].ToString() == "3")
                         {
-                            Vat = Vat + Convert.ToDecimal(dtSOx.Rows[r]["GrandTotal"]);
+                            GiftCard = GiftCard + Convert.ToDecimal(dtSOx.Rows[r]["GrandTotal"]);
                         }
                         if (dtSOx.Rows[r]["PayMode"].ToString() == "0")
                         {
-                            Card = Card + Convert.ToDecimal(dtSOx.Rows[r]["GrandTotal"]);
+                            Cash = Cash + Convert.ToDecimal(dtSOx.Rows[r]["GrandTotal"]);
                         }
                         if (dtSOx.Rows[r]["PayMode"].ToString() == "1")
                         {
@@ -848,7 +848,7 @@ namespace ObdeRo
                         }
                         if (dtSOx.Rows[r]["PayMode"].ToString() == "2")
                         {
-                            Points = Points + Convert.ToDecimal(dtSOx.Rows[r]["GrandTotal"]);
+                            Card = Card + Convert.ToDecimal(dtSOx.Rows[r]["GrandTotal"]);
                         }
                     }
                     string invNo = dtSOx.Rows.Count.ToString();
@@ -874,10 +874,10 @@ namespace ObdeRo
 
                     string taxAmt = TotalTax.ToString("0.00");
 
-                    string VatAmt = Vat.ToString("0.00");
-                    string CardAmt = Card.ToString("0.00");
+                    string GiftCardAmt = GiftCard.ToString("0.00");
+                    string CashAmt = Cash.ToString("0.00");
                     string ChequeAmt = Cheque.ToString("0.00");
-                    string PointsAmt = Points.ToString("0.00");
+                    string CardAmt = Card.ToString("0.00");
 
                     string balance = TTL.ToString("0.00");
                     string CashOutAmt = TTL.ToString("0.00");
@@ -887,7 +887,7 @@ namespace ObdeRo
                     dtDue.Rows.Add(registerName, ShiftNo, OpDate, OpEmp, OpAmt,
                         invNo, AmountIn, NoOfSales, AmountOut, ReturnInvNo, ReturnQty, ReturnAmt, Net,
                         TotalSalesValue, TttlDiscount, RefundValue, GrossSalesAmt, Adjustment, AddGra, taxAmt,
-                        VatAmt, CardAmt, ChequeAmt, PointsAmt, balance, CashOutAmt,
+                        GiftCardAmt, CashAmt, ChequeAmt, CardAmt, balance, CashOutAmt,
                         cashBalance, close_InvNo, reportDate);
                 }
 
@@ -957,10 +957,10 @@ namespace ObdeRo
                     decimal Gratuity = Convert.ToDecimal(0.00);
                     decimal TotalTax = Convert.ToDecimal(0.00);
 
-                    decimal Vat = Convert.ToDecimal(0.00);
-                    decimal Card = Convert.ToDecimal(0.00);
+                    decimal GiftCard = Convert.ToDecimal(0.00);
+                    decimal Cash = Convert.ToDecimal(0.00);
                     decimal Cheque = Convert.ToDecimal(0.00);
-                    decimal Points = Convert.ToDecimal(0.00);
+                    decimal Card = Convert.ToDecimal(0.00);
                     decimal Coupon = Convert.ToDecimal(0.00);
 
                     for (int r = 0; r < dtSOx.Rows.Count; r++)
@@ -975,11 +975,11 @@ namespace ObdeRo
 
                         if (dtSOx.Rows[r]["PayMode"].ToString() == "3")
                         {
-                            Vat = Vat + Convert.ToDecimal(dtSOx.Rows[r]["GrandTotal"]);
+                            GiftCard = GiftCard + Convert.ToDecimal(dtSOx.Rows[r]["GrandTotal"]);
                         }
                         if (dtSOx.Rows[r]["PayMode"].ToString() == "0")
                         {
-                            Card = Card + Convert.ToDecimal(dtSOx.Rows[r]["GrandTotal"]);
+                            Cash = Cash + Convert.ToDecimal(dtSOx.Rows[r]["GrandTotal"]);
                         }
                         if (dtSOx.Rows[r]["PayMode"].ToString() == "1")
                         {
@@ -987,7 +987,7 @@ namespace ObdeRo
                         }
                         if (dtSOx.Rows[r]["PayMode"].ToString() == "2")
                         {
-                            Points = Points + Convert.ToDecimal(dtSOx.Rows[r]["GrandTotal"]);
+                            Card = Card + Convert.ToDecimal(dtSOx.Rows[r]["GrandTotal"]);
                         }
                         if (dtSOx.Rows[r]["PayMode"].ToString() == "4")
                         {
@@ -1004,12 +1004,12 @@ namespace ObdeRo
                     string taxAmt = TotalTax.ToString("0.00");
 
                     string salesIncTax = (GrossAmt + TotalTax).ToString("0.00");
-                    string VatAmt = Vat.ToString("0.00");
-                    string CardAmt = Card.ToString("0.00");
+                    string GiftCardAmt = GiftCard.ToString("0.00");
+                    string CashAmt = Cash.ToString("0.00");
                     string ChequeAmt = Cheque.ToString("0.00");
-                    string PointsAmt = Points.ToString("0.00");
+                    string CardAmt = Card.ToString("0.00");
                     string CouponAmt = Coupon.ToString("0.00");
-                    string TotalTender = (Vat + Card + Cheque + Points + Coupon).ToString("0.00");
+                    string TotalTender = (GiftCard + Cash + Cheque + Card + Coupon).ToString("0.00");
 
                     string RefundValue = TTL.ToString("0.00");
 
@@ -1025,7 +1025,7 @@ namespace ObdeRo
 
                     dtDue.Rows.Add(registerName, ShiftNo, reportDate, open_DT, open_Emp, open_Amt, close_DT, close_Emp,
                         invNo, AmountIn, CashSales, CashInDrawer, GrossSalesAmt, taxAmt, salesIncTax,
-                        VatAmt, CardAmt, ChequeAmt, PointsAmt, CouponAmt, TotalTender,
+                        GiftCardAmt, CashAmt, ChequeAmt, CardAmt, CouponAmt, TotalTender,
                         RefundValue, AddGra, TipsAmt, FOC, TttlDiscount, ReturnAmt, RoundAmt, AmountOut, Closing_RegBalance);
                 }
 
@@ -1055,7 +1055,16 @@ namespace ObdeRo
                 string selectiInv = "SELECT * FROM InvoiceMaster WHERE OrgID='" + ObdeRo.App_Code.SessionVariables.OrgID + "'";
                 DataTable dtiInvDt = SQLCEHelper.GetDTRecord(selectiInv);
 
-                dtDue.Rows.Add(new object[] { "Category10", "2.0","120.02" });
+                // One row per category of the query above that has lines on those invoices.
+                DataTable dtiLines = SQLCEHelper.GetDTRecord("SELECT * FROM InvoiceDetails");
+                DataTable dtiItems = SQLCEHelper.GetDTRecord("SELECT * FROM Item");
+                foreach (DataRow cat in dtiCatDt.Rows)
+                {
+                    var lines = dtiLines.AsEnumerable().Where(d => dtiInvDt.AsEnumerable().Any(m => m["ID"].ToString() == d["InvID"].ToString())
+                        && dtiItems.AsEnumerable().Any(i => i["ID"].ToString() == d["ItemID"].ToString() && i["Category"].ToString() == cat["ID"].ToString())).ToList();
+                    if (lines.Count > 0)
+                        dtDue.Rows.Add(new object[] { cat["Name"].ToString(), lines.Sum(d => Convert.ToDecimal(d["Qty"])).ToString("0.00"), lines.Sum(d => Convert.ToDecimal(d["FinalValue"])).ToString("0.00") });
+                }
 
 
                 return dt;

@@ -97,7 +97,7 @@ namespace ObdeRo
             }
             else
             {
-                string ConString = "Data Source=203.0.113.10;Initial Catalog=ObdeRoMaster;Persist Security Info=True;User ID=sa;Password=<password>";            
+                string ConString = System.Configuration.ConfigurationManager.ConnectionStrings["SubscriberMasterConnectionString"].ConnectionString;
                 using (SqlConnection MasterConn = new SqlConnection(ConString))
                 {
                     SqlCommand MasterCmd = new SqlCommand();

@@ -348,7 +348,7 @@ namespace ObdeRo
         /// Builds the current-day X report from XReport.rdlc and prints it, using the same
         /// render-then-print path as the Z report.
         /// </summary>
-        private void PrintXReceipt()
+        internal void PrintXReceipt()
         {
             reportViewer1.ProcessingMode = ProcessingMode.Local;
             reportViewer1.LocalReport.ReportPath = @"RDLCReports\XReport.rdlc";
@@ -702,7 +702,7 @@ namespace ObdeRo
         /// Totals today's paid invoices for the X report. Unlike the Z report, cards are not split
         /// into credit and debit here. No row is added when there are no paid sales today.
         /// </summary>
-        RegisterReceiptDataSet GetXDetails()
+        internal RegisterReceiptDataSet GetXDetails()
         {
             using (RegisterReceiptDataSet DSRpt = new RegisterReceiptDataSet())
             {
@@ -834,7 +834,7 @@ namespace ObdeRo
         }
 
         /// <summary>
-        /// Returns one fixed sample row. The two queries above are not used for the result.
+        /// Quantity and net sale per category of this organisation, over the lines of its invoices.
         /// </summary>
         RegisterReceiptDataSet GetCatInvDetails()
         {
@@ -857,7 +857,16 @@ namespace ObdeRo
                 string Sql1 = "SELECT * FROM InvoiceMaster WHERE OrgID='" + SessionVariables.OrgID + "'";
                 DataTable DTInvm = SQLCEHelper.GetDTRecord(Sql1);
 
-                dtRpt.Rows.Add(new object[] { "Category10", "2.0", "120.02" });
+                // One row per category of the query above that has lines on those invoices.
+                DataTable DTLines = SQLCEHelper.GetDTRecord("SELECT * FROM InvoiceDetails");
+                DataTable DTItems = SQLCEHelper.GetDTRecord("SELECT * FROM Item");
+                foreach (DataRow cat in catDT.Rows)
+                {
+                    var lines = DTLines.AsEnumerable().Where(d => DTInvm.AsEnumerable().Any(m => m["ID"].ToString() == d["InvID"].ToString())
+                        && DTItems.AsEnumerable().Any(i => i["ID"].ToString() == d["ItemID"].ToString() && i["Category"].ToString() == cat["ID"].ToString())).ToList();
+                    if (lines.Count > 0)
+                        dtRpt.Rows.Add(new object[] { cat["Name"].ToString(), lines.Sum(d => Convert.ToDecimal(d["Qty"])).ToString("0.00"), lines.Sum(d => Convert.ToDecimal(d["FinalValue"])).ToString("0.00") });
+                }
                 return DSRpt;
             }
         }

@@ -27,7 +27,7 @@ public class WorldPayProcess
         Byte[] usernamepassbyte = System.Text.Encoding.ASCII.GetBytes(configData.UserID + ":" + configData.AuthCode);
         authorization = System.Convert.ToBase64String(usernamepassbyte);
 
-        HttpWebRequest req = (HttpWebRequest)WebRequest.Create("https://trancloud.dsipscs.com/ProcessEMVTransaction");
+        HttpWebRequest req = (HttpWebRequest)WebRequest.Create(System.Configuration.ConfigurationManager.AppSettings["WorldPayUrl"]);
         // Non-ASCII characters in the XML are sent as '?'.
         byte[] bytes = System.Text.Encoding.ASCII.GetBytes(RequestXML);
 

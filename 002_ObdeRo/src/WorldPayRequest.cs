@@ -410,7 +410,7 @@ public class WorldPayRequest
         // the number is supplied directly.
         accounts.Add("AcctNo", cardData.CardNo);
         elements.Add("Account", accounts);
-        AVS.Add("Address", cardData.CardNo);
+        AVS.Add("Address", cardData.Address);
         AVS.Add("Zip", cardData.ZipCode);
         elements.Add("AVS", AVS);
         elements.Add("InvoiceNo", transData.InvoiceNo);
@@ -702,8 +702,7 @@ public class WorldPayRequest
     }
 
     /// <summary>
-    /// Builds an EMV return void. AcqRefData and ProcessData are read from transData, while
-    /// AuthCode is read from configData.
+    /// Builds an EMV return void. AuthCode, AcqRefData and ProcessData are read from transData.
     /// </summary>
     public static string GetVoidReturnRequest(WorldPayConfigurationData configData, WorldPayTransactionData transData)
     {
@@ -751,7 +750,7 @@ public class WorldPayRequest
         elements.Add("TranDeviceID", configData.TranDeviceID);
         elements.Add("PinPadIpAddress", configData.PinPadIpAddress);
         elements.Add("PinPadIpPort", configData.PinPadIpPort);
-        elements.Add("AuthCode", configData.AuthCode);
+        elements.Add("AuthCode", transData.AuthCode);
         elements.Add("RecordNo", "RecordNumberRequested");
         elements.Add("Frequency", "OneTime");
 
@@ -836,7 +835,7 @@ public class WorldPayRequest
         elements.Add("PinPadIpPort", configData.PinPadIpPort);
         elements.Add("Frequency", "OneTime");
         elements.Add("TranType", "Credit");
-        elements.Add("PinPadMACAddress", "54E140EE170B");
+        elements.Add("PinPadMACAddress", configData.MACAddress);
         return XMLHelper.BuildXMLRequest(elements, "Transaction").ToString();
     }
 

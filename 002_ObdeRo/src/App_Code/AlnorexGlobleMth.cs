@@ -27,7 +27,7 @@ namespace ObdeRo.App_Code
             {
                 using (var client = new System.Net.WebClient())
                 {
-                    using (var stream = client.OpenRead("http://clients3.google.com/generate_204"))
+                    using (var stream = client.OpenRead(System.Configuration.ConfigurationManager.AppSettings["InternetCheckUrl"]))
                     {
                         return true;
                     }
@@ -53,13 +53,18 @@ namespace ObdeRo.App_Code
         }
 
         /// <summary>
-        /// CreateLaterSyncTable must run first. The initial table has no columns, and Rows.Add with
-        /// one value would throw.
+        /// The initial table has no columns, so it is made on first use when CreateLaterSyncTable
+        /// has not run. Background syncs queue from several threads at once, hence the lock.
         /// </summary>
         public static void InsertLaterSyncTable(string Item)
         {
-            LaterSyncDT.Rows.Add(Item);
+            lock (LaterSyncLock)
+            {
+                if (LaterSyncDT.Columns.Count == 0) CreateLaterSyncTable();
+                LaterSyncDT.Rows.Add(Item);
+            }
         }
+        private static readonly object LaterSyncLock = new object();
 
         /// <summary>
         /// The button the user clicks is not returned, so the Yes/No and Retry/Cancel choices have
@@ -635,8 +640,9 @@ namespace ObdeRo.App_Code
         }
 
         /// <summary>
-        /// Open forms are matched by runtime type, not by name. If one is found it is restored from
-        /// minimized and raised, and frmobj is never shown. Only the first match is handled.
+        /// Open forms are matched by runtime type, not by name. If a visible one is found it is
+        /// restored from minimized and raised, and frmobj is never shown. Only the first match is
+        /// handled. A hidden one (End of Day hides the sales screen) does not count, so frmobj shows.
         /// </summary>
         public static void showform(Form frmobj)
         {
@@ -645,7 +651,7 @@ namespace ObdeRo.App_Code
             bool fnd = false;
             foreach (Form f in Application.OpenForms)
             {
-                if (f.GetType() == t)
+                if (f.GetType() == t && f.Visible)
                 {
                     fnd = true;
                     f.WindowState = FormWindowState.Normal;
@@ -851,7 +857,7 @@ namespace ObdeRo.App_Code
             {
                 // The byte sequence is sent as raw text to the named printer queue, so a queue
                 // with exactly this name must exist.
-                RawPrinterHelper.SendStringToPrinter("TSP 143", (System.Text.Encoding.ASCII.GetString(new byte[] { 27, 112, 0, 50, 250 })));
+                RawPrinterHelper.SendStringToPrinter("TSP 143", (System.Text.Encoding.GetEncoding(28591).GetString(new byte[] { 27, 112, 0, 50, 250 })));
             }
             catch(Exception ex) 
             {

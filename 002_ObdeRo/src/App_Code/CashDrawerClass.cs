@@ -24,6 +24,9 @@ namespace ObdeRo.App_Code
 
         public static void OpenCashDrawer()
         {
+            // The drawer is made here from the current default in PrinterSetting; nothing else
+            // constructs this class.
+            new CashDrawerClass();
             // The order open, claim, enable, act, disable, release, close follows the POS for .NET
             // device lifecycle; claim waits up to 1000 ms.
             myCashDrawer.Open();

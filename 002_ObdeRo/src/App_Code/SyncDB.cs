@@ -209,9 +209,10 @@ namespace ObdeRo.App_Code
                         // are not corrected for the scopes replayed from the queue.
                         Sync(dtRecord.Rows[iDTCount]["Name"].ToString());
                     }
-                    // The call repeats while the later-sync table still has rows. It ends only
-                    // when a pass finds the table empty.
-                    Re_Sync_Process();//call function that getting the records from later sync table(sync_now)//Recursive call for Re_Sync_Process,As some scope remains not syncronised,i.e added by not added to later sync as well as for the reason we perform a recurive loop on Resync_process.
+                    // The call repeats while a pass leaves fewer scopes queued than it took. A
+                    // pass that queues them all again (offline) ends the replay.
+                    if (AlnorexGlobleMth.LaterSyncDT.Rows.Count < dtRecord.Rows.Count)
+                        Re_Sync_Process();//call function that getting the records from later sync table(sync_now)//Recursive call for Re_Sync_Process,As some scope remains not syncronised,i.e added by not added to later sync as well as for the reason we perform a recurive loop on Resync_process.
                 }
             }
             catch (Exception er)

@@ -75,8 +75,8 @@ namespace ObdeRo.App_Code
 
                             // Task Details Master //
                             //query
-                            string TaskDetails_InsertQuery = @"INSERT INTO TaskDetails (TaskID,Date,EmpID,TaskStatus,FileDataRequire,FileData)";
-                            // EmpID and TaskStatus are written as 0, FileDataRequire as "True",
+                            string TaskDetails_InsertQuery = @"INSERT INTO TaskDetails (TaskID,Date,EmpID,Status,FileDataRequire,FileData)";
+                            // EmpID and Status are written as 0, FileDataRequire as "True",
                             // and FileData holds the comma list.
                             TaskDetails_InsertQuery = TaskDetails_InsertQuery + @" VALUES ('" + MaxTaskID + "','" + DateTime.Now.ToString("MM/dd/yyyy") + "','" + 0 + "','" + 0 + "','" + true + "','" + SqlText(ItemIDs) + "')";
 
@@ -204,7 +204,7 @@ namespace ObdeRo.App_Code
 
 
                         // Generate Task Details For Synced Data // 
-                        string TaskDetails_InsertQuery = @"INSERT INTO TaskDetails (TaskID,Date,EmpID,TaskStatus,FileDataRequire,FileData)";
+                        string TaskDetails_InsertQuery = @"INSERT INTO TaskDetails (TaskID,Date,EmpID,Status,FileDataRequire,FileData)";
                         TaskDetails_InsertQuery = TaskDetails_InsertQuery + @" VALUES ('" + SqlText(dt.Rows[0]["ID"].ToString()) + "','" + DateTime.Now.ToString("MM/dd/yyyy") + "','" + 0 + "','" + 0 + "','" + true + "','" + SqlText(ItemString) + "')";
 
                         int InsertItem = SQLCEHelper.InsertRecord(TaskDetails_InsertQuery);

@@ -330,7 +330,7 @@ namespace ObdeRo.Charge
                 string qrcode = InvNo;
                 QRCodeGenerator qrcodeGenerator = new QRCodeGenerator();
                 // The QR code holds the invoice number text at error correction level Q.
-                QRCodeGenerator.QRCode qrcode2 = qrcodeGenerator.CreateQrCode(qrcode, QRCodeGenerator.ECCLevel.Q);
+                QRCode qrcode2 = new QRCode(qrcodeGenerator.CreateQrCode(qrcode, QRCodeGenerator.ECCLevel.Q));
 
                 System.Web.UI.WebControls.Image imgBarCode = new System.Web.UI.WebControls.Image();
                 imgBarCode.Height = 150;

@@ -503,7 +503,7 @@ namespace ObdeRo.Charge
             this.btnWorldPayActiveXCancel.TabIndex = 8;
             this.btnWorldPayActiveXCancel.Text = "Cancel";
             this.btnWorldPayActiveXCancel.UseVisualStyleBackColor = false;
-            this.btnWorldPayActiveXCancel.Click += new System.EventHandler(this.SubmitMethod_WorldPayActiveX);
+            this.btnWorldPayActiveXCancel.Click += new System.EventHandler(this.FormPaymentSetting_Load);
             // 
             // label18
             // 

@@ -284,7 +284,7 @@ namespace ObdeRo.WalkIn
                         btnViewModify.Height = 25;
                         btnViewModify.Width = 25;
                         btnViewModify.Location = new System.Drawing.Point(150, 125);
-                        btnViewModify.BackgroundImage = Image.FromFile("Other\\GranSec.png");
+                        btnViewModify.BackgroundImage = Image.FromFile("Other/GranSec.png");
                         btnViewModify.BackgroundImageLayout = ImageLayout.Stretch;
                         GraphicsPath buttonPath1 = new GraphicsPath();
                         buttonPath1.AddEllipse(0, 0, 25, 25);
@@ -838,7 +838,7 @@ namespace ObdeRo.WalkIn
 
                 string qrCodeText = InvNo;
                 QRCodeGenerator qrGenerator = new QRCodeGenerator();
-                QRCodeGenerator.QRCode qrCode = qrGenerator.CreateQrCode(qrCodeText, QRCodeGenerator.ECCLevel.Q);
+                QRCode qrCode = new QRCode(qrGenerator.CreateQrCode(qrCodeText, QRCodeGenerator.ECCLevel.Q));
                 System.Web.UI.WebControls.Image imgBarCode = new System.Web.UI.WebControls.Image();
                 imgBarCode.Height = 150;
                 imgBarCode.Width = 150;
@@ -1176,7 +1176,7 @@ namespace ObdeRo.WalkIn
                                 btnViewModify.Height = 25;
                                 btnViewModify.Width = 25;
                                 btnViewModify.Location = new System.Drawing.Point(150, 125);
-                                btnViewModify.BackgroundImage = Image.FromFile("Other\\GranSec.png");
+                                btnViewModify.BackgroundImage = Image.FromFile("Other/GranSec.png");
                                 btnViewModify.BackgroundImageLayout = ImageLayout.Stretch;
                                 GraphicsPath buttonPath1 = new GraphicsPath();
                                 buttonPath1.AddEllipse(0, 0, 25, 25);
@@ -1645,7 +1645,7 @@ namespace ObdeRo.WalkIn
                     btnViewModify.Height = 25;
                     btnViewModify.Width = 25;
                     btnViewModify.Location = new System.Drawing.Point(150, 125);
-                    btnViewModify.BackgroundImage = Image.FromFile("Other\\GranSec.png");
+                    btnViewModify.BackgroundImage = Image.FromFile("Other/GranSec.png");
                     btnViewModify.BackgroundImageLayout = ImageLayout.Stretch;
                     GraphicsPath buttonPath1 = new GraphicsPath();
                     buttonPath1.AddEllipse(0, 0, 25, 25);
@@ -1713,7 +1713,7 @@ namespace ObdeRo.WalkIn
             {
                 if (dateTimePicker1.Text.Trim() != "")
                 {
-                    invDate = dateTimePicker1.Text.Trim();
+                    invDate = dateTimePicker1.Value.ToString("MM/dd/yyyy");
                     SQLCmd = "SELECT * FROM InvoiceMaster WHERE OrgID LIKE '" + SessionVariables.OrgID + "' AND InvType = 'WalkIn' AND InvStatus = 'True'  AND InvDate = '" + invDate + "'";
                 }
                 else

@@ -362,7 +362,7 @@ namespace POS.WorldPayActiveX
             dictReq.Add("CollectData", cardData.CardHolderName);
             dictReqAcct.Add("AcctNo", cardData.CardNo);
             dictReq.Add("Account", dictReqAcct);
-            dictReqAVS.Add("Address", cardData.CardNo);
+            dictReqAVS.Add("Address", cardData.Address);
             dictReqAVS.Add("Zip", cardData.ZipCode);
             dictReq.Add("AVS", dictReqAVS);
             dictReq.Add("InvoiceNo", transData.InvoiceNo);
@@ -642,8 +642,7 @@ namespace POS.WorldPayActiveX
 		}
 
 		/// <summary>
-		/// Builds EMVVoidReturn. AuthCode is read from configData here, while AcqRefData and
-		/// ProcessData come from transData.
+		/// Builds EMVVoidReturn. AuthCode, AcqRefData and ProcessData come from transData.
 		/// </summary>
 		public static string GetVoidReturnRequest(WorldPayActiveXConfigurationData configData, WorldPayActiveXTransactionData transData)
 		{
@@ -690,7 +689,7 @@ namespace POS.WorldPayActiveX
 			dictReq.Add("RefNo", transData.RefNo);
 			dictReq.Add("PinPadIpAddress", configData.PinPadIpAddress);
 			dictReq.Add("PinPadIpPort", configData.PinPadIpPort);
-			dictReq.Add("AuthCode", configData.AuthCode);
+			dictReq.Add("AuthCode", transData.AuthCode);
 			dictReq.Add("RecordNo", "RecordNumberRequested");
 			dictReq.Add("Frequency", "OneTime");
 

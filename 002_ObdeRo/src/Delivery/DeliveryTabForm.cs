@@ -1,0 +1,39 @@
+using System;
+using System.Windows.Forms;
+
+namespace ObdeRo.Delivery
+{
+    /// <summary>
+    /// Empty form: the first commit only creates (and for some, shows) it; it holds no content.
+    /// </summary>
+    public class DeliveryTabForm : Form
+    {
+        private System.ComponentModel.IContainer components = null;
+
+        public DeliveryTabForm()
+        {
+            InitializeComponent();
+        }
+
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing && (components != null))
+            {
+                components.Dispose();
+            }
+            base.Dispose(disposing);
+        }
+
+        private void InitializeComponent()
+        {
+            this.SuspendLayout();
+            this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
+            this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
+            this.BackColor = System.Drawing.Color.White;
+            this.ClientSize = new System.Drawing.Size(800, 450);
+            this.Name = "DeliveryTabForm";
+            this.Text = "DeliveryTabForm";
+            this.ResumeLayout(false);
+        }
+    }
+}

@@ -1,0 +1,112 @@
+using System;
+using System.Data;
+using System.Drawing;
+using System.Windows.Forms;
+using ObdeRo.App_Code;
+
+namespace ObdeRo
+{
+    /// <summary>
+    /// "My Tasks" (embedded in the sales screen): the session employee's tasks of today, from
+    /// TaskMaster (today between StartDate and EndDate) and the employee's TaskDetails rows.
+    /// </summary>
+    public class MyTask : Form
+    {
+        private System.Windows.Forms.Label label1;
+        private System.Windows.Forms.DataGridView DGVTasks;
+        private System.ComponentModel.IContainer components = null;
+
+        public MyTask()
+        {
+            InitializeComponent();
+        }
+
+        private void MyTask_Load(object sender, EventArgs e)
+        {
+            DGVTasks.DataSource = TodayTasks(SessionVariables.EmpID, false);
+        }
+
+        /// <summary>
+        /// Today's tasks of the employee, as CheckCompletedTask (AlnorexGlobleMth) finds them: a task
+        /// is done when the first TaskDetails row of the employee has Status "True". With
+        /// PendingOnly only the tasks not done are listed.
+        /// </summary>
+        internal static DataTable TodayTasks(string EmpID, bool PendingOnly)
+        {
+            DataTable Tasks = new DataTable();
+            Tasks.Columns.Add("Task", typeof(string));
+            Tasks.Columns.Add("Details", typeof(string));
+            Tasks.Columns.Add("StartDate", typeof(string));
+            Tasks.Columns.Add("EndDate", typeof(string));
+            Tasks.Columns.Add("Status", typeof(string));
+
+            string CurrDate = DateTime.Now.ToString("MM/dd/yyyy");
+            DataTable DTTask = SQLCEParamHelper.GetTable("SELECT * FROM TaskMaster WHERE OrgID=@p0 AND @p1 BETWEEN StartDate AND EndDate", SessionVariables.OrgID, CurrDate);
+            for (int i = 0; i < DTTask.Rows.Count; i++)
+            {
+                DataTable DT = SQLCEParamHelper.GetTable("SELECT * FROM TaskDetails WHERE TaskID=@p0 AND EmpID=@p1", DTTask.Rows[i]["ID"].ToString(), EmpID);
+                if (DT.Rows.Count == 0)
+                    continue;
+                bool Done = DT.Rows[0]["Status"].ToString() == "True";
+                if (PendingOnly && Done)
+                    continue;
+                Tasks.Rows.Add(DTTask.Rows[i]["TaskName"].ToString(), DTTask.Rows[i]["TaskDetails"].ToString(),
+                    DTTask.Rows[i]["StartDate"].ToString(), DTTask.Rows[i]["EndDate"].ToString(), Done ? "Completed" : "Pending");
+            }
+            return Tasks;
+        }
+
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing && (components != null))
+            {
+                components.Dispose();
+            }
+            base.Dispose(disposing);
+        }
+
+        private void InitializeComponent()
+        {
+            this.label1 = new System.Windows.Forms.Label();
+            this.DGVTasks = new System.Windows.Forms.DataGridView();
+            ((System.ComponentModel.ISupportInitialize)(this.DGVTasks)).BeginInit();
+            this.SuspendLayout();
+            // 
+            // label1
+            // 
+            this.label1.Dock = System.Windows.Forms.DockStyle.Top;
+            this.label1.Font = new System.Drawing.Font("Microsoft Sans Serif", 15.25F);
+            this.label1.Name = "label1";
+            this.label1.Size = new System.Drawing.Size(800, 40);
+            this.label1.TabIndex = 0;
+            this.label1.Text = "My Tasks";
+            this.label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter;
+            // 
+            // DGVTasks
+            // 
+            this.DGVTasks.AllowUserToAddRows = false;
+            this.DGVTasks.AllowUserToDeleteRows = false;
+            this.DGVTasks.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill;
+            this.DGVTasks.BackgroundColor = System.Drawing.Color.White;
+            this.DGVTasks.Dock = System.Windows.Forms.DockStyle.Fill;
+            this.DGVTasks.Name = "DGVTasks";
+            this.DGVTasks.ReadOnly = true;
+            this.DGVTasks.RowHeadersVisible = false;
+            this.DGVTasks.TabIndex = 1;
+            // 
+            // MyTask
+            // 
+            this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
+            this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
+            this.BackColor = System.Drawing.Color.White;
+            this.ClientSize = new System.Drawing.Size(800, 450);
+            this.Controls.Add(this.DGVTasks);
+            this.Controls.Add(this.label1);
+            this.Name = "MyTask";
+            this.Text = "MyTask";
+            this.Load += new System.EventHandler(this.MyTask_Load);
+            ((System.ComponentModel.ISupportInitialize)(this.DGVTasks)).EndInit();
+            this.ResumeLayout(false);
+        }
+    }
+}

@@ -1,0 +1,303 @@
+using System;
+using System.Data;
+using System.Drawing;
+using System.Windows.Forms;
+using ObdeRo.App_Code;
+
+namespace ObdeRo
+{
+    /// <summary>
+    /// Front and login page. A 4-digit PIN and the password are checked against Employee the way
+    /// EmpClockIn checks them; the session is then set and Start of Day (no shift open today) or
+    /// the sales screen opens. Many forms create one as a field, so the constructor does no work.
+    /// </summary>
+    public class ObdeRoFrontPage : Form
+    {
+        /// <summary>
+        /// The company ID the forms read (Company ID 28 at SaleFrontPage.cs:751, StartOfDay.cs:896,
+        /// EndOfDay.cs:846, ViewZRpt.cs:676), used as the session's OrgID.
+        /// </summary>
+        private const string CompanyID = "28";
+
+        private System.Windows.Forms.Panel panel1;
+        private System.Windows.Forms.PictureBox PBLogo;
+        private System.Windows.Forms.Label label1;
+        private System.Windows.Forms.Label LBLPIN;
+        private System.Windows.Forms.TextBox TBPIN;
+        private System.Windows.Forms.Label LBLPass;
+        private System.Windows.Forms.TextBox TBPass;
+        private System.Windows.Forms.Button BtnLogin;
+        private System.Windows.Forms.Label LBLError;
+        private System.ComponentModel.IContainer components = null;
+
+        public ObdeRoFrontPage()
+        {
+            InitializeComponent();
+        }
+
+        private void ObdeRoFrontPage_Load(object sender, EventArgs e)
+        {
+            TBPIN.Focus();
+        }
+
+        private void TBPIN_KeyDown(object sender, KeyEventArgs e)
+        {
+            if (e.KeyCode == Keys.Return)
+                TBPass.Focus();
+        }
+
+        private void TBPass_KeyDown(object sender, KeyEventArgs e)
+        {
+            if (e.KeyCode == Keys.Return)
+                BtnLogin_Click(sender, e);
+        }
+
+        private void BtnLogin_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                string PINNo = TBPIN.Text.Trim();
+                if (PINNo.Length != 4)
+                {
+                    ShowError("Enter Complete PIN No", TBPIN);
+                    return;
+                }
+                DataTable DTRecord = EmpClockIn.GetEmployeeByPIN(PINNo);
+                if (DTRecord.Rows.Count == 0)
+                {
+                    ShowError("Entered PIN No Not Valid", TBPIN);
+                    return;
+                }
+
+                bool todayIsWeekOff;
+                string todayShift = EmpClockIn.GetTodayShift(DTRecord.Rows[0]["ID"].ToString(), out todayIsWeekOff);
+                if (todayIsWeekOff)
+                {
+                    AlnorexGlobleMth.ShowAlertBox("Error", "Today Is Your Off You Can Not Login");
+                    ShowError("", TBPIN);
+                    return;
+                }
+                if (todayShift == "")
+                {
+                    ShowError("Shift Not Assign For This Employee", TBPIN);
+                    return;
+                }
+
+                if (TBPass.Text.Trim().Length == 0)
+                {
+                    ShowError("Enter Password First ! ", TBPass);
+                    return;
+                }
+                string[] EmpRec = EmpClockIn.GetEmpRecord(PINNo, TBPass.Text.Trim());
+                if (EmpRec == null)
+                {
+                    TBPass.Text = "";
+                    ShowError("Invalid Password", TBPass);
+                    return;
+                }
+
+                StartSession(EmpRec, todayShift);
+            }
+            catch (Exception ex)
+            {
+                AlnorexGlobleMth.ShowAlertBox("Error", ex.Message);
+            }
+        }
+
+        private void ShowError(string Msg, TextBox Box)
+        {
+            LBLError.Text = Msg;
+            Box.Focus();
+        }
+
+        /// <summary>
+        /// Sets the session of the employee, then opens the sales screen when today's shift is
+        /// already open (the employee gets an open EmployeeRegister row in it if none is there),
+        /// else Start of Day.
+        /// </summary>
+        private void StartSession(string[] EmpRec, string todayShift)
+        {
+            SessionVariables.OrgID = CompanyID;
+            DataTable DTBL = SQLCEParamHelper.GetTable("SELECT ID FROM BusinessLocation WHERE CompanyID=@p0 ORDER BY ID", CompanyID);
+            SessionVariables.BLID = DTBL.Rows.Count > 0 ? DTBL.Rows[0]["ID"].ToString() : "";
+            SessionVariables.WorkingShift = todayShift;
+            // No table in the local database holds shift times (EmployeeShiftSetting holds only the
+            // shift code), so the working day ends at midnight.
+            SessionVariables.EmpEndShiftTime = DateTime.Today.AddDays(1).AddSeconds(-1).ToString();
+            SessionVariables.EmpID = EmpRec[0];
+
+            if (LoggedEmp.SelectDTTable(EmpRec[0])[0] == null)
+                LoggedEmp.InsertDTTable(EmpRec);
+            LoggedEmp.UpdateActiveStatus(EmpRec[0]);
+
+            Form Next;
+            string ShiftRID = AlnorexGlobleMth.CurrShiftID();
+            if (ShiftRID != "")
+            {
+                DataTable DTReg = SQLCEParamHelper.GetTable("SELECT ID FROM [EmployeeRegister] WHERE EmpID=@p0 AND ShiftID=@p1 AND ClockOutStatus='0'", EmpRec[0], ShiftRID);
+                if (DTReg.Rows.Count == 0)
+                {
+                    SQLCEParamHelper.Execute("INSERT INTO [EmployeeRegister] (ShiftID,EmpID,Date,ClockInTime,Billing,TotalBilling,VoidRtn,CashIn,CashOut,ClockOutTime,ClockOutStatus,Status,OT) VALUES (@p0,@p1,@p2,@p3,'0.00','0.00','0.00','0.00','0.00','',@p4,@p5,@p6)",
+                        ShiftRID, EmpRec[0], DateTime.Now.ToString("MM/dd/yyyy"), DateTime.Now.ToString("HH:mm:ss"), false.ToString(), true.ToString(), false.ToString());
+                }
+                Next = new SaleFrontPage();
+            }
+            else
+            {
+                Next = new StartOfDay();
+            }
+
+            TBPIN.Text = "";
+            TBPass.Text = "";
+            LBLError.Text = "";
+            AlnorexGlobleMth.showform(Next);
+            this.Close();
+        }
+
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing && (components != null))
+            {
+                components.Dispose();
+            }
+            base.Dispose(disposing);
+        }
+
+        private void InitializeComponent()
+        {
+            this.panel1 = new System.Windows.Forms.Panel();
+            this.PBLogo = new System.Windows.Forms.PictureBox();
+            this.label1 = new System.Windows.Forms.Label();
+            this.LBLPIN = new System.Windows.Forms.Label();
+            this.TBPIN = new System.Windows.Forms.TextBox();
+            this.LBLPass = new System.Windows.Forms.Label();
+            this.TBPass = new System.Windows.Forms.TextBox();
+            this.BtnLogin = new System.Windows.Forms.Button();
+            this.LBLError = new System.Windows.Forms.Label();
+            this.panel1.SuspendLayout();
+            ((System.ComponentModel.ISupportInitialize)(this.PBLogo)).BeginInit();
+            this.SuspendLayout();
+            // 
+            // panel1
+            // 
+            this.panel1.Anchor = System.Windows.Forms.AnchorStyles.None;
+            this.panel1.BackColor = System.Drawing.Color.White;
+            this.panel1.Controls.Add(this.PBLogo);
+            this.panel1.Controls.Add(this.label1);
+            this.panel1.Controls.Add(this.LBLPIN);
+            this.panel1.Controls.Add(this.TBPIN);
+            this.panel1.Controls.Add(this.LBLPass);
+            this.panel1.Controls.Add(this.TBPass);
+            this.panel1.Controls.Add(this.BtnLogin);
+            this.panel1.Controls.Add(this.LBLError);
+            this.panel1.Location = new System.Drawing.Point(12, 12);
+            this.panel1.Name = "panel1";
+            this.panel1.Size = new System.Drawing.Size(346, 300);
+            this.panel1.TabIndex = 0;
+            // 
+            // PBLogo
+            // 
+            this.PBLogo.Image = global::ObdeRo.Properties.Resources.ObderoLogo;
+            this.PBLogo.Location = new System.Drawing.Point(141, 10);
+            this.PBLogo.Name = "PBLogo";
+            this.PBLogo.Size = new System.Drawing.Size(64, 64);
+            this.PBLogo.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom;
+            this.PBLogo.TabIndex = 0;
+            this.PBLogo.TabStop = false;
+            // 
+            // label1
+            // 
+            this.label1.Font = new System.Drawing.Font("Microsoft Sans Serif", 15.25F);
+            this.label1.Location = new System.Drawing.Point(13, 80);
+            this.label1.Name = "label1";
+            this.label1.Size = new System.Drawing.Size(320, 33);
+            this.label1.TabIndex = 1;
+            this.label1.Text = "Employee Login";
+            this.label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter;
+            // 
+            // LBLPIN
+            // 
+            this.LBLPIN.Font = new System.Drawing.Font("Microsoft Sans Serif", 8.25F, System.Drawing.FontStyle.Bold);
+            this.LBLPIN.Location = new System.Drawing.Point(13, 126);
+            this.LBLPIN.Name = "LBLPIN";
+            this.LBLPIN.Size = new System.Drawing.Size(80, 30);
+            this.LBLPIN.TabIndex = 2;
+            this.LBLPIN.Text = "PIN No : ";
+            this.LBLPIN.TextAlign = System.Drawing.ContentAlignment.MiddleCenter;
+            // 
+            // TBPIN
+            // 
+            this.TBPIN.Font = new System.Drawing.Font("Microsoft Sans Serif", 10.25F, System.Drawing.FontStyle.Bold);
+            this.TBPIN.Location = new System.Drawing.Point(99, 128);
+            this.TBPIN.MaxLength = 4;
+            this.TBPIN.Name = "TBPIN";
+            this.TBPIN.PasswordChar = '*';
+            this.TBPIN.Size = new System.Drawing.Size(218, 23);
+            this.TBPIN.TabIndex = 3;
+            this.TBPIN.KeyDown += new System.Windows.Forms.KeyEventHandler(this.TBPIN_KeyDown);
+            // 
+            // LBLPass
+            // 
+            this.LBLPass.Font = new System.Drawing.Font("Microsoft Sans Serif", 8.25F, System.Drawing.FontStyle.Bold);
+            this.LBLPass.Location = new System.Drawing.Point(13, 166);
+            this.LBLPass.Name = "LBLPass";
+            this.LBLPass.Size = new System.Drawing.Size(80, 30);
+            this.LBLPass.TabIndex = 4;
+            this.LBLPass.Text = "Password : ";
+            this.LBLPass.TextAlign = System.Drawing.ContentAlignment.MiddleCenter;
+            // 
+            // TBPass
+            // 
+            this.TBPass.Font = new System.Drawing.Font("Microsoft Sans Serif", 10.25F, System.Drawing.FontStyle.Bold);
+            this.TBPass.Location = new System.Drawing.Point(99, 168);
+            this.TBPass.Name = "TBPass";
+            this.TBPass.PasswordChar = '*';
+            this.TBPass.Size = new System.Drawing.Size(218, 23);
+            this.TBPass.TabIndex = 5;
+            this.TBPass.KeyDown += new System.Windows.Forms.KeyEventHandler(this.TBPass_KeyDown);
+            // 
+            // BtnLogin
+            // 
+            this.BtnLogin.BackColor = System.Drawing.Color.LimeGreen;
+            this.BtnLogin.FlatAppearance.BorderSize = 0;
+            this.BtnLogin.FlatStyle = System.Windows.Forms.FlatStyle.Flat;
+            this.BtnLogin.Font = new System.Drawing.Font("Microsoft Sans Serif", 9.25F, System.Drawing.FontStyle.Bold);
+            this.BtnLogin.ForeColor = System.Drawing.Color.White;
+            this.BtnLogin.Location = new System.Drawing.Point(13, 208);
+            this.BtnLogin.Name = "BtnLogin";
+            this.BtnLogin.Size = new System.Drawing.Size(320, 36);
+            this.BtnLogin.TabIndex = 6;
+            this.BtnLogin.Text = "Login";
+            this.BtnLogin.UseVisualStyleBackColor = false;
+            this.BtnLogin.Click += new System.EventHandler(this.BtnLogin_Click);
+            // 
+            // LBLError
+            // 
+            this.LBLError.Font = new System.Drawing.Font("Microsoft Sans Serif", 8.25F, System.Drawing.FontStyle.Bold);
+            this.LBLError.ForeColor = System.Drawing.Color.Red;
+            this.LBLError.Location = new System.Drawing.Point(13, 252);
+            this.LBLError.Name = "LBLError";
+            this.LBLError.Size = new System.Drawing.Size(320, 36);
+            this.LBLError.TabIndex = 7;
+            this.LBLError.TextAlign = System.Drawing.ContentAlignment.TopCenter;
+            // 
+            // ObdeRoFrontPage
+            // 
+            this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
+            this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
+            this.BackColor = System.Drawing.Color.FromArgb(((int)(((byte)(0)))), ((int)(((byte)(188)))), ((int)(((byte)(212)))));
+            this.ClientSize = new System.Drawing.Size(370, 324);
+            this.Controls.Add(this.panel1);
+            this.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle;
+            this.MaximizeBox = false;
+            this.Name = "ObdeRoFrontPage";
+            this.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen;
+            this.Text = "Login";
+            this.Load += new System.EventHandler(this.ObdeRoFrontPage_Load);
+            this.panel1.ResumeLayout(false);
+            this.panel1.PerformLayout();
+            ((System.ComponentModel.ISupportInitialize)(this.PBLogo)).EndInit();
+            this.ResumeLayout(false);
+        }
+    }
+}

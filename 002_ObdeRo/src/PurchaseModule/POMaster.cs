@@ -1,0 +1,377 @@
+using System;
+using System.Collections.Generic;
+using System.Data;
+using System.Drawing;
+using System.Globalization;
+using System.Windows.Forms;
+using ObdeRo.App_Code;
+
+namespace ObdeRo.PurchaseModule
+{
+    /// <summary>
+    /// Purchase Order screen. Items are picked by category in POByCategory, whose Submit hands the
+    /// chosen IDs and quantities back through its static SelectedIDs/SelectedQtys; Submit here
+    /// saves the order to POMaster and its lines to POProducts.
+    /// </summary>
+    public class POMaster : Form
+    {
+        public static int OrgID = 0;
+        public static int BLID = 0;
+
+        private DataTable TempDT = new DataTable();
+
+        public POMaster()
+        {
+            InitializeComponent();
+        }
+
+        private void POMaster_Load(object sender, EventArgs e)
+        {
+            OrgID = SessionVariables.OrgID != null && SessionVariables.OrgID != "" ? Convert.ToInt32(SessionVariables.OrgID) : 0;
+            BLID = SessionVariables.BLID != null && SessionVariables.BLID != "" ? Convert.ToInt32(SessionVariables.BLID) : 0;
+            CreateDTTable();
+            LoadPOFormBasic();
+            LoadPORecords();
+        }
+
+        private void CreateDTTable()
+        {
+            TempDT = new DataTable();
+            TempDT.Columns.Add("ID", typeof(int));
+            TempDT.Columns.Add("Barcode", typeof(string));
+            TempDT.Columns.Add("ItemName", typeof(string));
+            TempDT.Columns.Add("Quantity", typeof(string));
+            TempDT.Columns.Add("UnitPrice", typeof(string));
+            TempDT.Columns.Add("SubTotal", typeof(string));
+        }
+
+        #region Master Details
+        private void LoadPOFormBasic()
+        {
+            DataTable DTBL = OrgID == 0 ? SQLCEParamHelper.GetTable("SELECT * FROM BusinessLocation")
+                                        : SQLCEParamHelper.GetTable("SELECT * FROM BusinessLocation WHERE CompanyID=@p0", OrgID);
+            DDLBusinessLocation.DataSource = DTBL;
+            DDLBusinessLocation.DisplayMember = "BusinessLocationName";
+            DDLBusinessLocation.ValueMember = "ID";
+
+            DataTable DTSup = OrgID == 0 ? SQLCEParamHelper.GetTable("SELECT * FROM Supplier")
+                                         : SQLCEParamHelper.GetTable("SELECT * FROM Supplier WHERE OrgID=@p0", OrgID);
+            DDLSupplier.DataSource = DTSup;
+            DDLSupplier.DisplayMember = "Name";
+            DDLSupplier.ValueMember = "ID";
+
+            BindGodown();
+            LBLPONumber.Text = NextPONumber();
+            LBLDate.Text = DateTime.Now.ToString("MM/dd/yyyy");
+        }
+
+        private void BindGodown()
+        {
+            DataTable DTGod = SQLCEParamHelper.GetTable("SELECT * FROM Godown WHERE BusinessLocationID=@p0", Convert.ToString(DDLBusinessLocation.SelectedValue));
+            DDLGodown.DataSource = DTGod;
+            DDLGodown.DisplayMember = "Name";
+            DDLGodown.ValueMember = "ID";
+        }
+
+        private void DDLBusinessLocation_SelectionChangeCommitted(object sender, EventArgs e)
+        {
+            BindGodown();
+        }
+
+        /// <summary>
+        /// "PO" and five digits, one more than the number of the newest order ("PO00001" first).
+        /// </summary>
+        private string NextPONumber()
+        {
+            int iCode = 1;
+            DataTable DTLast = SQLCEParamHelper.GetTable("SELECT PONumber FROM POMaster ORDER BY ID DESC");
+            if (DTLast.Rows.Count > 0)
+            {
+                string Last = DTLast.Rows[0]["PONumber"].ToString();
+                int iLast;
+                if (Last.Length > 2 && int.TryParse(Last.Substring(2), out iLast))
+                    iCode = iLast + 1;
+            }
+            return "PO" + iCode.ToString("00000");
+        }
+
+        private void LoadPORecords()
+        {
+            DataTable DTResult = new DataTable();
+            DTResult.Columns.Add("ID");
+            DTResult.Columns.Add("PO Number");
+            DTResult.Columns.Add("PO Date");
+            DTResult.Columns.Add("Supplier");
+            DTResult.Columns.Add("Total Qty");
+            DTResult.Columns.Add("Total Amount");
+
+            DataTable DTPO = OrgID == 0 ? SQLCEParamHelper.GetTable("SELECT * FROM POMaster ORDER BY ID DESC")
+                                        : SQLCEParamHelper.GetTable("SELECT * FROM POMaster WHERE OrgID=@p0 ORDER BY ID DESC", OrgID);
+            foreach (DataRow PO in DTPO.Rows)
+            {
+                string SupplierName = "";
+                DataTable DTSup = SQLCEParamHelper.GetTable("SELECT Name FROM Supplier WHERE ID=@p0", PO["Supplier"].ToString());
+                if (DTSup.Rows.Count > 0)
+                    SupplierName = DTSup.Rows[0]["Name"].ToString();
+                DTResult.Rows.Add(PO["ID"].ToString(), PO["PONumber"].ToString(), PO["PODate"].ToString(), SupplierName,
+                                  PO["TotalQty"].ToString(), PO["TotalAmount"].ToString());
+            }
+            GVPOMaster.DataSource = DTResult;
+            if (GVPOMaster.Columns.Count > 0)
+                GVPOMaster.Columns[0].Visible = false;
+        }
+        #endregion
+
+        #region Items
+        private void btnByCategory_Click(object sender, EventArgs e)
+        {
+            POByCategory ObjPOByCat = new POByCategory(this);
+            ObjPOByCat.UpdateEventHandler += new POByCategory.updatedelegate(RefreshPOItems);
+            ObjPOByCat.ShowDialog();
+        }
+
+        /// <summary>
+        /// Reads the comma-terminated lists that POByCategory fills ("5,9," with "2.00,1.00,") and
+        /// empties them, since that form only ever appends to them. An item already in the order
+        /// takes the new quantity.
+        /// </summary>
+        private void RefreshPOItems(object sender, POByCategory.UpdateEventArgs Args)
+        {
+            string[] IDs = POByCategory.SelectedIDs.Split(new[] { ',' }, StringSplitOptions.RemoveEmptyEntries);
+            string[] Qtys = POByCategory.SelectedQtys.Split(new[] { ',' }, StringSplitOptions.RemoveEmptyEntries);
+            POByCategory.SelectedIDs = "";
+            POByCategory.SelectedQtys = "";
+
+            for (int i = 0; i < IDs.Length && i < Qtys.Length; i++)
+            {
+                DataTable DTItem = SQLCEParamHelper.GetTable("SELECT * FROM Item WHERE ID=@p0", IDs[i]);
+                if (DTItem.Rows.Count == 0)
+                    continue;
+                string UnitPrice = "0.00";
+                DataTable DTPrice = SQLCEParamHelper.GetTable("SELECT BasicOriginalPrice FROM ItemPrice WHERE ItemId=@p0", IDs[i]);
+                if (DTPrice.Rows.Count > 0 && DTPrice.Rows[0][0].ToString() != "")
+                    UnitPrice = Convert.ToDecimal(DTPrice.Rows[0][0]).ToString("0.00");
+
+                DataRow[] Existing = TempDT.Select("ID=" + Convert.ToInt32(IDs[i]));
+                DataRow Row = Existing.Length > 0 ? Existing[0] : TempDT.Rows.Add(Convert.ToInt32(IDs[i]), DTItem.Rows[0]["Barcode"].ToString(), DTItem.Rows[0]["Name"].ToString());
+                Row["Quantity"] = Convert.ToDecimal(Qtys[i], CultureInfo.InvariantCulture).ToString("0.00");
+                Row["UnitPrice"] = UnitPrice;
+                Row["SubTotal"] = (Convert.ToDecimal(Row["Quantity"]) * Convert.ToDecimal(UnitPrice)).ToString("0.00");
+            }
+            BindGVPOItems();
+        }
+
+        private void BindGVPOItems()
+        {
+            GVPOItems.DataSource = TempDT;
+            if (GVPOItems.Columns.Count > 0)
+            {
+                GVPOItems.Columns["ID"].Visible = false;
+                foreach (DataGridViewColumn Col in GVPOItems.Columns)
+                    Col.ReadOnly = Col.Name != "Quantity";
+            }
+            decimal TotalQty = 0, TotalAmt = 0;
+            foreach (DataRow Row in TempDT.Rows)
+            {
+                TotalQty += Convert.ToDecimal(Row["Quantity"]);
+                TotalAmt += Convert.ToDecimal(Row["SubTotal"]);
+            }
+            LBLTotalQty.Text = TotalQty.ToString("0.00");
+            LBLTotAmount.Text = TotalAmt.ToString("0.00");
+        }
+
+        private void GVPOItems_CellValueChanged(object sender, DataGridViewCellEventArgs e)
+        {
+            if (e.RowIndex < 0 || GVPOItems.Columns[e.ColumnIndex].Name != "Quantity")
+                return;
+            DataRow Row = TempDT.Rows[e.RowIndex];
+            decimal Qty;
+            if (!decimal.TryParse(Row["Quantity"].ToString(), out Qty))
+                Qty = 0;
+            Row["Quantity"] = Qty.ToString("0.00");
+            Row["SubTotal"] = (Qty * Convert.ToDecimal(Row["UnitPrice"])).ToString("0.00");
+            BindGVPOItems();
+        }
+        #endregion
+
+        #region Submit
+        private void btnSave_Click(object sender, EventArgs e)
+        {
+            if (TempDT.Rows.Count == 0)
+            {
+                MessageBox.Show("Select Items For The Purchase Order....");
+                return;
+            }
+            int MID = SubmitPORecord();
+            if (MID > 0)
+            {
+                AlnorexGlobleMth.ShowAlertBox("Success", "Purchase Order " + LBLPONumber.Text + " Saved Successfully....");
+                ClearRecord();
+                LoadPORecords();
+            }
+            else
+                AlnorexGlobleMth.ShowAlertBox("Error", "Purchase Order Not Saved....");
+        }
+
+        private int SubmitPORecord()
+        {
+            int iRE = SQLCEParamHelper.Execute("INSERT INTO POMaster (OrgID,BusinessLocation,PONumber,PODate,Supplier,Godown,Notes,TotalQty,TotalAmount,CreatedBy) VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9)",
+                OrgID, Convert.ToString(DDLBusinessLocation.SelectedValue), LBLPONumber.Text, LBLDate.Text,
+                Convert.ToString(DDLSupplier.SelectedValue), Convert.ToString(DDLGodown.SelectedValue), TBNotes.Text,
+                Convert.ToDecimal(LBLTotalQty.Text), Convert.ToDecimal(LBLTotAmount.Text), SessionVariables.EmpID);
+            if (iRE == 0)
+                return 0;
+
+            DataTable DTNew = SQLCEParamHelper.GetTable("SELECT ID FROM POMaster WHERE PONumber=@p0 ORDER BY ID DESC", LBLPONumber.Text);
+            if (DTNew.Rows.Count == 0)
+                return 0;
+            int MID = Convert.ToInt32(DTNew.Rows[0][0]);
+
+            foreach (DataRow Row in TempDT.Rows)
+            {
+                SQLCEParamHelper.Execute("INSERT INTO POProducts (MID,PID,Quantity,UnitPrice,SubTotal) VALUES (@p0,@p1,@p2,@p3,@p4)",
+                    MID, Row["ID"], Convert.ToDecimal(Row["Quantity"]), Convert.ToDecimal(Row["UnitPrice"]), Convert.ToDecimal(Row["SubTotal"]));
+            }
+            return MID;
+        }
+
+        private void ClearRecord()
+        {
+            CreateDTTable();
+            BindGVPOItems();
+            TBNotes.Text = "";
+            LBLPONumber.Text = NextPONumber();
+            LBLDate.Text = DateTime.Now.ToString("MM/dd/yyyy");
+        }
+
+        private void btnCancel_Click(object sender, EventArgs e)
+        {
+            ClearRecord();
+        }
+
+        private void pictureBoxCloseForm_Click(object sender, EventArgs e)
+        {
+            this.Close();
+        }
+        #endregion
+
+        #region Designer
+        private Label LBLFormTitle;
+        private Button pictureBoxCloseForm;
+        private ComboBox DDLBusinessLocation;
+        private ComboBox DDLSupplier;
+        private ComboBox DDLGodown;
+        private Label LBLPONumber;
+        private Label LBLDate;
+        private TextBox TBNotes;
+        private Button btnByCategory;
+        private DataGridView GVPOItems;
+        private Label LBLTotalQty;
+        private Label LBLTotAmount;
+        private Button btnSave;
+        private Button btnCancel;
+        private DataGridView GVPOMaster;
+
+        private Label NewLabel(string name, string text, int x, int y, int width)
+        {
+            Label label = new Label();
+            label.Name = name;
+            label.Text = text;
+            label.Font = new Font("Arial", 9.75F);
+            label.ForeColor = Color.White;
+            label.Location = new Point(x, y);
+            label.Size = new Size(width, 20);
+            this.Controls.Add(label);
+            return label;
+        }
+
+        private ComboBox NewCombo(string name, int x, int y)
+        {
+            ComboBox combo = new ComboBox();
+            combo.Name = name;
+            combo.DropDownStyle = ComboBoxStyle.DropDownList;
+            combo.Location = new Point(x, y);
+            combo.Size = new Size(200, 21);
+            this.Controls.Add(combo);
+            return combo;
+        }
+
+        private Button NewButton(string name, string text, int x, int y, int width, EventHandler click)
+        {
+            Button button = new Button();
+            button.Name = name;
+            button.Text = text;
+            button.FlatStyle = FlatStyle.Flat;
+            button.ForeColor = Color.White;
+            button.Location = new Point(x, y);
+            button.Size = new Size(width, 28);
+            button.Click += click;
+            this.Controls.Add(button);
+            return button;
+        }
+
+        private DataGridView NewGrid(string name, int y, int height)
+        {
+            DataGridView grid = new DataGridView();
+            ((System.ComponentModel.ISupportInitialize)(grid)).BeginInit();
+            grid.Name = name;
+            grid.AllowUserToAddRows = false;
+            grid.AllowUserToDeleteRows = false;
+            grid.BackgroundColor = Color.White;
+            grid.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill;
+            grid.Location = new Point(12, y);
+            grid.Size = new Size(876, height);
+            ((System.ComponentModel.ISupportInitialize)(grid)).EndInit();
+            this.Controls.Add(grid);
+            return grid;
+        }
+
+        private void InitializeComponent()
+        {
+            this.SuspendLayout();
+            this.LBLFormTitle = NewLabel("LBLFormTitle", "Purchase Order", 12, 9, 300);
+            this.LBLFormTitle.Font = new Font("Arial", 12F, FontStyle.Bold);
+            this.pictureBoxCloseForm = NewButton("pictureBoxCloseForm", "X", 858, 6, 30, new EventHandler(this.pictureBoxCloseForm_Click));
+            NewLabel("label1", "Business Location", 12, 45, 130);
+            this.DDLBusinessLocation = NewCombo("DDLBusinessLocation", 145, 43);
+            this.DDLBusinessLocation.SelectionChangeCommitted += new EventHandler(this.DDLBusinessLocation_SelectionChangeCommitted);
+            NewLabel("label2", "PO Number", 360, 45, 90);
+            this.LBLPONumber = NewLabel("LBLPONumber", "", 455, 45, 120);
+            NewLabel("label3", "Date", 600, 45, 50);
+            this.LBLDate = NewLabel("LBLDate", "", 655, 45, 120);
+            NewLabel("label4", "Supplier", 12, 75, 130);
+            this.DDLSupplier = NewCombo("DDLSupplier", 145, 73);
+            NewLabel("label5", "Godown", 360, 75, 90);
+            this.DDLGodown = NewCombo("DDLGodown", 455, 73);
+            NewLabel("label6", "Notes", 12, 105, 130);
+            this.TBNotes = new TextBox();
+            this.TBNotes.Name = "TBNotes";
+            this.TBNotes.Location = new Point(145, 103);
+            this.TBNotes.Size = new Size(510, 20);
+            this.Controls.Add(this.TBNotes);
+            this.btnByCategory = NewButton("btnByCategory", "Select Items By Category", 680, 100, 208, new EventHandler(this.btnByCategory_Click));
+            this.GVPOItems = NewGrid("GVPOItems", 135, 200);
+            this.GVPOItems.CellValueChanged += new DataGridViewCellEventHandler(this.GVPOItems_CellValueChanged);
+            NewLabel("label7", "Total Qty", 12, 345, 80);
+            this.LBLTotalQty = NewLabel("LBLTotalQty", "0.00", 95, 345, 100);
+            NewLabel("label8", "Total Amount", 210, 345, 100);
+            this.LBLTotAmount = NewLabel("LBLTotAmount", "0.00", 315, 345, 100);
+            this.btnSave = NewButton("btnSave", "Submit", 688, 340, 95, new EventHandler(this.btnSave_Click));
+            this.btnCancel = NewButton("btnCancel", "Cancel", 793, 340, 95, new EventHandler(this.btnCancel_Click));
+            this.GVPOMaster = NewGrid("GVPOMaster", 380, 160);
+            this.GVPOMaster.ReadOnly = true;
+            // 
+            // POMaster
+            // 
+            this.BackColor = Color.FromArgb(64, 64, 64);
+            this.ClientSize = new Size(900, 552);
+            this.FormBorderStyle = FormBorderStyle.None;
+            this.Name = "POMaster";
+            this.StartPosition = FormStartPosition.CenterScreen;
+            this.Text = "POMaster";
+            this.Load += new EventHandler(this.POMaster_Load);
+            this.ResumeLayout(false);
+        }
+        #endregion
+    }
+}

@@ -1,0 +1,2 @@
+namespace JWS.Infrastructure.Helpers { class __x {} }
+namespace JWSResources { class __y {} }

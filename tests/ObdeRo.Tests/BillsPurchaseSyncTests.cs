@@ -1,0 +1,536 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using System.Globalization;
+using System.IO;
+using System.Linq;
+using System.Net;
+using System.Reflection;
+using System.Threading;
+using System.Xml.Linq;
+using System.Windows.Forms;
+using Microsoft.Reporting.WinForms;
+using ObdeRo.App_Code;
+using ObdeRo.PurchaseModule;
+using ObdeRo.WalkIn;
+using Xunit;
+
+namespace ObdeRo.Tests
+{
+    /// <summary>
+    /// Open Bills, the purchase module, the printer and drawer settings and the sync, each run
+    /// through the program's own forms on a fresh local database built from RMSWebCE.sql.
+    /// </summary>
+    public class BillsPurchaseSyncTests : IDisposable
+    {
+        static readonly string Today = DateTime.Now.ToString("MM/dd/yyyy");
+        readonly string dir;
+        readonly string savedCwd = Directory.GetCurrentDirectory();
+        readonly string savedDb = SQLCEHelper.filepath;
+
+        public BillsPurchaseSyncTests()
+        {
+            dir = Path.Combine(Path.GetTempPath(), "obdero-h8-" + Guid.NewGuid().ToString("N"));
+            Directory.CreateDirectory(Path.Combine(dir, "Files"));
+            Directory.CreateDirectory(Path.Combine(dir, "Other"));
+            File.Copy(Path.Combine(BinDir, "Other", "GranSec.png"), Path.Combine(dir, "Other", "GranSec.png"));
+            Directory.SetCurrentDirectory(dir);
+            UseDatabase(Path.Combine(dir, "RMSWebCE.sdf"));
+            LocalDatabase.EnsureCreated();
+            SampleRows();
+            SessionVariables.OrgID = "28";
+            SessionVariables.BLID = "20";
+            SessionVariables.EmpID = "1";
+            AlnorexGlobleMth.CreateLaterSyncTable();
+        }
+
+        public void Dispose()
+        {
+            foreach (Form f in new ArrayList(Application.OpenForms))
+                f.Dispose();
+            Directory.SetCurrentDirectory(savedCwd);
+            UseDatabase(savedDb);
+            try { Directory.Delete(dir, true); } catch (IOException) { }
+        }
+
+        static string BinDir { get { return Path.GetDirectoryName(typeof(BillsPurchaseSyncTests).Assembly.Location); } }
+
+        static void UseDatabase(string path)
+        {
+            SQLCEHelper.filepath = path;
+            typeof(SQLCEHelper).GetField("SqlCEConnString", BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, "Data Source=" + path);
+        }
+
+        static void Sql(string text, params object[] values)
+        {
+            Assert.Equal(1, SQLCEParamHelper.Execute(text, values));
+        }
+
+        static DataTable Rows(string text, params object[] values)
+        {
+            return SQLCEParamHelper.GetTable(text, values);
+        }
+
+        // A paid (closed) and a kept (open) walk-in bill of today, two stock items of one
+        // category, one supplier, location 20 with godown 1, and employee 1.
+        static void SampleRows()
+        {
+            Sql("INSERT INTO Employee (FirstName,LastName,PINNo,Password) VALUES ('Ann','Lee','1234','pw')");
+            Sql("INSERT INTO Customer (CustomerCode,FirstName,LastName) VALUES ('CUST00001','Walk','In')");
+            Sql("INSERT INTO BusinessLocation (ID,CompanyID,BusinessLocationName,DocumentPrefix) VALUES (20,28,'Main Store','')");
+            Sql("INSERT INTO Godown (ID,BusinessLocationID,Name,IsDefaultGodown) VALUES (1,20,'Back Room',1)");
+            Sql("INSERT INTO Supplier (ID,OrgID,Name) VALUES (7,28,'Fresh Supplies')");
+            Sql("INSERT INTO ItemCategories (ID,OrgID,Name) VALUES (3,28,'Drinks')");
+            Sql("INSERT INTO Item (ID,OrgID,Name,Barcode,SearchCode,Category,Supplier,TaxInclude) VALUES (11,28,'Cola','B11','COLA',3,7,0)");
+            Sql("INSERT INTO Item (ID,OrgID,Name,Barcode,SearchCode,Category,Supplier,TaxInclude) VALUES (12,28,'Lime','B12','LIME',3,7,0)");
+            Sql("INSERT INTO ItemPrice (ItemId,SalesPrice,BasicOriginalPrice) VALUES (11,2.50,1.50)");
+            Sql("INSERT INTO ItemPrice (ItemId,SalesPrice,BasicOriginalPrice) VALUES (12,3.00,2.00)");
+            Sql("INSERT INTO QuickStock (ItemID,GodownNumber,Quantity,SecondaryQuantity) VALUES (11,1,10,0)");
+            Sql("INSERT INTO QuickStock (ItemID,GodownNumber,Quantity,SecondaryQuantity) VALUES (12,1,4,0)");
+
+            Sql("INSERT INTO InvoiceMaster (ID,OrgID,BLID,InvType,InvNo,InvDate,InvTime,Customer,PayMode,PayStatus,TotalQty,TaxValue,DiscountValue,Gratuity,TotalValue,GrandTotal,Tendered,Returned,Cashier,InvStatus,InvTranType) " +
+                "VALUES (1,28,20,'WalkIn','000000001',@p0,'10:00:00',1,0,'Success',3,0,0,0,8.00,8.00,10.00,2.00,1,1,'Sale')", Today);
+            Sql("INSERT INTO InvoiceDetails (InvID,ItemID,ItemName,Qty,UnitValue,TotalValue) VALUES (1,11,'Cola',2,2.50,5.00)");
+            Sql("INSERT INTO InvoiceDetails (InvID,ItemID,ItemName,Qty,UnitValue,TotalValue) VALUES (1,12,'Lime',1,3.00,3.00)");
+            Sql("INSERT INTO InvPayment (InvID,PayType) VALUES (1,'Cash')");
+            Sql("INSERT INTO InvoiceMaster (ID,OrgID,BLID,InvType,InvNo,InvDate,InvTime,Customer,PayMode,PayStatus,TotalQty,TaxValue,DiscountValue,Gratuity,TotalValue,GrandTotal,Tendered,Returned,Cashier,InvStatus,InvTranType) " +
+                "VALUES (2,28,20,'WalkIn','000000002',@p0,'11:00:00',1,0,'',1,0,0,0,2.50,2.50,0,0,1,0,'Sale')", Today);
+            Sql("INSERT INTO InvoiceDetails (InvID,ItemID,ItemName,Qty,UnitValue,TotalValue) VALUES (2,11,'Cola',1,2.50,2.50)");
+        }
+
+        #region helpers
+        static T Field<T>(object o, string name)
+        {
+            return (T)o.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Public | BindingFlags.Instance).GetValue(o);
+        }
+
+        static object Call(object o, string name, params object[] args)
+        {
+            return o.GetType().GetMethod(name, BindingFlags.NonPublic | BindingFlags.Public | BindingFlags.Instance).Invoke(o, args);
+        }
+
+        /// <summary>
+        /// Answers the modal windows the program opens while a step runs: a form of a watched type
+        /// goes to its handler (which closes it when done), every message box is noted and closed.
+        /// The timer ticks inside the modal loops.
+        /// </summary>
+        sealed class Dialogs : IDisposable
+        {
+            readonly System.Windows.Forms.Timer timer = new System.Windows.Forms.Timer { Interval = 150 };
+            readonly Dictionary<Type, Action<Form>> handlers = new Dictionary<Type, Action<Form>>();
+            readonly HashSet<Form> handled = new HashSet<Form>();
+            public readonly List<string> Messages = new List<string>();
+
+            public Dialogs()
+            {
+                timer.Tick += Tick;
+                timer.Start();
+            }
+
+            public Dialogs On<T>(Action<T> handler) where T : Form
+            {
+                handlers[typeof(T)] = f => handler((T)f);
+                return this;
+            }
+
+            void Tick(object sender, EventArgs e)
+            {
+                foreach (Form f in new ArrayList(Application.OpenForms))
+                {
+                    if (!f.Visible || handled.Contains(f))
+                        continue;
+                    Action<Form> handler;
+                    if (handlers.TryGetValue(f.GetType(), out handler))
+                    {
+                        handled.Add(f);
+                        handler(f);
+                    }
+                    else if (f.GetType().FullName.Contains("MessageBox"))
+                    {
+                        handled.Add(f);
+                        Messages.Add(f.Text);
+                        f.Close();
+                    }
+                }
+            }
+
+            public void Dispose()
+            {
+                timer.Stop();
+                timer.Dispose();
+            }
+        }
+
+        static List<Control> Cards(FlowLayoutPanel flp)
+        {
+            return flp.Controls.Cast<Control>().ToList();
+        }
+
+        // The bill number label of a bill card (the second label, which opens ViewInv).
+        static string CardBillNo(Control card)
+        {
+            return card.Controls.OfType<Label>().ElementAt(1).Text;
+        }
+
+        /// <summary>Answers the internet check on 127.0.0.1 (a free port) while it runs.</summary>
+        sealed class InternetCheck : IDisposable
+        {
+            readonly HttpListener listener = new HttpListener();
+            public readonly string Url;
+            public int Requests;
+
+            public InternetCheck()
+            {
+                System.Net.Sockets.TcpListener probe = new System.Net.Sockets.TcpListener(IPAddress.Loopback, 0);
+                probe.Start();
+                int port = ((IPEndPoint)probe.LocalEndpoint).Port;
+                probe.Stop();
+                Url = "http://127.0.0.1:" + port + "/generate_204";
+                listener.Prefixes.Add("http://127.0.0.1:" + port + "/");
+                listener.Start();
+                listener.BeginGetContext(Answer, null);
+            }
+
+            void Answer(IAsyncResult ar)
+            {
+                try
+                {
+                    HttpListenerContext ctx = listener.EndGetContext(ar);
+                    Interlocked.Increment(ref Requests);
+                    ctx.Response.StatusCode = 204;
+                    ctx.Response.Close();
+                    listener.BeginGetContext(Answer, null);
+                }
+                catch (Exception) { }
+            }
+
+            public void Dispose()
+            {
+                listener.Close();
+            }
+        }
+        #endregion
+
+        [Fact]
+        public void OpenBillsListsTodaysKeptAndPaidBillsAndFindsThePaidOneByNumberAndByDate()
+        {
+            CultureInfo saved = Thread.CurrentThread.CurrentCulture;
+            // A day-first culture: the search by date must still match the stored MM/dd/yyyy.
+            Thread.CurrentThread.CurrentCulture = new CultureInfo("en-GB");
+            try
+            {
+                using (Dialogs dialogs = new Dialogs())
+                {
+                    WalkInTabForm bills = new WalkInTabForm();
+                    bills.Show();
+                    FlowLayoutPanel closed = Field<FlowLayoutPanel>(bills, "flpClosedBills");
+                    FlowLayoutPanel open = Field<FlowLayoutPanel>(bills, "flpOpenBills");
+                    Assert.Equal(new[] { "000000001" }, Cards(closed).Select(CardBillNo));
+                    Assert.Equal(new[] { "000000002" }, Cards(open).Select(CardBillNo));
+
+                    Field<RadioButton>(bills, "rbBillNo").Checked = true;
+                    Field<TextBox>(bills, "TBClosedBillNo").Text = "000000001";
+                    Field<Button>(bills, "btnGo").PerformClick();
+                    Assert.Equal(new[] { "000000001" }, Cards(closed).Select(CardBillNo));
+
+                    Field<RadioButton>(bills, "rbName").Checked = true;
+                    Field<DateTimePicker>(bills, "dateTimePicker1").Value = DateTime.Now.AddDays(-1);
+                    Field<Button>(bills, "btnGo").PerformClick();
+                    Assert.Empty(Cards(closed));
+                    Field<DateTimePicker>(bills, "dateTimePicker1").Value = DateTime.Now;
+                    Field<Button>(bills, "btnGo").PerformClick();
+                    Assert.Equal(new[] { "000000001" }, Cards(closed).Select(CardBillNo));
+                    Assert.Empty(dialogs.Messages);
+                }
+            }
+            finally
+            {
+                Thread.CurrentThread.CurrentCulture = saved;
+            }
+        }
+
+        [Fact]
+        public void BillNumberOpensTheInvoiceWithItsLinesAndPayments()
+        {
+            List<string> items = null, payments = null;
+            string billNo = null;
+            using (Dialogs dialogs = new Dialogs().On<ViewInv>(v =>
+            {
+                billNo = Field<Label>(v, "LBLInvNo").Text;
+                items = Field<DataGridView>(v, "GVItems").Rows.Cast<DataGridViewRow>().Select(r => r.Cells[0].Value + " x" + r.Cells[1].Value).ToList();
+                payments = Field<DataGridView>(v, "GVPayments").Rows.Cast<DataGridViewRow>().Select(r => r.Cells[0].Value.ToString()).ToList();
+                v.Close();
+            }))
+            {
+                WalkInTabForm bills = new WalkInTabForm();
+                bills.Show();
+                Control card = Cards(Field<FlowLayoutPanel>(bills, "flpClosedBills")).Single();
+                Label number = card.Controls.OfType<Label>().ElementAt(1);
+                Call(bills, "panelViewBill_Click", number, EventArgs.Empty);
+
+                Assert.Equal("1", SessionVariables.PrintInvCode);
+                Assert.Equal("Bill No : 000000001", billNo);
+                Assert.Equal(new[] { "Cola x2.00", "Lime x1.00" }, items.Select(s => s.Replace("2.0000", "2.00").Replace("1.0000", "1.00")));
+                Assert.Equal(new[] { "Cash" }, payments);
+            }
+        }
+
+        [Fact]
+        public void PrintOfAPaidBillHandsItsLinesToTheReport()
+        {
+            using (new Dialogs())
+            {
+                WalkInTabForm bills = new WalkInTabForm();
+                bills.Show();
+                Control card = Cards(Field<FlowLayoutPanel>(bills, "flpClosedBills")).Single();
+                card.Controls.OfType<Button>().Single(b => b.Text == "Print").PerformClick();
+
+                LocalReport report = Field<ReportViewer>(bills, "reportViewer1").LocalReport;
+                Assert.Equal(@"RDLCReports\InvSendPrint.rdlc", report.ReportPath);
+                DataTable lines = (DataTable)report.DataSources["DataSet3"].Value;
+                Assert.Equal(new[] { "Cola", "Lime" }, lines.Rows.Cast<DataRow>().Select(r => r["ItemName"].ToString()));
+                DataTable head = (DataTable)report.DataSources["DataSet2"].Value;
+                Assert.Equal("000000001", head.Rows[0]["InvNo"].ToString());
+            }
+        }
+
+        [Fact]
+        public void OpenPutsTheKeptBillBackInTheCart()
+        {
+            using (new Dialogs())
+            {
+                WalkInTabForm bills = new WalkInTabForm();
+                bills.Show();
+                Control card = Cards(Field<FlowLayoutPanel>(bills, "flpOpenBills")).Single();
+                card.Controls.OfType<Button>().Single(b => b.Text == "Open").PerformClick();
+
+                SaleFrontPage sale = Application.OpenForms.OfType<SaleFrontPage>().Single(f => f.Visible);
+                Assert.Contains(Field<TableLayoutPanel>(sale, "tableLayoutPanel3").Controls.Cast<Control>(), c => c is ItemCartPage);
+                Assert.Equal("2", SessionVariables.InvID);
+                Assert.Equal(new[] { "Cola" }, DTInvoiceDetails.TempDT.Rows.Cast<DataRow>().Select(r => r["Name"].ToString()));
+            }
+        }
+
+        // Orders the two items of category "Drinks" through POByCategory and saves the order.
+        static void OrderTwoItemsByCategory()
+        {
+            using (Dialogs dialogs = new Dialogs().On<POByCategory>(pick =>
+            {
+                ComboBox category = Field<ComboBox>(pick, "DDLCategory");
+                category.SelectedIndex = 1;
+                Call(pick, "btnGetItemList_Click", pick, EventArgs.Empty);
+                DataGridView grid = Field<DataGridView>(pick, "GVItem");
+                foreach (DataGridViewRow row in grid.Rows)
+                {
+                    row.Cells["Select"].Value = true;
+                    row.Cells["Quantity"].Value = row.Cells["Item Name"].Value.ToString() == "Cola" ? "6.00" : "3.00";
+                }
+                Call(pick, "button2_Click", pick, EventArgs.Empty);
+            }))
+            {
+                POMaster order = new POMaster();
+                order.Show();
+                Field<Button>(order, "btnByCategory").PerformClick();
+                Assert.Equal(2, Field<DataGridView>(order, "GVPOItems").Rows.Count);
+                Field<Button>(order, "btnSave").PerformClick();
+                order.Close();
+                Assert.Equal(new[] { "Attention...." }, dialogs.Messages);
+            }
+        }
+
+        [Fact]
+        public void PurchaseOrderOfTwoItemsByCategoryIsSaved()
+        {
+            OrderTwoItemsByCategory();
+
+            DataTable po = Rows("SELECT * FROM POMaster");
+            Assert.Equal(1, po.Rows.Count);
+            Assert.Equal("PO00001", po.Rows[0]["PONumber"].ToString());
+            Assert.Equal("7", po.Rows[0]["Supplier"].ToString());
+            Assert.Equal(9m, Convert.ToDecimal(po.Rows[0]["TotalQty"]));
+            Assert.Equal(15m, Convert.ToDecimal(po.Rows[0]["TotalAmount"]));
+            DataTable lines = Rows("SELECT PID, Quantity FROM POProducts WHERE MID=@p0 ORDER BY PID", po.Rows[0]["ID"]);
+            Assert.Equal(new[] { "11:6", "12:3" }, lines.Rows.Cast<DataRow>().Select(r => r["PID"] + ":" + Convert.ToDecimal(r["Quantity"]).ToString("0")));
+            // The picks were taken over: a second order starts from an empty list.
+            Assert.Equal("", POByCategory.SelectedIDs);
+        }
+
+        [Fact]
+        public void ReceivingAnOrderRaisesStockAndShowsTheReceivePrintData()
+        {
+            OrderTwoItemsByCategory();
+            string code = null;
+            List<string> printed = null;
+            using (Dialogs dialogs = new Dialogs().On<ReceivePrints>(print =>
+            {
+                LocalReport report = Field<ReportViewer>(print, "reportViewer1").LocalReport;
+                code = ((DataTable)report.DataSources["DSReceiveMaster"].Value).Rows[0]["RecItemCode"].ToString();
+                printed = ((DataTable)report.DataSources["DSReceiveProducts"].Value).Rows.Cast<DataRow>()
+                    .Select(r => r["Name"] + ":" + Convert.ToDecimal(r["CSQty"]).ToString("0")).ToList();
+                print.Close();
+            }))
+            {
+                ReceiveItem receive = new ReceiveItem();
+                receive.Show();
+                Field<CheckBox>(receive, "CBRecViaPO").Checked = true;
+                Field<Button>(receive, "btnLoadPO").PerformClick();
+                Field<TextBox>(receive, "TBSupplierInvoiceNo").Text = "SUP-1";
+                Field<Button>(receive, "btnSave").PerformClick();
+                receive.Close();
+                Assert.Empty(dialogs.Messages);
+            }
+
+            Assert.Equal("RI00001", code);
+            Assert.Equal(new[] { "Cola:6", "Lime:3" }, printed);
+            Assert.Equal(SessionVariables.ReceiveNo, Rows("SELECT ID FROM ReceiveMaster WHERE PONumber='PO00001'").Rows[0][0].ToString());
+            Assert.Equal(16m, Convert.ToDecimal(Rows("SELECT Quantity FROM QuickStock WHERE ItemID=11").Rows[0][0]));
+            Assert.Equal(7m, Convert.ToDecimal(Rows("SELECT Quantity FROM QuickStock WHERE ItemID=12").Rows[0][0]));
+            Assert.Equal(2, Rows("SELECT * FROM StockLedger WHERE DocumentNo='RI00001' AND DocumentType='Receiving'").Rows.Count);
+        }
+
+        [Fact]
+        public void PurchaseReturnLowersStockAndWritesTheStockLedger()
+        {
+            using (Dialogs dialogs = new Dialogs())
+            {
+                PurchaseReturn ret = new PurchaseReturn();
+                ret.Show();
+                Field<CheckBox>(ret, "CBAllowRIENumber").Checked = true;
+                Field<TextBox>(ret, "TBBarcode").Text = "B11";
+                Call(ret, "ProductSelect", "Barcode");
+                DataGridView grid = Field<DataGridView>(ret, "GVPurchaseReturnInner");
+                grid.Rows[0].Cells["ReturnQty"].Value = "3";
+                Field<Button>(ret, "btnSave").PerformClick();
+                ret.Close();
+            }
+
+            Assert.Equal(7m, Convert.ToDecimal(Rows("SELECT Quantity FROM QuickStock WHERE ItemID=11").Rows[0][0]));
+            DataTable ledger = Rows("SELECT * FROM StockLedger WHERE DocumentType='Returning'");
+            Assert.Equal(1, ledger.Rows.Count);
+            Assert.Equal("11", ledger.Rows[0]["ProductID"].ToString());
+            Assert.Equal(3m, Convert.ToDecimal(ledger.Rows[0]["TransactionStockOut"]));
+            Assert.Equal(1, Rows("SELECT * FROM PurReturnMaster WHERE PRNumber='PR00001'").Rows.Count);
+        }
+
+        [Fact]
+        public void DrawerSettingIsSavedReadBackAndOpensThatDrawer()
+        {
+            using (Dialogs dialogs = new Dialogs())
+            {
+                Printer_CashDrawer settings = new Printer_CashDrawer();
+                settings.Show();
+                Field<TextBox>(settings, "TBCashDrawerName").Text = "FrontDrawer";
+                Field<CheckBox>(settings, "CBIsDefault").Checked = true;
+                Field<Button>(settings, "btnSave").PerformClick();
+                Field<TextBox>(settings, "TBCashDrawerName").Text = "SpareDrawer";
+                Field<Button>(settings, "btnSave").PerformClick();
+                settings.Close();
+
+                Assert.Equal("FrontDrawer", AlnorexGlobleMth.GetCashDrawer());
+                AlnorexGlobleMth.OpenCashDrawer();
+                Assert.Empty(dialogs.Messages);
+            }
+            Assert.Equal("FrontDrawer", CashDrawerClass.myCashDrawer.DeviceInfo.ServiceObjectName);
+            Assert.True(CashDrawerClass.myCashDrawer.DrawerOpened);
+            Assert.False(CashDrawerClass.myCashDrawer.Claimed);
+        }
+
+        [Fact]
+        public void DrawerPulseReachesThePrintQueueByteForByte()
+        {
+            AlnorexGlobleMth.OpenCashDrawer_TSP1();
+            byte[] sent = File.ReadAllBytes(Path.Combine(dir, "Files", "Printers", "TSP 143.prn"));
+            Assert.Equal(new byte[] { 27, 112, 0, 50, 250 }, sent);
+        }
+
+        static int SyncsRun(Action action)
+        {
+            TextWriter saved = Console.Out;
+            StringWriter log = new StringWriter();
+            Console.SetOut(log);
+            try { action(); }
+            finally { Console.SetOut(saved); }
+            return log.ToString().Split('\n').Count(l => l.Trim() == typeof(Microsoft.Synchronization.SyncOrchestrator).FullName);
+        }
+
+        static string[] Queued()
+        {
+            return AlnorexGlobleMth.LaterSyncDT.Rows.Cast<DataRow>().Select(r => r["Name"].ToString()).ToArray();
+        }
+
+        // Runs in an AppDomain whose config file names the answering check in InternetCheckUrl,
+        // as App.config does for the program: Manual Sync on the sales screen.
+        static void ManualSync()
+        {
+            AppDomain domain = AppDomain.CurrentDomain;
+            UseDatabase((string)domain.GetData("db"));
+            AlnorexGlobleMth.CreateLaterSyncTable();
+            List<string> messages;
+            int runs;
+            using (Dialogs dialogs = new Dialogs())
+            {
+                SaleFrontPage sale = new SaleFrontPage();
+                runs = SyncsRun(() => Call(sale, "LBMSync_Click", sale, EventArgs.Empty));
+                sale.Dispose();
+                messages = dialogs.Messages;
+            }
+            domain.SetData("runs", runs);
+            domain.SetData("queued", Queued().Length);
+            domain.SetData("messages", string.Join("|", messages));
+        }
+
+        [Fact]
+        public void ManualSyncWithTheCheckAnsweringRunsTheScopes()
+        {
+            Sql("INSERT INTO SubscriberInfo (SubCode,DBName,ConnectionString) VALUES ('1379','RMSLive','Data Source=127.0.0.1;Initial Catalog=RMSLive')");
+            string config = Path.Combine(dir, "check.config");
+            AppDomain domain = null;
+            using (InternetCheck check = new InternetCheck())
+            {
+                try
+                {
+                    File.WriteAllText(config, new XElement("configuration", new XElement("appSettings",
+                        new XElement("add", new XAttribute("key", "InternetCheckUrl"), new XAttribute("value", check.Url)))).ToString());
+                    domain = AppDomain.CreateDomain("ManualSync", null, new AppDomainSetup { ApplicationBase = BinDir, ConfigurationFile = config });
+                    domain.SetData("db", SQLCEHelper.filepath);
+                    domain.DoCallBack(ManualSync);
+
+                    Assert.Equal(68, (int)domain.GetData("runs"));
+                    Assert.Equal(0, (int)domain.GetData("queued"));
+                    Assert.Equal("", (string)domain.GetData("messages"));
+                    Assert.True(check.Requests >= 69);
+                }
+                finally
+                {
+                    if (domain != null) AppDomain.Unload(domain);
+                }
+            }
+        }
+
+        [Fact]
+        public void SyncWithoutTheCheckQueuesTheScopesAndTheReplayReturns()
+        {
+            int runs = SyncsRun(SyncDB.SyncDatLogout);
+            Assert.Equal(0, runs);
+            string[] queued = Queued();
+            Assert.Equal(68, queued.Length);
+            Assert.Contains("POMasterScope", queued);
+
+            // Offline the replay queues every scope again and stops instead of calling itself on.
+            SyncDB.Re_Sync_Process();
+            Assert.Equal(queued, Queued());
+        }
+
+        [Fact]
+        public void BackgroundSyncOfflineQueuesItsScopeEvenBeforeTheQueueWasMade()
+        {
+            AlnorexGlobleMth.LaterSyncDT = new DataTable();
+            SyncTasks.AutoSync_ReceiveMaster();
+            SyncTasks.AutoSync_ReceiveProducts();
+            for (int i = 0; i < 100 && Queued().Length < 2; i++)
+                Thread.Sleep(100);
+            Assert.Equal(new[] { "ReceiveMasterScope", "ReceiveProductsScope" }, Queued().OrderBy(s => s));
+        }
+    }
+}

@@ -1,0 +1,316 @@
+using System;
+using System.Collections.Generic;
+using System.Data;
+using System.Data.SqlServerCe;
+using System.IO;
+using System.Linq;
+using System.Reflection;
+using System.Windows.Forms;
+using Microsoft.Reporting.WinForms;
+using ObdeRo.App_Code;
+using Xunit;
+
+namespace ObdeRo.Tests
+{
+    /// <summary>
+    /// End of day, X report and Z report (issue 9), run through the forms' own handlers on a fresh
+    /// RMSWebCE.sdf in a temp folder. Sales are written by InvMaster / InvDetails as the charge
+    /// form does.
+    /// </summary>
+    public class ReportTests : IDisposable
+    {
+        static readonly Type Helper = typeof(EndOfDay).Assembly.GetType("ObdeRo.App_Code.SQLCEHelper");
+        static readonly string Today = DateTime.Now.ToString("MM/dd/yyyy");
+        static readonly string Yesterday = DateTime.Now.AddDays(-1).ToString("MM/dd/yyyy");
+
+        readonly string dir;
+        readonly string oldPath, oldConn;
+
+        public ReportTests()
+        {
+            dir = Path.Combine(Path.GetTempPath(), "ReportTests" + Guid.NewGuid().ToString("N"));
+            Directory.CreateDirectory(dir);
+            string path = Path.Combine(dir, "RMSWebCE.sdf");
+            oldPath = (string)Static("filepath");
+            oldConn = (string)Static("SqlCEConnString");
+            Static("filepath", path);
+            Static("SqlCEConnString", "Data Source=" + path);
+            LocalDatabase.EnsureCreated();
+
+            SessionVariables.OrgID = "28";
+            SessionVariables.BLID = "1";
+            LoggedEmp.CreateDTTable();
+            AlnorexGlobleMth.CreateLaterSyncTable();
+        }
+
+        public void Dispose()
+        {
+            foreach (Form f in Application.OpenForms.Cast<Form>().ToList())
+                f.Dispose();
+            Static("filepath", oldPath);
+            Static("SqlCEConnString", oldConn);
+            try { Directory.Delete(dir, true); } catch (IOException) { }
+        }
+
+        static object Static(string name, object value = null)
+        {
+            FieldInfo f = Helper.GetField(name, BindingFlags.Static | BindingFlags.Public | BindingFlags.NonPublic);
+            if (value != null) f.SetValue(null, value);
+            return f.GetValue(null);
+        }
+
+        static T Field<T>(object o, string name)
+        {
+            return (T)o.GetType().GetField(name, BindingFlags.Instance | BindingFlags.Public | BindingFlags.NonPublic).GetValue(o);
+        }
+
+        static void Call(object o, string name, params object[] args)
+        {
+            o.GetType().GetMethod(name, BindingFlags.Instance | BindingFlags.Public | BindingFlags.NonPublic).Invoke(o, args);
+        }
+
+        static DataTable Query(string sql)
+        {
+            DataTable dt = new DataTable();
+            using (SqlCeConnection con = new SqlCeConnection((string)Static("SqlCEConnString")))
+            using (SqlCeCommand cmd = new SqlCeCommand(sql, con))
+                new SqlCeDataAdapter(cmd).Fill(dt);
+            return dt;
+        }
+
+        static int Exec(string sql)
+        {
+            using (SqlCeConnection con = new SqlCeConnection((string)Static("SqlCEConnString")))
+            using (SqlCeCommand cmd = new SqlCeCommand(sql, con))
+            {
+                con.Open();
+                return cmd.ExecuteNonQuery();
+            }
+        }
+
+        static int LastID(string table)
+        {
+            return Convert.ToInt32(Query("SELECT MAX(ID) FROM " + table).Rows[0][0]);
+        }
+
+        /// <summary>Runs the action while a timer closes every modal dialog it opens; returns their type names.</summary>
+        static List<string> ClosingDialogs(Action action)
+        {
+            List<string> seen = new List<string>();
+            Timer timer = new Timer { Interval = 200 };
+            timer.Tick += delegate
+            {
+                foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f.Modal).ToList())
+                {
+                    seen.Add(f.GetType().Name);
+                    f.Close();
+                }
+            };
+            timer.Start();
+            try { action(); }
+            finally { timer.Stop(); timer.Dispose(); }
+            return seen;
+        }
+
+        // Opening count of the day, written as StartOfDay writes it.
+        static void StartOfDayRow(string date, string total)
+        {
+            Exec("INSERT INTO StartOfDay (Date,DateTime,EmpID,Hundred,Fifty,Twenty,Ten,Five,One,Half,Quater,Dime,Nickel,Penny,Total,EODStatus) VALUES ('"
+                + date + "','" + DateTime.Now.ToString("dddd, dd MMMM yyyy HH:mm:ss") + "','1','2','0','0','0','0','0','0','0','0','0','0','" + total + "','False')");
+        }
+
+        static int Category(string name)
+        {
+            Exec("INSERT INTO ItemCategories (OrgID,Name) VALUES (28,'" + name + "')");
+            return LastID("ItemCategories");
+        }
+
+        static int Item(string name, int category)
+        {
+            Exec("INSERT INTO Item (OrgID,Name,Category) VALUES (28,'" + name + "'," + category + ")");
+            return LastID("Item");
+        }
+
+        /// <summary>A sale of one line, written as the charge form writes a paid walk-in invoice.</summary>
+        static void Sale(string invNo, int payMode, string payStatus, int itemID, decimal qty, decimal total, string cardType = null)
+        {
+            InvMaster inv = new InvMaster
+            {
+                InvType = "WalkIn", InvNo = invNo, InvDate = Today, PayMode = payMode, PayStatus = payStatus, PayType = payMode == 0 ? "Cash" : "Card",
+                TotalQty = qty, TotalValue = total, GrandTotal = total, Tendered = total, Cashier = 1, InvStatus = true
+            };
+            int invID = inv.InsertInvMaster(inv);
+            DataTable lines = new DataTable();
+            foreach (string c in new[] { "ItemID", "ItemName", "Qty", "UnitValue", "TotalValue", "DisPer", "DisValue", "TaxPer", "TaxValue", "FinalValue" })
+                lines.Columns.Add(c);
+            lines.Rows.Add(itemID, "Item" + itemID, qty, total / qty, total, 0, 0, 0, 0, total);
+            new InvDetails().InsertInvDetails(lines, invID);
+            Exec("INSERT INTO InvPayment (InvID,PayType) VALUES (" + invID + ",'" + inv.PayType + "')");
+            if (cardType != null)
+                Exec("INSERT INTO InvoiceDigitalPayment (InvID,InvAmt,CardType) VALUES ('" + invNo + "','" + total + "','" + cardType + "')");
+        }
+
+        /// <summary>Two cash sales and one card sale today, plus an unpaid bill that no report counts.</summary>
+        static void TodaysSales()
+        {
+            StartOfDayRow(Today, "200");
+            int drinks = Category("Drinks"), food = Category("Food");
+            int cola = Item("Cola", drinks), burger = Item("Burger", food);
+            Sale("INV1", 0, "Success", cola, 2, 10.00m);
+            Sale("INV2", 0, "Success", burger, 1, 15.50m);
+            Sale("INV3", 2, "Success", cola, 1, 20.00m, "VISA");
+            Sale("INV4", 0, "Pending", burger, 5, 99.00m);
+        }
+
+        static string Value(DataTable fieldValue, string field)
+        {
+            return fieldValue.Select("Field = '" + field + "'")[0]["Value"].ToString();
+        }
+
+        [Fact]
+        public void XReportTotalsTodaysPaidSalesPerTenderAndPrintsThem()
+        {
+            TodaysSales();
+            using (ViewInvoiceRpt form = new ViewInvoiceRpt())
+            {
+                Call(form, "ViewInvoiceRpt_Load", form, EventArgs.Empty);
+                DataTable shown = (DataTable)Field<DataGridView>(form, "dataGridViewX").DataSource;
+
+                Assert.Equal("3", Value(shown, "InvCount"));
+                Assert.Equal("200.00", Value(shown, "OpenAmt"));
+                Assert.Equal("45.50", Value(shown, "SalesTotal"));
+                // Lines 20-23 are the tender totals by pay code: 3 gift card, 0 cash, 1 cheque, 2 card.
+                Assert.Equal(new[] { "0.00", "25.50", "0.00", "20.00" },
+                    shown.Rows.Cast<DataRow>().Skip(20).Take(4).Select(r => r["Value"].ToString()).ToArray());
+
+                ReportViewer viewer = Field<ReportViewer>(Field<ViewZRpt>(form, "ZRpt"), "reportViewer1");
+                Call(form, "btnPrint_Click", form, EventArgs.Empty);
+                Assert.Equal(@"RDLCReports\XReport.rdlc", viewer.LocalReport.ReportPath);
+                DataTable printed = (DataTable)viewer.LocalReport.DataSources["DataSet2"].Value;
+                Assert.Equal("25.50", printed.Rows[0][21].ToString());
+            }
+        }
+
+        [Fact]
+        public void ZReportListsEachDayWithSalesAndTheCategoriesSold()
+        {
+            TodaysSales();
+            using (ViewZRpt form = new ViewZRpt())
+            {
+                Field<DateTimePicker>(form, "TBStartDate").Value = DateTime.Today.AddDays(-1);
+                Field<DateTimePicker>(form, "TBEndDate").Value = DateTime.Today;
+                form.Show();
+
+                // Yesterday had no sales, so only today is listed.
+                DataTable days = (DataTable)Field<Microsoft.VisualBasic.PowerPacks.DataRepeater>(form, "dataRepeater1").DataSource;
+                Assert.Single(days.Rows);
+                DataRow day = days.Rows[0];
+                Assert.Equal(Today, day["ReportDate"].ToString());
+                Assert.Equal("25.50", day["SBTCash"].ToString());
+                Assert.Equal("20.00", day["SBTCredit"].ToString());
+                Assert.Equal("45.50", day["SBTTotalSales"].ToString());
+                Assert.Equal("200.00", day["OTOpeningBalance"].ToString());
+                Assert.Equal("225.50", day["OTCashOnHand"].ToString());
+
+                DataTable cats = (DataTable)Field<DataGridView>(form, "dataGridViewCB").DataSource;
+                Assert.Equal(new[] { "Drinks 3.00 30.00", "Food 1.00 15.50" },
+                    cats.Rows.Cast<DataRow>().Select(r => r["Category"] + " " + r["Qty"] + " " + r["NetSale"]).OrderBy(s => s).ToArray());
+
+                // Print: one master row per day of the range; each day's body comes from the subreport.
+                ReportViewer viewer = Field<ReportViewer>(form, "reportViewer1");
+                Call(form, "PrintZReceipt");
+                Assert.Equal(2, ((DataTable)viewer.LocalReport.DataSources["DataSet1"].Value).Rows.Count);
+                SubreportProcessingEventArgs sub = new SubreportProcessingEventArgs();
+                ReportParameterInfo date = new ReportParameterInfo { Name = "ReportDate" };
+                date.Values.Add(DateTime.Today.ToString());
+                sub.Parameters.Add(date);
+                Call(form, "NewZReportProcessing", viewer.LocalReport, sub);
+                Assert.Equal("25.50", ((DataTable)sub.DataSources["DataSet1"].Value).Rows[0]["SBTCash"].ToString());
+                Assert.Equal(2, ((DataTable)sub.DataSources["DataSet2"].Value).Rows.Count);
+            }
+        }
+
+        /// <summary>
+        /// An open day: yesterday's closed shift and today's open one; employees 1 and 2 clocked in
+        /// today and signed in at this terminal; employee 1 also has yesterday's finished row.
+        /// </summary>
+        static void OpenDay()
+        {
+            StartOfDayRow(Today, "200");
+            Exec("INSERT INTO ShiftRegister (ShiftID,Date,OpeningTime,OpenBy,Opening,CloseStatus) VALUES ('1','" + Yesterday + "','09:00:00',1,'200','True')");
+            Exec("INSERT INTO ShiftRegister (ShiftID,Date,OpeningTime,OpenBy,Opening,CloseStatus) VALUES ('1','" + Today + "','09:00:00',1,'200','False')");
+            int shiftToday = LastID("ShiftRegister");
+            Exec("INSERT INTO EmployeeRegister (ShiftID,EmpID,Date,ClockInTime,ClockOutTime,ClockOutStatus,Status,OT) VALUES ('" + (shiftToday - 1) + "','1','" + Yesterday + "','09:00:00','18:00:00','True','True','False')");
+            foreach (string emp in new[] { "1", "2" })
+            {
+                Exec("INSERT INTO EmployeeRegister (ShiftID,EmpID,Date,ClockInTime,ClockOutTime,ClockOutStatus,Status,OT) VALUES ('" + shiftToday + "','" + emp + "','" + Today + "','09:00:00','','False','True','False')");
+                LoggedEmp.InsertDTTable(new[] { emp, "000" + emp, "Emp " + emp, "Cashier", "True", "False" });
+            }
+            SessionVariables.EmpID = "1";
+        }
+
+        static void Count(EndOfDay eod, string button, int times)
+        {
+            Button b = Field<Button>(eod, button);
+            for (int i = 0; i < times; i++)
+                Call(eod, "Counter_Increament", b, EventArgs.Empty);
+        }
+
+        [Fact]
+        public void EndOfDayDepositsToTheSafeClosesTheDayAndClocksOutOnlyTodaysRows()
+        {
+            OpenDay();
+            Form sales = new Form { Name = "SaleFrontPage" };
+            sales.Show();
+            List<string> dialogs;
+            using (EndOfDay eod = new EndOfDay())
+            {
+                Count(eod, "BtnIncrease_100", 3);
+                Count(eod, "BtnIncrease_50", 1);
+                Field<TextBox>(eod, "TBDeposit").Text = "100";
+                Assert.Equal("250.00", Field<TextBox>(eod, "TBRegister").Text);
+                dialogs = ClosingDialogs(() => Call(eod, "btnStartOfDay_Click", eod, EventArgs.Empty));
+            }
+
+            Assert.Equal(new[] { "EODReceipt" }, dialogs);
+            DataRow eodRow = Query("SELECT * FROM EndOfDay").Rows.Cast<DataRow>().Single();
+            Assert.Equal(Today, eodRow["Date"].ToString());
+            Assert.Equal(350m, Convert.ToDecimal(eodRow["Total"]));
+            Assert.Equal(100m, Convert.ToDecimal(eodRow["Deposit"]));
+            Assert.Equal(250m, Convert.ToDecimal(eodRow["Register"]));
+            Assert.Equal(100m, Convert.ToDecimal(Query("SELECT CurrAmt FROM SafeAmt").Rows[0][0]));
+            Assert.Equal(100m, Convert.ToDecimal(Query("SELECT TotalIn FROM SafeAmtUpdate").Rows[0][0]));
+            Assert.Equal("True", Query("SELECT EODStatus FROM StartOfDay").Rows[0][0].ToString());
+            DataRow shift = Query("SELECT * FROM ShiftRegister WHERE Date = '" + Today + "'").Rows[0];
+            Assert.Equal("True", shift["CloseStatus"].ToString());
+            Assert.Equal(250m, Convert.ToDecimal(shift["AmtInRegister"]));
+            Assert.Equal("Close", Query("SELECT Type FROM ShiftCashDetails").Rows[0][0].ToString());
+
+            DataTable todays = Query("SELECT * FROM EmployeeRegister WHERE Date = '" + Today + "'");
+            Assert.Equal(2, todays.Rows.Count);
+            Assert.All(todays.Rows.Cast<DataRow>(), r => Assert.Equal("True", r["ClockOutStatus"].ToString()));
+            Assert.Equal("18:00:00", Query("SELECT ClockOutTime FROM EmployeeRegister WHERE Date = '" + Yesterday + "'").Rows[0][0].ToString());
+            Assert.Empty(LoggedEmp.TempEmpDT.Rows);
+
+            Assert.False(sales.Visible);
+            Assert.Contains(Application.OpenForms.Cast<Form>(), f => f is ObdeRoFrontPage && f.Visible);
+        }
+
+        [Fact]
+        public void EndOfDayWithTheDepositLeftEmptySavesNothing()
+        {
+            OpenDay();
+            List<string> dialogs;
+            using (EndOfDay eod = new EndOfDay())
+            {
+                Count(eod, "BtnIncrease_100", 3);
+                dialogs = ClosingDialogs(() => Call(eod, "btnStartOfDay_Click", eod, EventArgs.Empty));
+            }
+            Assert.Empty(dialogs);
+            Assert.Empty(Query("SELECT * FROM EndOfDay").Rows);
+            Assert.Equal("False", Query("SELECT EODStatus FROM StartOfDay").Rows[0][0].ToString());
+            Assert.Equal(0m, Convert.ToDecimal(Query("SELECT CurrAmt FROM SafeAmt").Rows[0][0]));
+            Assert.Equal(2, LoggedEmp.TempEmpDT.Rows.Count);
+        }
+    }
+}

@@ -1,0 +1,431 @@
+using System;
+using System.Collections.Generic;
+using System.Data;
+using System.Data.SqlServerCe;
+using System.Globalization;
+using System.IO;
+using System.Linq;
+using System.Reflection;
+using System.Threading;
+using System.Windows.Forms;
+using System.Xml.Linq;
+using ObdeRo.App_Code;
+using ObdeRo.Charge;
+using Xunit;
+
+namespace ObdeRo.Tests
+{
+    /// <summary>
+    /// Walk-in sale and payment (issue 6), run through the screens' own buttons on a fresh
+    /// RMSWebCE.sdf in a temp folder: the cart (ItemCartPage), the charge (NewChargeForm) with cash
+    /// or a card processor, keeping and reopening a bill, the pay mode and processor settings.
+    /// </summary>
+    public class SaleTests : IDisposable
+    {
+        static readonly Type Helper = typeof(ItemCartPage).Assembly.GetType("ObdeRo.App_Code.SQLCEHelper");
+
+        readonly string dir;
+        readonly string oldPath;
+
+        public SaleTests()
+        {
+            dir = Path.Combine(Path.GetTempPath(), "SaleTests" + Guid.NewGuid().ToString("N"));
+            Directory.CreateDirectory(dir);
+            oldPath = (string)Static("filepath");
+            UseDatabase(Path.Combine(dir, "RMSWebCE.sdf"));
+            LocalDatabase.EnsureCreated();
+        }
+
+        public void Dispose()
+        {
+            foreach (Form f in Application.OpenForms.Cast<Form>().ToList())
+                f.Dispose();
+            Static("filepath", oldPath);
+            try { Directory.Delete(dir, true); } catch (IOException) { }
+        }
+
+        static void UseDatabase(string path)
+        {
+            Static("filepath", path);
+            SessionVariables.OrgID = "28";
+            SessionVariables.BLID = "1";
+            SessionVariables.EmpID = "1";
+            SessionVariables.CustID = 0;
+            SessionVariables.InvID = "0";
+            DTInvoiceDetails.CreateDTTable();
+        }
+
+        static object Static(string name, object value = null)
+        {
+            FieldInfo f = Helper.GetField(name, BindingFlags.Static | BindingFlags.Public | BindingFlags.NonPublic);
+            if (value != null) f.SetValue(null, value);
+            return f.GetValue(null);
+        }
+
+        static T Field<T>(object o, string name)
+        {
+            return (T)o.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic).GetValue(o);
+        }
+
+        static DataTable Query(string sql)
+        {
+            return SQLCEParamHelper.GetTable(sql);
+        }
+
+        static void Exec(string sql, params object[] values)
+        {
+            Assert.Equal(1, SQLCEParamHelper.Execute(sql, values));
+        }
+
+        static decimal Stock(int item)
+        {
+            return Convert.ToDecimal(SQLCEParamHelper.GetTable("SELECT Quantity FROM QuickStock WHERE ItemID=@p0", item).Rows[0][0]);
+        }
+
+        /// <summary>One category with four items: Tea 2.50 (10% tax on top), Cake 4.00, Soda 1.20 (tax included), Free 0.00.</summary>
+        static int[] SampleItems()
+        {
+            Exec("INSERT INTO Tax (Name,Value) VALUES ('VAT',10)");
+            Exec("INSERT INTO ItemCategories (OrgID,Name) VALUES (28,'Drinks')");
+            var items = new List<int>();
+            foreach (var it in new[] { new { Name = "Tea", Price = 2.50m, Tax = 1, Incl = false }, new { Name = "Cake", Price = 4.00m, Tax = 0, Incl = false },
+                                       new { Name = "Soda", Price = 1.20m, Tax = 1, Incl = true }, new { Name = "Free", Price = 0m, Tax = 0, Incl = false } })
+            {
+                Exec("INSERT INTO Item (OrgID,Name,Category,SalesTaxDefinition,TaxInclude) VALUES (28,@p0,1,@p1,@p2)", it.Name, it.Tax, it.Incl);
+                int id = Convert.ToInt32(Query("SELECT MAX(ID) FROM Item").Rows[0][0]);
+                Exec("INSERT INTO ItemPrice (ItemId,SalesPrice,BasicOriginalPrice) VALUES (@p0,@p1,@p1)", id, it.Price);
+                Exec("INSERT INTO QuickStock (ItemID,GodownNumber,Quantity,SecondaryQuantity) VALUES (@p0,1,10,0)", id);
+                items.Add(id);
+            }
+            return items.ToArray();
+        }
+
+        static void SetPayMode(string payMode)
+        {
+            SQLCEParamHelper.Execute("UPDATE PaymentType SET IsDefault=@p0", false);
+            SQLCEParamHelper.Execute("UPDATE PaymentType SET IsDefault=@p0 WHERE PaymentType=@p1", true, payMode);
+        }
+
+        /// <summary>
+        /// Runs the action while a timer hands each modal dialog it opens to act (which returns
+        /// true when it has dealt with the dialog) or else closes it; returns what each dialog said.
+        /// </summary>
+        static List<string> Dialogs(Action action, Func<Form, bool> act = null)
+        {
+            List<string> seen = new List<string>();
+            HashSet<Form> handled = new HashSet<Form>();
+            System.Windows.Forms.Timer timer = new System.Windows.Forms.Timer { Interval = 100 };
+            timer.Tick += delegate
+            {
+                foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f.Modal && f.Visible && !handled.Contains(f)).ToList())
+                {
+                    handled.Add(f);
+                    seen.Add(f.GetType().Name + ": " + Texts(f));
+                    Form dialog = f;
+                    dialog.BeginInvoke((Action)delegate { if (act == null || !act(dialog)) dialog.Close(); });
+                }
+            };
+            timer.Start();
+            try { action(); }
+            finally { timer.Stop(); timer.Dispose(); }
+            return seen;
+        }
+
+        static string Texts(Control c)
+        {
+            return c.Text + " " + string.Join(" ", c.Controls.Cast<Control>().Select(Texts));
+        }
+
+        static void Click(object form, string button)
+        {
+            Field<Button>(form, button).PerformClick();
+        }
+
+        /// <summary>The Walk In page as SaleFrontPage embeds it, shown; items are picked by their buttons.</summary>
+        static ItemCartPage Page()
+        {
+            ItemCartPage page = new ItemCartPage();
+            page.Show();
+            Application.DoEvents();
+            return page;
+        }
+
+        static void Pick(ItemCartPage page, params int[] items)
+        {
+            foreach (int item in items)
+                Field<FlowLayoutPanel>(page, "flpItems").Controls.Cast<Button>().Single(b => (string)b.Tag == item.ToString()).PerformClick();
+        }
+
+        /// <summary>Charge: on the charge dialog types the tender (null leaves it empty) and presses Cash or Card.</summary>
+        static List<string> Charge(ItemCartPage page, string tender, string button)
+        {
+            bool pressed = false;
+            return Dialogs(() => Click(page, "btnCharge"), f =>
+            {
+                if (!(f is NewChargeForm)) return false;
+                if (pressed) { f.Close(); return true; }
+                pressed = true;
+                if (tender != null) Field<TextBox>(f, "TBTendered").Text = tender;
+                Click(f, button);
+                if (f.Visible) f.Close();
+                return true;
+            });
+        }
+
+        [Fact]
+        public void CashSaleWritesInvoicePaymentAndStockAndShowsChange()
+        {
+            int[] it = SampleItems();
+            ItemCartPage page = Page();
+            Pick(page, it[0], it[1], it[0], it[2]);
+            // Tea 2 x 2.50 + 10% = 5.50, Cake 4.00, Soda 1.20 (tax inside) = 10.70.
+            Assert.Equal("10.70", Field<Label>(page, "LBLGrandTotal").Text);
+
+            List<string> dialogs = Charge(page, "50.00", "btnCash");
+
+            Assert.Contains(dialogs, d => d.StartsWith("FormShowChange") && d.Contains("39.30"));
+            Assert.Equal("39.30", NewChargeForm.M_Change);
+            DataTable inv = Query("SELECT * FROM InvoiceMaster");
+            Assert.Equal(1, inv.Rows.Count);
+            Assert.Equal(10.70m, Convert.ToDecimal(inv.Rows[0]["GrandTotal"]));
+            Assert.Equal(50m, Convert.ToDecimal(inv.Rows[0]["Tendered"]));
+            Assert.Equal(39.30m, Convert.ToDecimal(inv.Rows[0]["Returned"]));
+            Assert.Equal("0", inv.Rows[0]["PayMode"].ToString());
+            Assert.Equal("True", inv.Rows[0]["InvStatus"].ToString());
+            DataTable lines = Query("SELECT ItemID, Qty, FinalValue FROM InvoiceDetails ORDER BY ItemID");
+            Assert.Equal(new[] { it[0] + ":2:5.5", it[1] + ":1:4", it[2] + ":1:1.2" },
+                lines.Rows.Cast<DataRow>().Select(r => r[0] + ":" + Convert.ToDecimal(r[1]).ToString("0.##", CultureInfo.InvariantCulture) + ":" + Convert.ToDecimal(r[2]).ToString("0.##", CultureInfo.InvariantCulture)).ToArray());
+            Assert.Equal("Cash", Query("SELECT PayType FROM InvPayment").Rows[0][0].ToString());
+            Assert.Equal(new[] { 8m, 9m, 9m, 10m }, it.Select(Stock).ToArray());
+            Assert.Equal(0, DTInvoiceDetails.TempDT.Rows.Count);
+        }
+
+        [Theory]
+        [InlineData(null)]
+        [InlineData("5.00")]
+        public void TenderThatIsEmptyOrShortIsRefusedAndWritesNothing(string tender)
+        {
+            int[] it = SampleItems();
+            ItemCartPage page = Page();
+            Pick(page, it[0], it[1]);
+
+            List<string> dialogs = Charge(page, tender, "btnCash");
+
+            Assert.Contains(dialogs, d => d.Contains("tendered amount"));
+            Assert.Equal(0, Query("SELECT * FROM InvoiceMaster").Rows.Count);
+            Assert.Equal(2, DTInvoiceDetails.TempDT.Rows.Count);
+        }
+
+        [Fact]
+        public void BelviLixCardSaleWritesDigitalPaymentFromTheReply()
+        {
+            int[] it = SampleItems();
+            SetPayMode("BelviLix");
+            ItemCartPage page = Page();
+            Pick(page, it[1], it[1]);
+
+            Charge(page, null, "btnCard");
+
+            DataTable inv = Query("SELECT * FROM InvoiceMaster");
+            Assert.Equal("2", inv.Rows[0]["PayMode"].ToString());
+            DataRow card = Query("SELECT * FROM InvoiceDigitalPayment").Rows[0];
+            Assert.Equal(inv.Rows[0]["InvNo"].ToString(), card["InvID"].ToString());
+            Assert.Equal(8m, Convert.ToDecimal(card["InvAmt"]));
+            Assert.Matches("^[0-9]{6}$", card["AuthCode"].ToString());
+            Assert.NotEqual("", card["RefNo"].ToString());
+            Assert.Equal("Card", Query("SELECT PayType FROM InvPayment").Rows[0][0].ToString());
+            Assert.Equal(8m, Stock(it[1]));
+        }
+
+        [Theory]
+        [InlineData("BelviLix")]          // declined: the amount is 0.00
+        [InlineData("WorldPay ActiveX")]  // the ActiveX processing gives no reply
+        public void CardPaymentNotApprovedWritesNothingAndSaysWhy(string payMode)
+        {
+            int[] it = SampleItems();
+            SetPayMode(payMode);
+            ItemCartPage page = Page();
+            Pick(page, it[3]);
+
+            List<string> dialogs = Charge(page, null, "btnCard");
+
+            Assert.Contains(dialogs, d => d.Contains("Card payment not approved"));
+            Assert.Equal(0, Query("SELECT * FROM InvoiceMaster").Rows.Count);
+            Assert.Equal(0, Query("SELECT * FROM InvoiceDigitalPayment").Rows.Count);
+            Assert.Equal(10m, Stock(it[3]));
+        }
+
+        // Runs in a separate AppDomain whose config names the local card-processing server in
+        // WorldPayUrl, as App.config does for the program.
+        static void DataCapSale()
+        {
+            AppDomain domain = AppDomain.CurrentDomain;
+            UseDatabase((string)domain.GetData("db"));
+            ItemCartPage page = Page();
+            Pick(page, (int)domain.GetData("item"), (int)domain.GetData("item"));
+            Charge(page, null, "btnCard");
+            page.Dispose();
+        }
+
+        [Fact]
+        public void DataCapWorldPayCardSaleWritesTheReplysAuthCode()
+        {
+            int[] it = SampleItems();
+            SetPayMode("DataCap WorldPay");
+            string url = Stubs.WorldPayServer.Start(0);
+            string config = Path.Combine(dir, "test.config");
+            AppDomain domain = null;
+            try
+            {
+                File.WriteAllText(config, new XElement("configuration", new XElement("appSettings",
+                    new XElement("add", new XAttribute("key", "WorldPayUrl"), new XAttribute("value", url)))).ToString());
+                domain = AppDomain.CreateDomain("DataCap", null, new AppDomainSetup
+                {
+                    ApplicationBase = Path.GetDirectoryName(typeof(SaleTests).Assembly.Location),
+                    ConfigurationFile = config
+                });
+                domain.SetData("db", (string)Static("filepath"));
+                domain.SetData("item", it[1]);
+                domain.DoCallBack(DataCapSale);
+            }
+            finally
+            {
+                if (domain != null) AppDomain.Unload(domain);
+                Stubs.WorldPayServer.Stop();
+            }
+
+            DataRow inv = Query("SELECT * FROM InvoiceMaster").Rows[0];
+            Assert.Equal("2", inv["PayMode"].ToString());
+            DataRow card = Query("SELECT * FROM InvoiceDigitalPayment").Rows[0];
+            Assert.Equal(inv["InvNo"].ToString(), card["InvID"].ToString());
+            Assert.Equal(inv["InvNo"].ToString(), card["RefNo"].ToString());
+            Assert.Matches("^[0-9]{6}$", card["AuthCode"].ToString());
+            Assert.Equal(8m, Convert.ToDecimal(card["InvAmt"]));
+        }
+
+        [Fact]
+        public void BillKeptOpenIsListedAndReopensWithTheSameLines()
+        {
+            int[] it = SampleItems();
+            ItemCartPage page = Page();
+            Pick(page, it[0], it[0], it[1]);
+            Dialogs(() => Click(page, "btnKeepOpen"));
+
+            DataRow inv = Query("SELECT * FROM InvoiceMaster").Rows[0];
+            Assert.Equal("False", inv["InvStatus"].ToString());
+            Assert.Equal(0, DTInvoiceDetails.TempDT.Rows.Count);
+            Assert.Equal(10m, Stock(it[0]));
+
+            // WalkInTabForm's "Open" on that bill, then SaleFrontPage loads it into the cart.
+            SessionVariables.InvID = inv["ID"].ToString();
+            SessionVariables.ItemCart = "PendingCart";
+            SaleFrontPage front = null;
+            Dialogs(() => { front = new SaleFrontPage(); front.Show(); Application.DoEvents(); });
+            Assert.Equal(new[] { it[0] + ":2", it[1] + ":1" },
+                DTInvoiceDetails.TempDT.Rows.Cast<DataRow>().Select(r => r["ID"] + ":" + r["Qty"]).OrderBy(s => s).ToArray());
+
+            // Paying the reopened bill closes that same invoice and takes the stock once.
+            ItemCartPage reopened = Field<ItemCartPage>(front, "objItemCardPage");
+            Charge(reopened, "20", "btnCash");
+            DataTable all = Query("SELECT * FROM InvoiceMaster");
+            Assert.Equal(1, all.Rows.Count);
+            Assert.Equal("True", all.Rows[0]["InvStatus"].ToString());
+            Assert.Equal(2, Query("SELECT * FROM InvoiceDetails").Rows.Count);
+            Assert.Equal(8m, Stock(it[0]));
+        }
+
+        [Fact]
+        public void PayModeChosenInPayModeShowsOnTheLabel()
+        {
+            SaleFrontPage front = null;
+            Dialogs(() => { front = new SaleFrontPage(); front.Show(); Application.DoEvents(); });
+            Dialogs(() => front.GetType().GetMethod("label2_Click", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(front, new object[] { null, EventArgs.Empty }),
+                f =>
+                {
+                    if (!(f is DefaultPaymentSetting)) return false;
+                    ComboBox box = Field<ComboBox>(f, "CBPaymentType");
+                    box.SelectedIndex = box.Items.Cast<DataRowView>().ToList().FindIndex(r => r["PaymentType"].ToString() == "BelviLix");
+                    Click(f, "btnSave");
+                    return true;
+                });
+
+            Assert.Equal("BelviLix", Field<Label>(front, "LBLPayMode").Text);
+            Assert.Equal("BelviLix", AlnorexGlobleMth.GetPayMode());
+        }
+
+        [Fact]
+        public void BelviLixSettingsSavedReadBack()
+        {
+            PI_BelviLix.PI_BelviLixSettings form = new PI_BelviLix.PI_BelviLixSettings();
+            form.Show();
+            Field<TextBox>(form, "TBxKey").Text = "key-1";
+            Field<TextBox>(form, "TBTimeOut").Text = "30";
+            Field<ComboBox>(form, "CBDeviceType").Text = "IP";
+            Field<CheckBox>(form, "CBEnableTipPrompt").Checked = true;
+            Dialogs(() => Click(form, "btnSubmit"));
+            Field<TextBox>(form, "TBxKey").Text = "key-2";
+            Dialogs(() => Click(form, "btnSubmit"));
+
+            Assert.Equal(1, Query("SELECT * FROM PaymentSetting_BelviLix").Rows.Count);
+            PI_BelviLix.PI_BelviLixSettings again = new PI_BelviLix.PI_BelviLixSettings();
+            again.Show();
+            Assert.Equal("key-2", Field<TextBox>(again, "TBxKey").Text);
+            Assert.Equal("30", Field<TextBox>(again, "TBTimeOut").Text);
+            Assert.Equal("IP", Field<ComboBox>(again, "CBDeviceType").Text);
+            Assert.True(Field<CheckBox>(again, "CBEnableTipPrompt").Checked);
+        }
+
+        [Fact]
+        public void DataCapSettingsCancelDiscardsTheEditInsteadOfSaving()
+        {
+            Exec("INSERT INTO PaymentSetting_DataCapWorldPay (PinPadIPAddress,PinPadIPPort,UserID,PromptGratuity,PromptCashBack,PromptForManualEntry,AllowPartialAuth,Override,UseToken,DemandCredit,DemandDebit,SuppressAmt,CollectName,PrintBlankTipLine,MaxCashBack) " +
+                 "VALUES ('127.0.0.1',12000,'user-1',@p0,@p0,@p0,@p0,@p0,@p0,@p0,@p0,@p0,@p0,@p0,0)", false);
+            FormPaymentSetting form = new FormPaymentSetting();
+            form.Show();
+            Field<TextBox>(form, "TBWorldPayActiveXUserID").Text = "user-2";
+
+            Dialogs(() => Click(form, "btnWorldPayActiveXCancel"));
+
+            Assert.Equal("user-1", Query("SELECT UserID FROM PaymentSetting_DataCapWorldPay").Rows[0][0].ToString());
+            Assert.Equal("user-1", Field<TextBox>(form, "TBWorldPayActiveXUserID").Text);
+        }
+
+        [Fact]
+        public void RequestXmlNestsAmountsAndWritesNumbersCultureInvariant()
+        {
+            CultureInfo old = Thread.CurrentThread.CurrentCulture;
+            Thread.CurrentThread.CurrentCulture = new CultureInfo("de-DE");
+            try
+            {
+                WorldPayConfigurationData config = new WorldPayConfigurationData { PromptCashBack = true, MaxCashBack = 12.5m };
+                XElement root = XElement.Parse(WorldPayRequest.GetSaleRequest(config, new WorldPayTransactionData { InvoiceNo = "7", RefNo = "7", Amount = "3.00" }));
+                Assert.Equal("TStream", root.Name.LocalName);
+                XElement amount = root.Element("Transaction").Element("Amount");
+                Assert.Equal("3.00", (string)amount.Element("Purchase"));
+                Assert.Equal("12.5", (string)amount.Element("MaximumCashBack"));
+                Assert.Equal("12000", (string)root.Element("Transaction").Element("PinPadIpPort"));
+            }
+            finally { Thread.CurrentThread.CurrentCulture = old; }
+        }
+
+        [Fact]
+        public void RequestsCarryTheirOwnAddressAuthCodeAndMac()
+        {
+            WorldPayConfigurationData config = new WorldPayConfigurationData { AuthCode = "gateway-password", MACAddress = "00AA11BB22CC" };
+            WorldPayTransactionData trans = new WorldPayTransactionData { InvoiceNo = "9", RefNo = "9", Amount = "1.00", AuthCode = "123456", RecordNo = "RN1" };
+
+            XElement zero = XElement.Parse(WorldPayRequest.GetZeroAuthRequestManually(config, trans,
+                new WorldPayCardData { CardNo = "4111111111111111", Address = "1 Main St", ZipCode = "12345" })).Element("Transaction");
+            Assert.Equal("1 Main St", (string)zero.Element("AVS").Element("Address"));
+            XElement activeX = XElement.Parse(POS.WorldPayActiveX.WorldPayActiveXRequest.GetZeroAuthRequestManually(new WorldPayActiveXConfigurationData(),
+                new WorldPayActiveXTransactionData { InvoiceNo = "9", RefNo = "9" }, new WorldPayActiveXCardData { CardNo = "4111111111111111", Address = "1 Main St" })).Element("Transaction");
+            Assert.Equal("1 Main St", (string)activeX.Element("AVS").Element("Address"));
+
+            Assert.Equal("123456", (string)XElement.Parse(WorldPayRequest.GetVoidReturnRequest(config, trans)).Element("Transaction").Element("AuthCode"));
+            Assert.Equal("123456", (string)XElement.Parse(POS.WorldPayActiveX.WorldPayActiveXRequest.GetVoidReturnRequest(new WorldPayActiveXConfigurationData(),
+                new WorldPayActiveXTransactionData { InvoiceNo = "9", RefNo = "9", Amount = "1.00", AuthCode = "123456" })).Element("Transaction").Element("AuthCode"));
+
+            Assert.Equal("00AA11BB22CC", (string)XElement.Parse(WorldPayRequest.GetVoidReturnByRecordNoRequest(config, trans)).Element("Transaction").Element("PinPadMACAddress"));
+        }
+    }
+}
