@@ -90,8 +90,8 @@ namespace ObdeRo
             {
                 DTInvoiceDetails.OutOfStockItem = ItemID;
                 DTInvoiceDetails.OutOfStockItemEmpID = SessionVariables.EmpID;
-                OutOfStockItemPopUp popUp = new OutOfStockItemPopUp();
-                popUp.ShowDialog();
+                using (OutOfStockItemPopUp popUp = new OutOfStockItemPopUp())
+                    popUp.ShowDialog();
                 DTInvoiceDetails.OutOfStockItem = "";
                 return;
             }
@@ -187,8 +187,8 @@ namespace ObdeRo
                 AlnorexGlobleMth.ShowAlertBox("Error", "The cart is empty.");
                 return;
             }
-            NewChargeForm CF = new NewChargeForm();
-            CF.ShowDialog();
+            using (NewChargeForm CF = new NewChargeForm())
+                CF.ShowDialog();
             BindCart();
         }
     }

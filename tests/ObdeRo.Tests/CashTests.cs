@@ -1,6 +1,7 @@
 using System;
 using System.Collections;
 using System.Collections.Generic;
+using System.Collections.Specialized;
 using System.Configuration;
 using System.Data;
 using System.IO;
@@ -38,6 +39,7 @@ namespace ObdeRo.Tests
             SessionVariables.OrgID = "28";
             SessionVariables.BLID = "20";
             SessionVariables.EmpID = "1";
+            UseAppSetting("ReserveAmtLogPath");
             Sql("INSERT INTO ShiftRegister (ShiftID,Date,OpeningTime,OpenBy,Opening,OpenCashDetailID,Billing,TotalBilling,CashIn,CashOut,CloseStatus,Status,ReserveAmtIn,ReserveAmtOut) " +
                 "VALUES ('S1',@p0,'08:00:00',1,100.00,0,50.00,50.00,0,0,0,1,0,0)", Today);
             Sql("INSERT INTO EmployeeRegister (ShiftID,EmpID,Date,ClockInTime,Billing,TotalBilling,VoidRtn,CashIn,CashOut,ClockOutStatus,Status,OT) " +
@@ -62,6 +64,19 @@ namespace ObdeRo.Tests
         static DataTable Rows(string text, params object[] values)
         {
             return SQLCEParamHelper.GetTable(text, values);
+        }
+
+        /// <summary>
+        /// Gives the running process the App.config value of key (the runner does not load the
+        /// test assembly's config file).
+        /// </summary>
+        static void UseAppSetting(string key)
+        {
+            string file = typeof(CashTests).Assembly.Location + ".config";
+            Configuration config = ConfigurationManager.OpenMappedExeConfiguration(new ExeConfigurationFileMap { ExeConfigFilename = file }, ConfigurationUserLevel.None);
+            NameValueCollection settings = ConfigurationManager.AppSettings;
+            typeof(NameObjectCollectionBase).GetProperty("IsReadOnly", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(settings, false);
+            settings[key] = config.AppSettings.Settings[key].Value;
         }
 
         static string ShiftID()
@@ -277,9 +292,9 @@ namespace ObdeRo.Tests
                 Ctl<TextBox>(reserve, "TBCount_100").Text = "1";
                 Ctl<TextBox>(reserve, "TBCount_20").Text = "2";
                 Ctl<TextBox>(reserve, "txtEndOfDay").Text = "140";
+                var sources = Ctl<Microsoft.Reporting.WinForms.ReportViewer>(reserve, "reportViewer1").LocalReport.DataSources;
                 Call(reserve, "btnOK_Click");
                 Assert.Equal(140m, SessionVariables.ReserveAmtValue);
-                var sources = Ctl<Microsoft.Reporting.WinForms.ReportViewer>(reserve, "reportViewer1").LocalReport.DataSources;
                 DataTable receipt = (DataTable)sources.Cast<Microsoft.Reporting.WinForms.ReportDataSource>().Single(d => d.Name == "DataSet2").Value;
                 Assert.Equal("140", receipt.Rows[0][receipt.Columns.Count - 1].ToString().Replace(".00", ""));
 

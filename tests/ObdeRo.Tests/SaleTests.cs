@@ -25,13 +25,14 @@ namespace ObdeRo.Tests
         static readonly Type Helper = typeof(ItemCartPage).Assembly.GetType("ObdeRo.App_Code.SQLCEHelper");
 
         readonly string dir;
-        readonly string oldPath;
+        readonly string oldPath, oldConn;
 
         public SaleTests()
         {
             dir = Path.Combine(Path.GetTempPath(), "SaleTests" + Guid.NewGuid().ToString("N"));
             Directory.CreateDirectory(dir);
             oldPath = (string)Static("filepath");
+            oldConn = (string)Static("SqlCEConnString");
             UseDatabase(Path.Combine(dir, "RMSWebCE.sdf"));
             LocalDatabase.EnsureCreated();
         }
@@ -41,12 +42,14 @@ namespace ObdeRo.Tests
             foreach (Form f in Application.OpenForms.Cast<Form>().ToList())
                 f.Dispose();
             Static("filepath", oldPath);
+            Static("SqlCEConnString", oldConn);
             try { Directory.Delete(dir, true); } catch (IOException) { }
         }
 
         static void UseDatabase(string path)
         {
             Static("filepath", path);
+            Static("SqlCEConnString", "Data Source=" + path);
             SessionVariables.OrgID = "28";
             SessionVariables.BLID = "1";
             SessionVariables.EmpID = "1";
@@ -133,7 +136,11 @@ namespace ObdeRo.Tests
 
         static string Texts(Control c)
         {
-            return c.Text + " " + string.Join(" ", c.Controls.Cast<Control>().Select(Texts));
+            // A message box draws its text itself, so it is read from the box's own string fields.
+            string own = c.GetType().Name == "MessageBoxForm"
+                ? string.Join(" ", c.GetType().GetFields(BindingFlags.Instance | BindingFlags.NonPublic).Where(f => f.FieldType == typeof(string)).Select(f => f.GetValue(c)))
+                : "";
+            return c.Text + " " + own + " " + string.Join(" ", c.Controls.Cast<Control>().Select(Texts));
         }
 
         static void Click(object form, string button)
@@ -153,7 +160,7 @@ namespace ObdeRo.Tests
         static void Pick(ItemCartPage page, params int[] items)
         {
             foreach (int item in items)
-                Field<FlowLayoutPanel>(page, "flpItems").Controls.Cast<Button>().Single(b => (string)b.Tag == item.ToString()).PerformClick();
+                Assert.Empty(Dialogs(() => Field<FlowLayoutPanel>(page, "flpItems").Controls.Cast<Button>().Single(b => (string)b.Tag == item.ToString()).PerformClick()));
         }
 
         /// <summary>Charge: on the charge dialog types the tender (null leaves it empty) and presses Cash or Card.</summary>
@@ -322,7 +329,7 @@ namespace ObdeRo.Tests
             SaleFrontPage front = null;
             Dialogs(() => { front = new SaleFrontPage(); front.Show(); Application.DoEvents(); });
             Assert.Equal(new[] { it[0] + ":2", it[1] + ":1" },
-                DTInvoiceDetails.TempDT.Rows.Cast<DataRow>().Select(r => r["ID"] + ":" + r["Qty"]).OrderBy(s => s).ToArray());
+                DTInvoiceDetails.TempDT.Rows.Cast<DataRow>().Select(r => r["ID"] + ":" + Convert.ToDecimal(r["Qty"]).ToString("0.##", CultureInfo.InvariantCulture)).OrderBy(s => s).ToArray());
 
             // Paying the reopened bill closes that same invoice and takes the stock once.
             ItemCartPage reopened = Field<ItemCartPage>(front, "objItemCardPage");
@@ -338,17 +345,20 @@ namespace ObdeRo.Tests
         public void PayModeChosenInPayModeShowsOnTheLabel()
         {
             SaleFrontPage front = null;
+            Form dialog = null;
             Dialogs(() => { front = new SaleFrontPage(); front.Show(); Application.DoEvents(); });
             Dialogs(() => front.GetType().GetMethod("label2_Click", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(front, new object[] { null, EventArgs.Empty }),
                 f =>
                 {
                     if (!(f is DefaultPaymentSetting)) return false;
+                    dialog = f;
                     ComboBox box = Field<ComboBox>(f, "CBPaymentType");
                     box.SelectedIndex = box.Items.Cast<DataRowView>().ToList().FindIndex(r => r["PaymentType"].ToString() == "BelviLix");
                     Click(f, "btnSave");
                     return true;
                 });
 
+            dialog.Dispose();   // SaleFrontPage leaves its closed dialog to the finalizer.
             Assert.Equal("BelviLix", Field<Label>(front, "LBLPayMode").Text);
             Assert.Equal("BelviLix", AlnorexGlobleMth.GetPayMode());
         }

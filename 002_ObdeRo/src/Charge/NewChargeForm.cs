@@ -61,9 +61,11 @@ namespace ObdeRo.Charge
             M_Change = (Tendered - TotalDue).ToString("0.00");
             SaveInvoice(true, 0, "Cash", Tendered, Tendered - TotalDue, CurrentInvNo(), null);
 
-            FormShowChange FSC = new FormShowChange(this);
-            FSC.UpdateEventHandler += delegate { FSC.Close(); };
-            FSC.ShowDialog();
+            using (FormShowChange FSC = new FormShowChange(this))
+            {
+                FSC.UpdateEventHandler += delegate { FSC.Close(); };
+                FSC.ShowDialog();
+            }
             Done();
         }
 
@@ -89,9 +91,11 @@ namespace ObdeRo.Charge
             M_Change = "0.00";
             SaveInvoice(true, 2, "Card", TotalDue, 0, InvNo, Card);
 
-            ChargeInvoicePrint CIP = new ChargeInvoicePrint(this);
-            CIP.UpdateEventHandler += delegate { };
-            CIP.ShowDialog();
+            using (ChargeInvoicePrint CIP = new ChargeInvoicePrint(this))
+            {
+                CIP.UpdateEventHandler += delegate { };
+                CIP.ShowDialog();
+            }
             Done();
         }
 
