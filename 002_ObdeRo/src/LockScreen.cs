@@ -135,7 +135,7 @@ namespace ObdeRo
                 }
             }
             SQLCEParamHelper.Execute("UPDATE EmployeeLockTiming SET LockOutTime=@p0, LockOutStatus=@p1, NotWorkingTime=@p2 WHERE EmpID=@p3 AND LockOutStatus='0'",
-                Now.ToString("HH:mm:ss"), true.ToString(), NotWorking, EmpID);
+                Now.ToString("HH:mm:ss"), true, NotWorking, EmpID);
         }
 
         private void pictureBox1_Click(object sender, EventArgs e)

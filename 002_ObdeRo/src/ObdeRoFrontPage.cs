@@ -138,7 +138,7 @@ namespace ObdeRo
                 if (DTReg.Rows.Count == 0)
                 {
                     SQLCEParamHelper.Execute("INSERT INTO [EmployeeRegister] (ShiftID,EmpID,Date,ClockInTime,Billing,TotalBilling,VoidRtn,CashIn,CashOut,ClockOutTime,ClockOutStatus,Status,OT) VALUES (@p0,@p1,@p2,@p3,'0.00','0.00','0.00','0.00','0.00','',@p4,@p5,@p6)",
-                        ShiftRID, EmpRec[0], DateTime.Now.ToString("MM/dd/yyyy"), DateTime.Now.ToString("HH:mm:ss"), false.ToString(), true.ToString(), false.ToString());
+                        ShiftRID, EmpRec[0], DateTime.Now.ToString("MM/dd/yyyy"), DateTime.Now.ToString("HH:mm:ss"), false, true, false);
                 }
                 Next = new SaleFrontPage();
             }

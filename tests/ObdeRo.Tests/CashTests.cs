@@ -40,6 +40,7 @@ namespace ObdeRo.Tests
             SessionVariables.BLID = "20";
             SessionVariables.EmpID = "1";
             UseAppSetting("ReserveAmtLogPath");
+            Console.Error.WriteLine("H5DBG [" + ConfigurationManager.AppSettings["ReserveAmtLogPath"] + "] name=[" + xJWS.Onboarding.FrmLogon.LoginEmployeeName + "]");
             Sql("INSERT INTO ShiftRegister (ShiftID,Date,OpeningTime,OpenBy,Opening,OpenCashDetailID,Billing,TotalBilling,CashIn,CashOut,CloseStatus,Status,ReserveAmtIn,ReserveAmtOut) " +
                 "VALUES ('S1',@p0,'08:00:00',1,100.00,0,50.00,50.00,0,0,0,1,0,0)", Today);
             Sql("INSERT INTO EmployeeRegister (ShiftID,EmpID,Date,ClockInTime,Billing,TotalBilling,VoidRtn,CashIn,CashOut,ClockOutStatus,Status,OT) " +
@@ -77,6 +78,7 @@ namespace ObdeRo.Tests
             NameValueCollection settings = ConfigurationManager.AppSettings;
             typeof(NameObjectCollectionBase).GetProperty("IsReadOnly", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(settings, false);
             settings[key] = config.AppSettings.Settings[key].Value;
+            Console.Error.WriteLine("H5DBG2 [" + config.AppSettings.Settings[key].Value + "] [" + settings[key] + "] same=" + ReferenceEquals(settings, ConfigurationManager.AppSettings) + " file=" + file);
         }
 
         static string ShiftID()
@@ -117,7 +119,7 @@ namespace ObdeRo.Tests
             readonly Dictionary<Type, Action<Form>> handlers = new Dictionary<Type, Action<Form>>();
             readonly HashSet<Form> handled = new HashSet<Form>();
             public readonly List<string> Messages = new List<string>();
-            public DialogResult Answer = DialogResult.Yes;
+            public Func<string, DialogResult> Answer = message => DialogResult.Yes;
 
             public Dialogs()
             {
@@ -149,8 +151,9 @@ namespace ObdeRo.Tests
                     else if (f.GetType().FullName.Contains("MessageBox"))
                     {
                         FieldInfo text = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic | BindingFlags.Instance);
-                        Messages.Add(text != null ? (string)text.GetValue(f) : f.Text);
-                        f.DialogResult = Answer;
+                        string message = text != null ? (string)text.GetValue(f) : f.Text;
+                        Messages.Add(message);
+                        f.DialogResult = Answer(message);
                     }
                 }
             }
@@ -298,7 +301,7 @@ namespace ObdeRo.Tests
                 DataTable receipt = (DataTable)sources.Cast<Microsoft.Reporting.WinForms.ReportDataSource>().Single(d => d.Name == "DataSet2").Value;
                 Assert.Equal("140", receipt.Rows[0][receipt.Columns.Count - 1].ToString().Replace(".00", ""));
 
-                dialogs.Answer = DialogResult.No;   // no receipt for the safe
+                dialogs.Answer = message => message.StartsWith("Want To Print") ? DialogResult.No : DialogResult.Yes;
                 SafeAmtCount safe = new SafeAmtCount(new ShiftCloseCashInHand());
                 safe.UpdateEventHandler += (s, a) => raised.Add("safe");
                 safe.Show();

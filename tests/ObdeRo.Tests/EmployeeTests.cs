@@ -1,5 +1,4 @@
 using System;
-using System.Collections.Specialized;
 using System.Configuration;
 using System.Data;
 using System.IO;
@@ -202,7 +201,7 @@ namespace ObdeRo.Tests
         public void OvertimeClockOutAsksReason()
         {
             ClockInCarl();
-            PosEnv.Sql("UPDATE EmployeeRegister SET OT=@p0 WHERE EmpID=2", "True");
+            PosEnv.Sql("UPDATE EmployeeRegister SET OT=@p0 WHERE EmpID=2", true);
 
             string error = null;
             using (Dialogs d = new Dialogs().On<EmpShiftOverReason>(f =>
@@ -252,6 +251,7 @@ namespace ObdeRo.Tests
         {
             ClockInCarl();
             int port = FreePort();
+            string configured = ConfigurationManager.AppSettings["MailPort"];
             SetAppSetting("MailPort", port.ToString());
             string mailDir = Path.Combine(env.Dir, "mail");
             using (new Stubs.Smtp.SmtpSink(port, mailDir))
@@ -269,6 +269,8 @@ namespace ObdeRo.Tests
 
                 Assert.Equal(new[] { "Access Code Invalid Or Empty !", "Mail Sent to Admin Regarding this Access ..." }, d.Messages);
             }
+            SetAppSetting("MailPort", configured);
+            Assert.Equal("127.0.0.1", ConfigurationManager.AppSettings["MailServer"]);
 
             DataTable rows = PosEnv.Rows("SELECT * FROM AdminAccessReason");
             Assert.Equal(1, rows.Rows.Count);
@@ -276,8 +278,10 @@ namespace ObdeRo.Tests
             Assert.Equal("Refund for table 4", rows.Rows[0]["AccessReason"].ToString());
             string mail = File.ReadAllText(Directory.GetFiles(mailDir).Single());
             Assert.Contains("manager1@store.example", mail);
-            Assert.Contains("Carl Cashier", mail);
-            Assert.Contains("Refund for table 4", mail);
+            Assert.Contains("Manager Panel Access Reason", mail);
+            string body = MailBody(mail);
+            Assert.Contains("Employee Name : Carl Cashier", body);
+            Assert.Contains("Reason for Access :Refund for table 4", body);
             Assert.IsType<WalkInTabForm1>(PosEnv.Field<TableLayoutPanel>(sfp, "tableLayoutPanel3").Controls[0]);
         }
 
@@ -298,6 +302,16 @@ namespace ObdeRo.Tests
             Assert.Equal("Completed", grid.Rows[0].Cells["Status"].Value);
         }
 
+        // The text of a one-part message as the sink stored it (base64 or plain).
+        static string MailBody(string eml)
+        {
+            int split = eml.IndexOf("\r\n\r\n");
+            string head = eml.Substring(0, split), body = eml.Substring(split + 4).Trim();
+            return head.IndexOf("base64", StringComparison.OrdinalIgnoreCase) >= 0
+                ? System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(body.Replace("\r\n", "")))
+                : body;
+        }
+
         static int FreePort()
         {
             TcpListener l = new TcpListener(IPAddress.Loopback, 0);
@@ -309,10 +323,7 @@ namespace ObdeRo.Tests
 
         static void SetAppSetting(string key, string value)
         {
-            NameValueCollection settings = ConfigurationManager.AppSettings;
-            typeof(System.Collections.Specialized.NameObjectCollectionBase)
-                .GetProperty("IsReadOnly", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(settings, false);
-            settings[key] = value;
+            PosEnv.Config.AppSettings.Settings[key].Value = value;
         }
     }
 }

@@ -1,6 +1,7 @@
 using System;
 using System.Collections;
 using System.Collections.Generic;
+using System.Configuration;
 using System.Data;
 using System.IO;
 using System.Linq;
@@ -23,6 +24,7 @@ namespace ObdeRo.Tests
 
         public PosEnv()
         {
+            UseTestConfig();
             Dir = Path.Combine(Path.GetTempPath(), "obdero-h4-" + Guid.NewGuid().ToString("N"));
             Directory.CreateDirectory(Path.Combine(Dir, "Files"));
             Directory.SetCurrentDirectory(Dir);
@@ -41,6 +43,22 @@ namespace ObdeRo.Tests
             SessionVariables.ItemCart = null;
             SaleFrontPage.SwitchEmpID = "";
         }
+
+        /// <summary>
+        /// The runner (-noappdomain) reads its own .config: the program's settings (App.config,
+        /// copied as ObdeRo.Tests.dll.config) are put in its place for ConfigurationManager.
+        /// </summary>
+        static void UseTestConfig()
+        {
+            if (Config != null)
+                return;
+            Config = ConfigurationManager.OpenMappedExeConfiguration(
+                new ExeConfigurationFileMap { ExeConfigFilename = typeof(PosEnv).Assembly.Location + ".config" }, ConfigurationUserLevel.None);
+            object system = typeof(ConfigurationManager).GetField("configSystem", BindingFlags.NonPublic | BindingFlags.Static).GetValue(null);
+            system.GetType().GetField("cfg", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(system, Config);
+        }
+
+        public static Configuration Config;
 
         public void Dispose()
         {
@@ -152,7 +170,8 @@ namespace ObdeRo.Tests
                 if (handlers.TryGetValue(f.GetType(), out handler))
                 {
                     handled.Add(f);
-                    handler(f);
+                    // Run outside the tick, so that message boxes the handler opens are answered too.
+                    f.BeginInvoke((Action)(() => handler(f)));
                 }
                 else if (f.GetType().FullName.Contains("MessageBox"))
                 {
@@ -293,17 +312,19 @@ namespace ObdeRo.Tests
         {
             PosEnv.Sql("DELETE FROM SubscriberInfo");
             bool asked = false;
-            using (Dialogs d = new Dialogs().On<SubscriberCode>(sc =>
+            Dialogs d = new Dialogs().On<SubscriberCode>(sc =>
             {
                 asked = true;
                 PosEnv.Field<TextBox>(sc, "TBPIN").Text = "4242";
                 PosEnv.Call(sc, "btnCardReceiptYes_Click", sc, EventArgs.Empty);
-            }))
-            {
+                if (sc.Visible)
+                    sc.Close();
+            });
+            using (d)
                 typeof(SubscriberCode).Assembly.EntryPoint.Invoke(null, new object[0]);
-            }
 
             Assert.True(asked);
+            Assert.Empty(d.Messages);
             Assert.Equal(0, PosEnv.Rows("SELECT * FROM SubscriberInfo").Rows.Count);
             Assert.Empty(PosEnv.Open<ObdeRoFrontPage>());
         }
