@@ -1,2 +1,0 @@
-namespace JWS.Infrastructure.Helpers { class __x {} }
-namespace JWSResources { class __y {} }
