@@ -52,12 +52,15 @@ namespace System.Data.SqlServerCe
                 else code.Append(sql[i]);
             }
             string c = code.ToString();
+            // Style 101 is today's local date as MM/dd/yyyy. A bare GETDATE() is the local date and
+            // time, in the MM/dd/yyyy text form the date columns hold, so it compares with them.
             c = ConvertToday.Replace(c, "strftime('%m/%d/%Y','now','localtime')");
             c = GetDate.Replace(c, "strftime('%m/%d/%Y %H:%M:%S','now','localtime')");
             c = IdentityKey.Replace(c, "INTEGER PRIMARY KEY AUTOINCREMENT");
             // SQL Server's default collation compares text without regard to case.
             if (CreateTable.IsMatch(c))
                 c = TextType.Replace(c, "$0 COLLATE NOCASE");
+            // SELECT TOP(n) / TOP n ... becomes SELECT ... LIMIT n.
             Match top = Top.Match(c);
             if (top.Success)
             {

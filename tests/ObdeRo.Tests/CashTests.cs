@@ -3,6 +3,7 @@ using System.Collections;
 using System.Collections.Generic;
 using System.Collections.Specialized;
 using System.Configuration;
+using System.Configuration.Internal;
 using System.Data;
 using System.IO;
 using System.Linq;
@@ -68,17 +69,23 @@ namespace ObdeRo.Tests
         }
 
         /// <summary>
-        /// Gives the running process the App.config value of key (the runner does not load the
-        /// test assembly's config file).
+        /// Gives the running process the App.config value of key: the runner does not load the
+        /// test assembly's config file, and Mono builds AppSettings afresh from the process
+        /// configuration on every read, so the value goes into that configuration.
         /// </summary>
         static void UseAppSetting(string key)
         {
             string file = typeof(CashTests).Assembly.Location + ".config";
-            Configuration config = ConfigurationManager.OpenMappedExeConfiguration(new ExeConfigurationFileMap { ExeConfigFilename = file }, ConfigurationUserLevel.None);
-            NameValueCollection settings = ConfigurationManager.AppSettings;
-            typeof(NameObjectCollectionBase).GetProperty("IsReadOnly", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(settings, false);
-            settings[key] = config.AppSettings.Settings[key].Value;
-            Console.Error.WriteLine("H5DBG2 [" + config.AppSettings.Settings[key].Value + "] [" + settings[key] + "] same=" + ReferenceEquals(settings, ConfigurationManager.AppSettings) + " file=" + file);
+            Configuration mapped = ConfigurationManager.OpenMappedExeConfiguration(new ExeConfigurationFileMap { ExeConfigFilename = file }, ConfigurationUserLevel.None);
+            string value = mapped.AppSettings.Settings[key].Value;
+            ConfigurationManager.GetSection("appSettings");
+            object system = typeof(ConfigurationManager).GetFields(BindingFlags.NonPublic | BindingFlags.Static)
+                .Select(f => f.GetValue(null)).First(v => v is IInternalConfigSystem);
+            Configuration process = (Configuration)system.GetType().GetFields(BindingFlags.NonPublic | BindingFlags.Instance)
+                .First(f => typeof(Configuration).IsAssignableFrom(f.FieldType)).GetValue(system);
+            KeyValueConfigurationCollection settings = process.AppSettings.Settings;
+            settings.Remove(key);
+            settings.Add(key, value);
         }
 
         static string ShiftID()
