@@ -41,7 +41,6 @@ namespace ObdeRo.Tests
             SessionVariables.BLID = "20";
             SessionVariables.EmpID = "1";
             UseAppSetting("ReserveAmtLogPath");
-            Console.Error.WriteLine("H5DBG [" + ConfigurationManager.AppSettings["ReserveAmtLogPath"] + "] name=[" + xJWS.Onboarding.FrmLogon.LoginEmployeeName + "]");
             Sql("INSERT INTO ShiftRegister (ShiftID,Date,OpeningTime,OpenBy,Opening,OpenCashDetailID,Billing,TotalBilling,CashIn,CashOut,CloseStatus,Status,ReserveAmtIn,ReserveAmtOut) " +
                 "VALUES ('S1',@p0,'08:00:00',1,100.00,0,50.00,50.00,0,0,0,1,0,0)", Today);
             Sql("INSERT INTO EmployeeRegister (ShiftID,EmpID,Date,ClockInTime,Billing,TotalBilling,VoidRtn,CashIn,CashOut,ClockOutStatus,Status,OT) " +
@@ -103,9 +102,14 @@ namespace ObdeRo.Tests
             return (T)form.Controls.Find(name, true).Single();
         }
 
+        /// <summary>Runs the named event handler of o (declared on its class or a base class).</summary>
         static void Call(object o, string name, object sender = null)
         {
-            o.GetType().GetMethod(name, BindingFlags.NonPublic | BindingFlags.Public | BindingFlags.Instance).Invoke(o, new[] { sender, EventArgs.Empty });
+            Type t = o.GetType();
+            MethodInfo m = null;
+            for (; m == null && t != null; t = t.BaseType)
+                m = t.GetMethod(name, BindingFlags.NonPublic | BindingFlags.Public | BindingFlags.Instance | BindingFlags.DeclaredOnly);
+            m.Invoke(o, new[] { sender, EventArgs.Empty });
         }
 
         /// <summary>Presses the named button: its Click handler runs with the button as sender.</summary>
