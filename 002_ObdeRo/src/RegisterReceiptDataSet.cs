@@ -28,11 +28,11 @@ namespace ObdeRo
             AddTable("XReport", "Register", "Shift", "OpenDate", "OpenEmp", "OpenAmt", "InvCount",
                 "AmountIn", "SalesTotal", "AmountOut", "ReturnInvNo", "ReturnQty", "ReturnAmt", "Net",
                 "TotalSalesValue", "Discount", "Refund", "Gross", "Adjustment", "Gratuity", "Tax",
-                "Vat", "Card", "Cheque", "Points", "Balance", "CashOut", "CashBalance", "CloseInvNo",
+                "GiftCard", "Cash", "Cheque", "Card", "Balance", "CashOut", "CashBalance", "CloseInvNo",
                 "ReportDate");
             AddTable("ZReport", "Register", "Shift", "ReportDate", "OpenDT", "OpenEmp", "OpenAmt",
                 "CloseDT", "CloseEmp", "InvCount", "AmountIn", "CashSales", "CashInDrawer", "Gross",
-                "Tax", "SalesIncTax", "Vat", "Card", "Cheque", "Points", "Coupon", "TotalTender",
+                "Tax", "SalesIncTax", "GiftCard", "Cash", "Cheque", "Card", "Coupon", "TotalTender",
                 "Refund", "Gratuity", "Tips", "FOC", "Discount", "Return", "Round", "AmountOut",
                 "ClosingBalance");
             AddTable("CateWiseSale", "Category", "Qty", "NetSale");
