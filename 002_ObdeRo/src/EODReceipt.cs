@@ -1,6 +1,5 @@
 using System;
 using System.Data;
-using System.Windows.Forms;
 
 namespace ObdeRo
 {
@@ -8,40 +7,38 @@ namespace ObdeRo
     /// The end-of-day register receipt, shown after End Of Day is saved. Its data and print come
     /// from EndOfDay (GetComData, GetSODDetails, PrintSODReceipt), which already build it.
     /// </summary>
-    public partial class EODReceipt : Form
+    public class EODReceipt : ViewInvoiceRpt
     {
         readonly EndOfDay EOD = new EndOfDay();
 
-        public EODReceipt()
+        public EODReceipt() : base("End Of Day Receipt")
         {
-            InitializeComponent();
         }
 
-        private void EODReceipt_Load(object sender, EventArgs e)
+        protected override void ViewInvoiceRpt_Load(object sender, EventArgs e)
         {
+            // One line per DTREGISTER column: its name and today's end-of-day value, after the company name.
+            DataTable dtShow = ShowFields(EOD.GetSODDetails().Tables["DTREGISTER"]);
             DataTable dtCom = EOD.GetComData().Tables["CompanyDetails"];
             if (dtCom.Rows.Count > 0)
-                LBLCompany.Text = dtCom.Rows[0]["CompanyName"].ToString();
-
-            // One line per DTREGISTER column: its name and today's end-of-day value.
-            DataTable dtReg = EOD.GetSODDetails().Tables["DTREGISTER"];
-            DataTable dtShow = new DataTable();
-            dtShow.Columns.Add("Field");
-            dtShow.Columns.Add("Value");
-            foreach (DataColumn col in dtReg.Columns)
-                dtShow.Rows.Add(col.ColumnName, dtReg.Rows.Count > 0 ? dtReg.Rows[0][col].ToString() : "");
-            dataGridViewEOD.DataSource = dtShow;
+            {
+                DataRow Company = dtShow.NewRow();
+                Company["Field"] = "CompanyName";
+                Company["Value"] = dtCom.Rows[0]["CompanyName"].ToString();
+                dtShow.Rows.InsertAt(Company, 0);
+            }
         }
 
-        private void btnPrint_Click(object sender, EventArgs e)
+        protected override void Print()
         {
             EOD.PrintSODReceipt();
-            Close();
         }
 
-        private void btnCancel_Click(object sender, EventArgs e)
+        protected override void Dispose(bool disposing)
         {
-            Close();
+            if (disposing)
+                EOD.Dispose();
+            base.Dispose(disposing);
         }
     }
 }

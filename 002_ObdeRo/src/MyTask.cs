@@ -14,7 +14,6 @@ namespace ObdeRo
     {
         private System.Windows.Forms.Label label1;
         private System.Windows.Forms.DataGridView DGVTasks;
-        private System.ComponentModel.IContainer components = null;
 
         public MyTask()
         {
@@ -56,20 +55,26 @@ namespace ObdeRo
             return Tasks;
         }
 
-        protected override void Dispose(bool disposing)
+        /// <summary>The read-only task list (this form, EmpTaskPopup).</summary>
+        internal static DataGridView NewTaskGrid()
         {
-            if (disposing && (components != null))
-            {
-                components.Dispose();
-            }
-            base.Dispose(disposing);
+            DataGridView Grid = new DataGridView();
+            ((System.ComponentModel.ISupportInitialize)(Grid)).BeginInit();
+            Grid.AllowUserToAddRows = false;
+            Grid.AllowUserToDeleteRows = false;
+            Grid.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill;
+            Grid.BackgroundColor = System.Drawing.Color.White;
+            Grid.Name = "DGVTasks";
+            Grid.ReadOnly = true;
+            Grid.RowHeadersVisible = false;
+            ((System.ComponentModel.ISupportInitialize)(Grid)).EndInit();
+            return Grid;
         }
 
         private void InitializeComponent()
         {
             this.label1 = new System.Windows.Forms.Label();
-            this.DGVTasks = new System.Windows.Forms.DataGridView();
-            ((System.ComponentModel.ISupportInitialize)(this.DGVTasks)).BeginInit();
+            this.DGVTasks = NewTaskGrid();
             this.SuspendLayout();
             // 
             // label1
@@ -84,14 +89,7 @@ namespace ObdeRo
             // 
             // DGVTasks
             // 
-            this.DGVTasks.AllowUserToAddRows = false;
-            this.DGVTasks.AllowUserToDeleteRows = false;
-            this.DGVTasks.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill;
-            this.DGVTasks.BackgroundColor = System.Drawing.Color.White;
             this.DGVTasks.Dock = System.Windows.Forms.DockStyle.Fill;
-            this.DGVTasks.Name = "DGVTasks";
-            this.DGVTasks.ReadOnly = true;
-            this.DGVTasks.RowHeadersVisible = false;
             this.DGVTasks.TabIndex = 1;
             // 
             // MyTask
@@ -105,7 +103,6 @@ namespace ObdeRo
             this.Name = "MyTask";
             this.Text = "MyTask";
             this.Load += new System.EventHandler(this.MyTask_Load);
-            ((System.ComponentModel.ISupportInitialize)(this.DGVTasks)).EndInit();
             this.ResumeLayout(false);
         }
     }

@@ -19,16 +19,9 @@ namespace ObdeRo
         /// </summary>
         private const string CompanyID = "28";
 
-        private System.Windows.Forms.Panel panel1;
-        private System.Windows.Forms.PictureBox PBLogo;
-        private System.Windows.Forms.Label label1;
-        private System.Windows.Forms.Label LBLPIN;
         private System.Windows.Forms.TextBox TBPIN;
-        private System.Windows.Forms.Label LBLPass;
         private System.Windows.Forms.TextBox TBPass;
-        private System.Windows.Forms.Button BtnLogin;
         private System.Windows.Forms.Label LBLError;
-        private System.ComponentModel.IContainer components = null;
 
         public ObdeRoFrontPage()
         {
@@ -154,132 +147,57 @@ namespace ObdeRo
             this.Close();
         }
 
-        protected override void Dispose(bool disposing)
-        {
-            if (disposing && (components != null))
-            {
-                components.Dispose();
-            }
-            base.Dispose(disposing);
-        }
-
         private void InitializeComponent()
         {
-            this.panel1 = new System.Windows.Forms.Panel();
-            this.PBLogo = new System.Windows.Forms.PictureBox();
-            this.label1 = new System.Windows.Forms.Label();
-            this.LBLPIN = new System.Windows.Forms.Label();
-            this.TBPIN = new System.Windows.Forms.TextBox();
-            this.LBLPass = new System.Windows.Forms.Label();
-            this.TBPass = new System.Windows.Forms.TextBox();
-            this.BtnLogin = new System.Windows.Forms.Button();
-            this.LBLError = new System.Windows.Forms.Label();
-            this.panel1.SuspendLayout();
-            ((System.ComponentModel.ISupportInitialize)(this.PBLogo)).BeginInit();
+            System.Windows.Forms.Panel panel1 = new System.Windows.Forms.Panel();
+            System.Windows.Forms.PictureBox PBLogo = new System.Windows.Forms.PictureBox();
+            System.Windows.Forms.Label label1 = new System.Windows.Forms.Label();
+            this.TBPIN = EmpPopup.SecretBox("TBPIN", 99, 128, this.TBPIN_KeyDown);
+            this.TBPIN.MaxLength = 4;
+            this.TBPass = EmpPopup.SecretBox("TBPass", 99, 168, this.TBPass_KeyDown);
+            System.Windows.Forms.Button BtnLogin = EmpPopup.GreenButton("BtnLogin", "Login", 13, 208, 320, this.BtnLogin_Click);
+            this.LBLError = EmpPopup.ErrorLabel("LBLError", 13, 252, 320, 36);
+            ((System.ComponentModel.ISupportInitialize)(PBLogo)).BeginInit();
             this.SuspendLayout();
             // 
             // panel1
             // 
-            this.panel1.Anchor = System.Windows.Forms.AnchorStyles.None;
-            this.panel1.BackColor = System.Drawing.Color.White;
-            this.panel1.Controls.Add(this.PBLogo);
-            this.panel1.Controls.Add(this.label1);
-            this.panel1.Controls.Add(this.LBLPIN);
-            this.panel1.Controls.Add(this.TBPIN);
-            this.panel1.Controls.Add(this.LBLPass);
-            this.panel1.Controls.Add(this.TBPass);
-            this.panel1.Controls.Add(this.BtnLogin);
-            this.panel1.Controls.Add(this.LBLError);
-            this.panel1.Location = new System.Drawing.Point(12, 12);
-            this.panel1.Name = "panel1";
-            this.panel1.Size = new System.Drawing.Size(346, 300);
-            this.panel1.TabIndex = 0;
+            panel1.Anchor = System.Windows.Forms.AnchorStyles.None;
+            panel1.BackColor = System.Drawing.Color.White;
+            panel1.Controls.Add(PBLogo);
+            panel1.Controls.Add(label1);
+            panel1.Controls.Add(EmpPopup.FieldLabel("LBLPIN", "PIN No : ", 13, 126));
+            panel1.Controls.Add(this.TBPIN);
+            panel1.Controls.Add(EmpPopup.FieldLabel("LBLPass", "Password : ", 13, 166));
+            panel1.Controls.Add(this.TBPass);
+            panel1.Controls.Add(BtnLogin);
+            panel1.Controls.Add(this.LBLError);
+            panel1.Location = new System.Drawing.Point(12, 12);
+            panel1.Name = "panel1";
+            panel1.Size = new System.Drawing.Size(346, 300);
             // 
             // PBLogo
             // 
-            this.PBLogo.Image = global::ObdeRo.Properties.Resources.ObderoLogo;
-            this.PBLogo.Location = new System.Drawing.Point(141, 10);
-            this.PBLogo.Name = "PBLogo";
-            this.PBLogo.Size = new System.Drawing.Size(64, 64);
-            this.PBLogo.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom;
-            this.PBLogo.TabIndex = 0;
-            this.PBLogo.TabStop = false;
+            PBLogo.Image = global::ObdeRo.Properties.Resources.ObderoLogo;
+            PBLogo.Location = new System.Drawing.Point(141, 10);
+            PBLogo.Name = "PBLogo";
+            PBLogo.Size = new System.Drawing.Size(64, 64);
+            PBLogo.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom;
+            PBLogo.TabStop = false;
             // 
             // label1
             // 
-            this.label1.Font = new System.Drawing.Font("Microsoft Sans Serif", 15.25F);
-            this.label1.Location = new System.Drawing.Point(13, 80);
-            this.label1.Name = "label1";
-            this.label1.Size = new System.Drawing.Size(320, 33);
-            this.label1.TabIndex = 1;
-            this.label1.Text = "Employee Login";
-            this.label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter;
-            // 
-            // LBLPIN
-            // 
-            this.LBLPIN.Font = new System.Drawing.Font("Microsoft Sans Serif", 8.25F, System.Drawing.FontStyle.Bold);
-            this.LBLPIN.Location = new System.Drawing.Point(13, 126);
-            this.LBLPIN.Name = "LBLPIN";
-            this.LBLPIN.Size = new System.Drawing.Size(80, 30);
-            this.LBLPIN.TabIndex = 2;
-            this.LBLPIN.Text = "PIN No : ";
-            this.LBLPIN.TextAlign = System.Drawing.ContentAlignment.MiddleCenter;
-            // 
-            // TBPIN
-            // 
-            this.TBPIN.Font = new System.Drawing.Font("Microsoft Sans Serif", 10.25F, System.Drawing.FontStyle.Bold);
-            this.TBPIN.Location = new System.Drawing.Point(99, 128);
-            this.TBPIN.MaxLength = 4;
-            this.TBPIN.Name = "TBPIN";
-            this.TBPIN.PasswordChar = '*';
-            this.TBPIN.Size = new System.Drawing.Size(218, 23);
-            this.TBPIN.TabIndex = 3;
-            this.TBPIN.KeyDown += new System.Windows.Forms.KeyEventHandler(this.TBPIN_KeyDown);
-            // 
-            // LBLPass
-            // 
-            this.LBLPass.Font = new System.Drawing.Font("Microsoft Sans Serif", 8.25F, System.Drawing.FontStyle.Bold);
-            this.LBLPass.Location = new System.Drawing.Point(13, 166);
-            this.LBLPass.Name = "LBLPass";
-            this.LBLPass.Size = new System.Drawing.Size(80, 30);
-            this.LBLPass.TabIndex = 4;
-            this.LBLPass.Text = "Password : ";
-            this.LBLPass.TextAlign = System.Drawing.ContentAlignment.MiddleCenter;
-            // 
-            // TBPass
-            // 
-            this.TBPass.Font = new System.Drawing.Font("Microsoft Sans Serif", 10.25F, System.Drawing.FontStyle.Bold);
-            this.TBPass.Location = new System.Drawing.Point(99, 168);
-            this.TBPass.Name = "TBPass";
-            this.TBPass.PasswordChar = '*';
-            this.TBPass.Size = new System.Drawing.Size(218, 23);
-            this.TBPass.TabIndex = 5;
-            this.TBPass.KeyDown += new System.Windows.Forms.KeyEventHandler(this.TBPass_KeyDown);
+            label1.Font = new System.Drawing.Font("Microsoft Sans Serif", 15.25F);
+            label1.Location = new System.Drawing.Point(13, 80);
+            label1.Name = "label1";
+            label1.Size = new System.Drawing.Size(320, 33);
+            label1.Text = "Employee Login";
+            label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter;
             // 
             // BtnLogin
             // 
-            this.BtnLogin.BackColor = System.Drawing.Color.LimeGreen;
-            this.BtnLogin.FlatAppearance.BorderSize = 0;
-            this.BtnLogin.FlatStyle = System.Windows.Forms.FlatStyle.Flat;
-            this.BtnLogin.Font = new System.Drawing.Font("Microsoft Sans Serif", 9.25F, System.Drawing.FontStyle.Bold);
-            this.BtnLogin.ForeColor = System.Drawing.Color.White;
-            this.BtnLogin.Location = new System.Drawing.Point(13, 208);
-            this.BtnLogin.Name = "BtnLogin";
-            this.BtnLogin.Size = new System.Drawing.Size(320, 36);
-            this.BtnLogin.TabIndex = 6;
-            this.BtnLogin.Text = "Login";
-            this.BtnLogin.UseVisualStyleBackColor = false;
-            this.BtnLogin.Click += new System.EventHandler(this.BtnLogin_Click);
-            // 
-            // LBLError
-            // 
-            this.LBLError.Font = new System.Drawing.Font("Microsoft Sans Serif", 8.25F, System.Drawing.FontStyle.Bold);
-            this.LBLError.ForeColor = System.Drawing.Color.Red;
-            this.LBLError.Location = new System.Drawing.Point(13, 252);
-            this.LBLError.Name = "LBLError";
-            this.LBLError.Size = new System.Drawing.Size(320, 36);
-            this.LBLError.TabIndex = 7;
-            this.LBLError.TextAlign = System.Drawing.ContentAlignment.TopCenter;
+            BtnLogin.FlatAppearance.BorderSize = 0;
+            BtnLogin.Font = new System.Drawing.Font("Microsoft Sans Serif", 9.25F, System.Drawing.FontStyle.Bold);
             // 
             // ObdeRoFrontPage
             // 
@@ -287,16 +205,14 @@ namespace ObdeRo
             this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
             this.BackColor = System.Drawing.Color.FromArgb(((int)(((byte)(0)))), ((int)(((byte)(188)))), ((int)(((byte)(212)))));
             this.ClientSize = new System.Drawing.Size(370, 324);
-            this.Controls.Add(this.panel1);
+            this.Controls.Add(panel1);
             this.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle;
             this.MaximizeBox = false;
             this.Name = "ObdeRoFrontPage";
             this.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen;
             this.Text = "Login";
             this.Load += new System.EventHandler(this.ObdeRoFrontPage_Load);
-            this.panel1.ResumeLayout(false);
-            this.panel1.PerformLayout();
-            ((System.ComponentModel.ISupportInitialize)(this.PBLogo)).EndInit();
+            ((System.ComponentModel.ISupportInitialize)(PBLogo)).EndInit();
             this.ResumeLayout(false);
         }
     }

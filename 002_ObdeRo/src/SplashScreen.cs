@@ -12,9 +12,15 @@ namespace ObdeRo
         private Label LBLMessage;
         private ProgressBar progressBar1;
 
-        public SplashScreen()
+        public SplashScreen() : this("Syncing Data, Please Wait....")
+        {
+        }
+
+        /// <summary>The same box with another message (FormWait).</summary>
+        protected SplashScreen(string Message)
         {
             InitializeComponent();
+            this.LBLMessage.Text = Message;
         }
 
         /// <summary>
@@ -49,7 +55,6 @@ namespace ObdeRo
             this.LBLMessage.Location = new Point(12, 20);
             this.LBLMessage.Name = "LBLMessage";
             this.LBLMessage.Size = new Size(326, 25);
-            this.LBLMessage.Text = "Syncing Data, Please Wait....";
             this.LBLMessage.TextAlign = ContentAlignment.MiddleCenter;
             // 
             // progressBar1
@@ -66,10 +71,10 @@ namespace ObdeRo
             this.Controls.Add(this.LBLMessage);
             this.Controls.Add(this.progressBar1);
             this.FormBorderStyle = FormBorderStyle.None;
-            this.Name = "SplashScreen";
+            this.Name = GetType().Name;
             this.ShowInTaskbar = false;
             this.StartPosition = FormStartPosition.CenterScreen;
-            this.Text = "SplashScreen";
+            this.Text = GetType().Name;
             this.TopMost = true;
             this.ResumeLayout(false);
         }

@@ -9,7 +9,7 @@ namespace ObdeRo
             if (disposing)
             {
                 if (components != null) components.Dispose();
-                ZRpt.Dispose();
+                if (ZRpt != null) ZRpt.Dispose();
             }
             base.Dispose(disposing);
         }

@@ -10,28 +10,50 @@ namespace ObdeRo
     /// </summary>
     public partial class ViewInvoiceRpt : Form
     {
-        readonly ViewZRpt ZRpt = new ViewZRpt();
+        readonly ViewZRpt ZRpt;
 
         public ViewInvoiceRpt()
         {
+            ZRpt = new ViewZRpt();
             InitializeComponent();
         }
 
-        private void ViewInvoiceRpt_Load(object sender, EventArgs e)
+        /// <summary>
+        /// The same field/value list under another title (EODReceipt); the lines and the print
+        /// are that form's own.
+        /// </summary>
+        protected ViewInvoiceRpt(string Title)
+        {
+            InitializeComponent();
+            LBLInvRptName.Text = Title;
+        }
+
+        protected virtual void ViewInvoiceRpt_Load(object sender, EventArgs e)
         {
             // One line per XReport column: its name and today's value (empty when no sales today).
-            DataTable dtX = ZRpt.GetXDetails().Tables["XReport"];
+            ShowFields(ZRpt.GetXDetails().Tables["XReport"]);
+        }
+
+        /// <summary>Lists one line per column of DT: its name and its value in the first row.</summary>
+        protected DataTable ShowFields(DataTable DT)
+        {
             DataTable dtShow = new DataTable();
             dtShow.Columns.Add("Field");
             dtShow.Columns.Add("Value");
-            foreach (DataColumn col in dtX.Columns)
-                dtShow.Rows.Add(col.ColumnName, dtX.Rows.Count > 0 ? dtX.Rows[0][col].ToString() : "");
+            foreach (DataColumn col in DT.Columns)
+                dtShow.Rows.Add(col.ColumnName, DT.Rows.Count > 0 ? DT.Rows[0][col].ToString() : "");
             dataGridViewX.DataSource = dtShow;
+            return dtShow;
+        }
+
+        protected virtual void Print()
+        {
+            ZRpt.PrintXReceipt();
         }
 
         private void btnPrint_Click(object sender, EventArgs e)
         {
-            ZRpt.PrintXReceipt();
+            Print();
             Close();
         }
 

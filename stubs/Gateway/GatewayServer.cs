@@ -3,13 +3,14 @@
 // form-encoded request and answers the form-encoded reply that xGateway.Transaction.Response
 // parses, computed from the request:
 //   - xKey missing                          -> xResult=E "Required: xKey"
-//   - cc:sale / cc:authonly / cc:credit     -> amount must be > 0; amounts of 1000.00 or more are
+//   - cc:sale / cc:credit                   -> amount must be > 0; amounts of 1000.00 or more are
 //                                              declined ("Amount Over Limit"), others approved
-//   - cc:refund / cc:void / cc:capture ...  -> need the xRefNum of an earlier approval here; a
-//                                              refund may not exceed the original amount
+//   - cc:refund / cc:void / cc:capture /    -> need the xRefNum of an earlier approval here; a
+//     cc:voidrefund / cc:voidrelease           refund may not exceed the original amount
 //   - any other command                     -> xResult=E "Unsupported Command"
 // Every reply carries xResult, xStatus and a rising xRefNum (so the client never starts its
-// recovery) and echoes xInvoice and xCommand.
+// recovery) and echoes xInvoice and xCommand; an approval adds xAuthCode, xAuthAmount and the
+// masked xCardNum.
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -24,10 +25,11 @@ namespace Stubs.Gateway
 {
     public sealed class GatewayServer : IDisposable
     {
-        public const decimal DeclineFromAmount = 1000.00m;
+        const decimal DeclineFromAmount = 1000.00m;
 
-        static readonly string[] AmountCommands = { "cc:sale", "cc:authonly", "cc:credit" };
-        static readonly string[] ReferenceCommands = { "cc:refund", "cc:void", "cc:capture", "cc:voidrefund", "cc:voidrelease", "cc:adjust" };
+        // The commands of Request.QuickSale/QuickCredit and QuickRefund/QuickVoid/QuickCapture/QuickVoidRefund/QuickVoidRelease.
+        static readonly string[] AmountCommands = { "cc:sale", "cc:credit" };
+        static readonly string[] ReferenceCommands = { "cc:refund", "cc:void", "cc:capture", "cc:voidrefund", "cc:voidrelease" };
 
         readonly HttpListener listener = new HttpListener();
         readonly Thread worker;
@@ -36,20 +38,20 @@ namespace Stubs.Gateway
         long lastRefNum = 100000000;
         int requestCount;
 
-        /// <summary>Starts listening on 127.0.0.1; port 0 picks a free port.</summary>
-        public GatewayServer(int port = 0)
+        /// <summary>Starts listening on 127.0.0.1 on a free port.</summary>
+        public GatewayServer()
         {
-            Port = port != 0 ? port : FreePort();
+            port = FreePort();
             listener.Prefixes.Add(BaseUrl);
             listener.Start();
             worker = new Thread(Serve) { IsBackground = true, Name = "GatewayServer" };
             worker.Start();
         }
 
-        public int Port { get; }
+        readonly int port;
 
-        /// <summary>Base address, e.g. "http://127.0.0.1:59080/"; requests go to any path ending in "gateway".</summary>
-        public string BaseUrl => "http://127.0.0.1:" + Port + "/";
+        /// <summary>Base address, e.g. "http://127.0.0.1:59080/", for the xGatewayURL_* settings.</summary>
+        public string BaseUrl => "http://127.0.0.1:" + port + "/";
 
         /// <summary>Number of gateway requests received.</summary>
         public int RequestCount => Volatile.Read(ref requestCount);
@@ -78,12 +80,6 @@ namespace Stubs.Gateway
         void Handle(HttpListenerContext context)
         {
             var response = context.Response;
-            if (context.Request.HttpMethod != "POST" || !context.Request.Url.AbsolutePath.TrimEnd('/').EndsWith("gateway", StringComparison.OrdinalIgnoreCase))
-            {
-                response.StatusCode = 404;
-                response.Close();
-                return;
-            }
             Interlocked.Increment(ref requestCount);
             string body;
             using (var reader = new StreamReader(context.Request.InputStream, Encoding.UTF8))
@@ -97,7 +93,7 @@ namespace Stubs.Gateway
         }
 
         /// <summary>The reply fields for one request.</summary>
-        public List<KeyValuePair<string, string>> Answer(Dictionary<string, string> request)
+        List<KeyValuePair<string, string>> Answer(Dictionary<string, string> request)
         {
             string Get(string name) => request.TryGetValue(name, out var value) ? value : "";
             string command = Get("xCommand").ToLowerInvariant();
@@ -142,30 +138,15 @@ namespace Stubs.Gateway
             {
                 Add("xAuthCode", (refNum % 1000000).ToString("000000", CultureInfo.InvariantCulture));
                 Add("xAuthAmount", amount.ToString("0.00", CultureInfo.InvariantCulture));
-                string card = CardNumber(Get("xCardNum"), Get("xMagstripe"));
+                string card = Get("xCardNum");
                 if (card.Length >= 5)
-                {
                     Add("xMaskedCardNumber", card.Substring(0, 1) + new string('x', card.Length - 5) + card.Substring(card.Length - 4));
-                    Add("xToken", "tok" + refNum.ToString(CultureInfo.InvariantCulture));
-                }
-                Add("xBatch", "1");
             }
             return reply;
         }
 
-        /// <summary>Card number as sent, or read from track 2 (before '=') / track 1 (between %B and ^).</summary>
-        static string CardNumber(string cardNum, string magstripe)
-        {
-            if (cardNum != "") return new string(cardNum.Where(char.IsDigit).ToArray());
-            int caret = magstripe.IndexOf('^');
-            if (magstripe.StartsWith("%B") && caret > 2) return magstripe.Substring(2, caret - 2);
-            int equals = magstripe.IndexOf('=');
-            if (equals > 0) return new string(magstripe.Substring(0, equals).Where(char.IsDigit).ToArray());
-            return "";
-        }
-
         /// <summary>Parses "a=1&amp;b=x+y" (form encoding) into a case-insensitive dictionary.</summary>
-        public static Dictionary<string, string> Decode(string body)
+        static Dictionary<string, string> Decode(string body)
         {
             var fields = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
             foreach (string pair in body.Split(new[] { '&' }, StringSplitOptions.RemoveEmptyEntries))

@@ -50,8 +50,6 @@ namespace PaymentEngine.xTransaction
         public Response ProcessOutOfScope()
         {
             Response response = new Response();
-            response.xCommand = xCommand;
-            response.xInvoice = xInvoice ?? "";
             bool approved = xAmount > 0 || (xAmount == 0 && xRefNum != 0);
             if (!approved)
             {
@@ -87,16 +85,12 @@ namespace PaymentEngine.xTransaction
         public string xResult = "";
         public string xStatus = "";
         public string xError = "";
-        public string xCommand = "";
         public string xRefNum = "";
         public string xAuthCode = "";
         public string xAuthAmount = "";
-        public string xToken = "";
         public string xMaskedCardNumber = "";
         public string xCardType = "";
         public string xExp = "";
         public string xName = "";
-        public string xBatch = "";
-        public string xInvoice = "";
     }
 }

@@ -16,30 +16,18 @@ namespace Stubs.Smtp
         readonly Thread thread;
         int count;
 
-        /// <summary>Listens on 127.0.0.1:port (0 = a free port) and stores messages in folder.</summary>
+        /// <summary>Listens on 127.0.0.1:port and stores messages in folder.</summary>
         public SmtpSink(int port, string folder)
         {
             Folder = folder;
             Directory.CreateDirectory(folder);
             listener = new TcpListener(IPAddress.Loopback, port);
             listener.Start();
-            Port = ((IPEndPoint)listener.LocalEndpoint).Port;
             thread = new Thread(Run) { IsBackground = true };
             thread.Start();
         }
 
-        public int Port { get; private set; }
-        public string Folder { get; private set; }
-
-        /// <summary>Runs a sink until the process ends: mono csharp can call it from the shell.</summary>
-        public static void RunForever(int port, string folder)
-        {
-            using (new SmtpSink(port, folder))
-            {
-                Console.WriteLine("SMTP sink on 127.0.0.1:" + port + ", mail in " + Path.GetFullPath(folder));
-                Thread.Sleep(Timeout.Infinite);
-            }
-        }
+        readonly string Folder;
 
         void Run()
         {

@@ -1,7 +1,6 @@
 // Stand-in for Microsoft Sync Framework 2.1 (Microsoft.Synchronization, .Data, .Data.SqlServer,
 // .Data.SqlServerCe) and the sync server. Provisioning remembers the scopes of each store (by its
-// connection string) for this process; SyncOrchestrator.Synchronize() returns statistics and moves
-// no rows. The SqlConnection handed in is never opened.
+// connection string) for this process; SyncOrchestrator.Synchronize() moves no rows. The SqlConnection handed in is never opened.
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -17,14 +16,6 @@ namespace Microsoft.Synchronization
 
     public class SyncOperationStatistics
     {
-        public DateTime SyncStartTime { get; internal set; }
-        public DateTime SyncEndTime { get; internal set; }
-        public int UploadChangesTotal { get; internal set; }
-        public int UploadChangesApplied { get; internal set; }
-        public int UploadChangesFailed { get; internal set; }
-        public int DownloadChangesTotal { get; internal set; }
-        public int DownloadChangesApplied { get; internal set; }
-        public int DownloadChangesFailed { get; internal set; }
     }
 
     public class SyncOrchestrator
@@ -36,10 +27,7 @@ namespace Microsoft.Synchronization
         /// <summary>There is no sync server: no change is found on either side, so none is moved.</summary>
         public SyncOperationStatistics Synchronize()
         {
-            if (LocalProvider == null || RemoteProvider == null)
-                throw new InvalidOperationException("LocalProvider and RemoteProvider must be set before Synchronize.");
-            DateTime start = DateTime.Now;
-            return new SyncOperationStatistics { SyncStartTime = start, SyncEndTime = DateTime.Now };
+            return new SyncOperationStatistics();
         }
     }
 }
@@ -48,8 +36,6 @@ namespace Microsoft.Synchronization.Data
 {
     public class DbSyncTableDescription
     {
-        public DbSyncTableDescription(string tableName) { UnquotedGlobalName = tableName; }
-        public string UnquotedGlobalName { get; set; }
     }
 
     public class DbSyncScopeDescription
@@ -68,15 +54,12 @@ namespace Microsoft.Synchronization.Data
 
     public class DbApplyChangeFailedEventArgs : EventArgs
     {
-        public DbApplyChangeFailedEventArgs(DbSyncConflict conflict, Exception error) { Conflict = conflict; Error = error; }
         public DbSyncConflict Conflict { get; private set; }
         public Exception Error { get; private set; }
     }
 
     public abstract class RelationalSyncProvider : SyncProvider
     {
-        protected RelationalSyncProvider(string scopeName) { ScopeName = scopeName; }
-        public string ScopeName { get; set; }
         /// <summary>Raised when a row cannot be applied; no rows are applied here, so it is never raised.</summary>
         public event EventHandler<DbApplyChangeFailedEventArgs> ApplyChangeFailed;
     }
@@ -125,8 +108,7 @@ namespace Microsoft.Synchronization.Data.SqlServer
 {
     public class SqlSyncProvider : RelationalSyncProvider
     {
-        public SqlSyncProvider(string scopeName, SqlConnection connection) : base(scopeName) { Connection = connection; }
-        public SqlConnection Connection { get; set; }
+        public SqlSyncProvider(string scopeName, SqlConnection connection) { }
     }
 
     public static class SqlSyncDescriptionBuilder
@@ -138,7 +120,7 @@ namespace Microsoft.Synchronization.Data.SqlServer
 
         public static DbSyncTableDescription GetDescriptionForTable(string tableName, SqlConnection connection)
         {
-            return new DbSyncTableDescription(tableName);
+            return new DbSyncTableDescription();
         }
     }
 
@@ -168,8 +150,7 @@ namespace Microsoft.Synchronization.Data.SqlServerCe
 {
     public class SqlCeSyncProvider : RelationalSyncProvider
     {
-        public SqlCeSyncProvider(string scopeName, SqlCeConnection connection) : base(scopeName) { Connection = connection; }
-        public SqlCeConnection Connection { get; set; }
+        public SqlCeSyncProvider(string scopeName, SqlCeConnection connection) { }
     }
 
     public class SqlCeSyncScopeProvisioning

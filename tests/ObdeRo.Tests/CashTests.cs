@@ -1,17 +1,15 @@
 using System;
-using System.Collections;
 using System.Collections.Generic;
 using System.Collections.Specialized;
 using System.Configuration;
-using System.Configuration.Internal;
 using System.Data;
 using System.IO;
 using System.Linq;
-using System.Reflection;
 using System.Windows.Forms;
 using ObdeRo.App_Code;
 using ObdeRo.RegistersAccount;
 using Xunit;
+using static ObdeRo.Tests.TestEnv;
 
 namespace ObdeRo.Tests
 {
@@ -23,73 +21,23 @@ namespace ObdeRo.Tests
     /// </summary>
     public class CashTests : IDisposable
     {
-        static readonly string Today = DateTime.Now.ToString("MM/dd/yyyy");
-        readonly string dir;
-        readonly string savedCwd = Directory.GetCurrentDirectory();
+        readonly TestEnv env = new TestEnv(sampleRows: true);
 
         public CashTests()
         {
-            dir = Path.Combine(Path.GetTempPath(), "obdero-h5-" + Guid.NewGuid().ToString("N"));
-            Directory.CreateDirectory(Path.Combine(dir, "Files"));
-            Directory.SetCurrentDirectory(dir);
-            string path = Path.Combine(dir, "RMSWebCE.sdf");
-            SQLCEHelper.filepath = path;
-            typeof(SQLCEHelper).GetField("SqlCEConnString", BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, "Data Source=" + path);
-            LocalDatabase.EnsureCreated();
-            Stubs.SampleData.Load(path);
             SessionVariables.OrgID = "28";
             SessionVariables.BLID = "20";
             SessionVariables.EmpID = "1";
-            UseAppSetting("ReserveAmtLogPath");
             Sql("INSERT INTO ShiftRegister (ShiftID,Date,OpeningTime,OpenBy,Opening,OpenCashDetailID,Billing,TotalBilling,CashIn,CashOut,CloseStatus,Status,ReserveAmtIn,ReserveAmtOut) " +
                 "VALUES ('S1',@p0,'08:00:00',1,100.00,0,50.00,50.00,0,0,0,1,0,0)", Today);
             Sql("INSERT INTO EmployeeRegister (ShiftID,EmpID,Date,ClockInTime,Billing,TotalBilling,VoidRtn,CashIn,CashOut,ClockOutStatus,Status,OT) " +
-                "VALUES (@p1,1,@p0,'08:00:00',0,0,0,0,0,0,1,0)", Today, ShiftID());
+                "VALUES (@p1,1,@p0,'08:00:00',0,0,0,0,0,0,1,0)", Today, Rows("SELECT MAX(ID) AS ID FROM ShiftRegister").Rows[0]["ID"].ToString());
             Sql("UPDATE SafeAmt SET CurrAmt=500.00, Curr100=3, Curr20=10");
         }
 
         public void Dispose()
         {
-            foreach (Form f in new ArrayList(Application.OpenForms))
-                f.Dispose();
-            Directory.SetCurrentDirectory(savedCwd);
-            try { Directory.Delete(dir, true); } catch (IOException) { }
-        }
-
-        #region helpers
-        static void Sql(string text, params object[] values)
-        {
-            Assert.Equal(1, SQLCEParamHelper.Execute(text, values));
-        }
-
-        static DataTable Rows(string text, params object[] values)
-        {
-            return SQLCEParamHelper.GetTable(text, values);
-        }
-
-        /// <summary>
-        /// Gives the running process the App.config value of key: the runner does not load the
-        /// test assembly's config file, and Mono builds AppSettings afresh from the process
-        /// configuration on every read, so the value goes into that configuration.
-        /// </summary>
-        static void UseAppSetting(string key)
-        {
-            string file = typeof(CashTests).Assembly.Location + ".config";
-            Configuration mapped = ConfigurationManager.OpenMappedExeConfiguration(new ExeConfigurationFileMap { ExeConfigFilename = file }, ConfigurationUserLevel.None);
-            string value = mapped.AppSettings.Settings[key].Value;
-            ConfigurationManager.GetSection("appSettings");
-            object system = typeof(ConfigurationManager).GetFields(BindingFlags.NonPublic | BindingFlags.Static)
-                .Select(f => f.GetValue(null)).First(v => v is IInternalConfigSystem);
-            Configuration process = (Configuration)system.GetType().GetFields(BindingFlags.NonPublic | BindingFlags.Instance)
-                .First(f => typeof(Configuration).IsAssignableFrom(f.FieldType)).GetValue(system);
-            KeyValueConfigurationCollection settings = process.AppSettings.Settings;
-            settings.Remove(key);
-            settings.Add(key, value);
-        }
-
-        static string ShiftID()
-        {
-            return Rows("SELECT MAX(ID) AS ID FROM ShiftRegister").Rows[0]["ID"].ToString();
+            env.Dispose();
         }
 
         static decimal Dec(object value)
@@ -97,102 +45,22 @@ namespace ObdeRo.Tests
             return Convert.ToDecimal(value);
         }
 
-        static T Ctl<T>(Control form, string name) where T : Control
-        {
-            return (T)form.Controls.Find(name, true).Single();
-        }
-
-        /// <summary>Runs the named event handler of o (declared on its class or a base class).</summary>
-        static void Call(object o, string name, object sender = null)
-        {
-            Type t = o.GetType();
-            MethodInfo m = null;
-            for (; m == null && t != null; t = t.BaseType)
-                m = t.GetMethod(name, BindingFlags.NonPublic | BindingFlags.Public | BindingFlags.Instance | BindingFlags.DeclaredOnly);
-            m.Invoke(o, new[] { sender, EventArgs.Empty });
-        }
-
-        /// <summary>Presses the named button: its Click handler runs with the button as sender.</summary>
-        static void Tap(Control form, string handler, string button, int times = 1)
-        {
-            for (int i = 0; i < times; i++)
-                Call(form, handler, Ctl<Button>(form, button));
-        }
-
-        /// <summary>
-        /// Answers the modal windows opened while a step runs: a form of a watched type goes to its
-        /// handler (run after the timer tick), every message box is noted and answered with the
-        /// given answer. The timer ticks inside the modal loops.
-        /// </summary>
-        sealed class Dialogs : IDisposable
-        {
-            readonly Timer timer = new Timer { Interval = 100 };
-            readonly Dictionary<Type, Action<Form>> handlers = new Dictionary<Type, Action<Form>>();
-            readonly HashSet<Form> handled = new HashSet<Form>();
-            public readonly List<string> Messages = new List<string>();
-            public Func<string, DialogResult> Answer = message => DialogResult.Yes;
-
-            public Dialogs()
-            {
-                timer.Tick += Tick;
-                timer.Start();
-            }
-
-            public Dialogs On<T>(Action<T> handler) where T : Form
-            {
-                handlers[typeof(T)] = f => handler((T)f);
-                return this;
-            }
-
-            void Tick(object sender, EventArgs e)
-            {
-                foreach (Form f in new ArrayList(Application.OpenForms))
-                {
-                    if (!f.Visible || !f.Modal || handled.Contains(f))
-                        continue;
-                    handled.Add(f);
-                    Action<Form> handler;
-                    if (handlers.TryGetValue(f.GetType(), out handler))
-                        f.BeginInvoke((Action)(() => handler(f)));
-                    else if (f is xJWS.Onboarding.FrmMessageCommon)
-                    {
-                        Messages.Add(f.Controls.OfType<Label>().First().Text);
-                        f.DialogResult = DialogResult.OK;
-                    }
-                    else if (f.GetType().FullName.Contains("MessageBox"))
-                    {
-                        FieldInfo text = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic | BindingFlags.Instance);
-                        string message = text != null ? (string)text.GetValue(f) : f.Text;
-                        Messages.Add(message);
-                        f.DialogResult = Answer(message);
-                    }
-                }
-            }
-
-            public void Dispose()
-            {
-                timer.Stop();
-                timer.Dispose();
-            }
-        }
-        #endregion
-
         [Fact]
         public void Register_cash_in_and_out_from_the_sales_screen_moves_shift_and_employee_totals()
         {
-            using (var dialogs = new Dialogs().On<CashInOut>(f =>
+            using (var dialogs = new Dialogs { Answer = m => DialogResult.Yes }.On<CashInOut>(f =>
             {
-                Call(f, "BtnFromRegister_Click");
+                Click(f, "BtnFromRegister_Click");
                 Tap(f, "Counter_Increament", "BtnIncrease_20");
-                Call(f, "BtnOutCount_Click");
+                Click(f, "BtnOutCount_Click");
                 Tap(f, "CounterOut_Increament", "BtnIncreaseOut_5");
-                Ctl<TextBox>(f, "TBReason").Text = "Float top-up";
-                Call(f, "BtnSubmit_Click");
+                Field<TextBox>(f, "TBReason").Text = "Float top-up";
+                Click(f, "BtnSubmit_Click");
                 f.Close();
             }))
             {
                 SaleFrontPage sale = new SaleFrontPage();
-                Call(sale, "LBCashOut_Click");
+                Click(sale, "LBCashOut_Click");
                 Assert.Contains(dialogs.Messages, m => m.StartsWith("Direct In-Out Record Successfully Saved"));
             }
 
@@ -214,13 +82,13 @@ namespace ObdeRo.Tests
         public void Safe_out_lowers_the_safe_amount_and_its_note_counts()
         {
             CashInOut form = new CashInOut();
-            using (var dialogs = new Dialogs())
+            using (var dialogs = new Dialogs { Answer = m => DialogResult.Yes })
             {
                 form.Show();
-                Call(form, "BtnOutCount_Click");
+                Click(form, "BtnOutCount_Click");
                 Tap(form, "CounterOut_Increament", "BtnIncreaseOut_100");
-                Ctl<TextBox>(form, "TBReason").Text = "To register";
-                Call(form, "BtnSubmit_Click");
+                Field<TextBox>(form, "TBReason").Text = "To register";
+                Click(form, "BtnSubmit_Click");
                 Assert.Contains(dialogs.Messages, m => m.StartsWith("Updation Record Successfully Saved And Safe Amount Update Successfully"));
             }
             DataRow safe = Rows("SELECT * FROM SafeAmt").Rows[0];
@@ -239,16 +107,16 @@ namespace ObdeRo.Tests
         public void Safe_out_is_refused(int hundreds, string reason, string message)
         {
             CashInOut form = new CashInOut();
-            using (var dialogs = new Dialogs())
+            using (var dialogs = new Dialogs { Answer = m => DialogResult.Yes })
             {
                 form.Show();
                 // Back to Safe after another mode, through the Safe button.
-                Call(form, "BtnFromReserve_Click");
-                Call(form, "btnFromSafe_Click");
-                Call(form, "BtnOutCount_Click");
+                Click(form, "BtnFromReserve_Click");
+                Click(form, "btnFromSafe_Click");
+                Click(form, "BtnOutCount_Click");
                 Tap(form, "CounterOut_Increament", "BtnIncreaseOut_100", hundreds);
-                Ctl<TextBox>(form, "TBReason").Text = reason;
-                Call(form, "BtnSubmit_Click");
+                Field<TextBox>(form, "TBReason").Text = reason;
+                Click(form, "BtnSubmit_Click");
                 Assert.Contains(dialogs.Messages, m => m.StartsWith(message));
             }
             Assert.Equal(0, Rows("SELECT * FROM SafeAmtInOut").Rows.Count);
@@ -258,27 +126,27 @@ namespace ObdeRo.Tests
         [Fact]
         public void Reserve_fund_add_and_withdraw_change_the_reserve_and_write_the_log()
         {
-            using (var dialogs = new Dialogs())
+            using (var dialogs = new Dialogs { Answer = m => DialogResult.Yes })
             {
                 // Two 100s in.
                 ReserveAmount window = new ReserveAmount();
                 window.Show();
-                Control screen = Ctl<Panel>(window, "PnlHost").Controls[0];
+                Control screen = Field<Panel>(window, "PnlHost").Controls[0];
                 Tap(screen, "Counter_Increament", "BtnIncrease_100", 2);
-                Ctl<TextBox>(screen, "TBUpdationReason").Text = "Change fund";
-                Call(screen, "BtnSubmit_Click");
+                Field<TextBox>(screen, "TBUpdationReason").Text = "Change fund";
+                Click(screen, "BtnSubmit_Click");
                 Assert.Equal(200m, Dec(Rows("SELECT CurrAmt FROM ReserveAmt").Rows[0][0]));
-                Assert.Equal("200", Ctl<TextBox>(screen, "TBPreAmt").Text);
+                Assert.Equal(200m, Dec(Field<TextBox>(screen, "TBPreAmt").Text));
                 window.Close();
 
                 // One 50 out, in the window opened again.
                 window = new ReserveAmount();
                 window.Show();
-                screen = Ctl<Panel>(window, "PnlHost").Controls[0];
-                Call(screen, "BtnOutCount_Click");
+                screen = Field<Panel>(window, "PnlHost").Controls[0];
+                Click(screen, "BtnOutCount_Click");
                 Tap(screen, "CounterOut_Enable", "btnOut_50");
                 Tap(screen, "CounterOut_Increament", "BtnIncreaseOut_50");
-                Call(screen, "BtnSubmit_Click");
+                Click(screen, "BtnSubmit_Click");
                 Assert.Equal(new[] { "Entered Amount sucessfully added to cashier fund!", "Withdrawn Amount sucessfully removed from cashier fund!" }, dialogs.Messages);
             }
             Assert.Equal(150m, Dec(Rows("SELECT CurrAmt FROM ReserveAmt").Rows[0][0]));
@@ -298,16 +166,16 @@ namespace ObdeRo.Tests
         public void Reserve_and_safe_counts_store_their_totals_and_hand_them_back()
         {
             var raised = new List<string>();
-            using (var dialogs = new Dialogs())
+            using (var dialogs = new Dialogs { Answer = m => DialogResult.Yes })
             {
                 ReserveAmtCount reserve = new ReserveAmtCount(new CashInHand());
                 reserve.UpdateEventHandler += (s, a) => raised.Add("reserve");
                 reserve.Show();
-                Ctl<TextBox>(reserve, "TBCount_100").Text = "1";
-                Ctl<TextBox>(reserve, "TBCount_20").Text = "2";
-                Ctl<TextBox>(reserve, "txtEndOfDay").Text = "140";
-                var sources = Ctl<Microsoft.Reporting.WinForms.ReportViewer>(reserve, "reportViewer1").LocalReport.DataSources;
-                Call(reserve, "btnOK_Click");
+                Field<TextBox>(reserve, "TBCount_100").Text = "1";
+                Field<TextBox>(reserve, "TBCount_20").Text = "2";
+                Field<TextBox>(reserve, "txtEndOfDay").Text = "140";
+                var sources = Field<Microsoft.Reporting.WinForms.ReportViewer>(reserve, "reportViewer1").LocalReport.DataSources;
+                Click(reserve, "btnOK_Click");
                 Assert.Equal(140m, SessionVariables.ReserveAmtValue);
                 DataTable receipt = (DataTable)sources.Cast<Microsoft.Reporting.WinForms.ReportDataSource>().Single(d => d.Name == "DataSet2").Value;
                 Assert.Equal("140", receipt.Rows[0][receipt.Columns.Count - 1].ToString().Replace(".00", ""));
@@ -316,9 +184,9 @@ namespace ObdeRo.Tests
                 SafeAmtCount safe = new SafeAmtCount(new ShiftCloseCashInHand());
                 safe.UpdateEventHandler += (s, a) => raised.Add("safe");
                 safe.Show();
-                Ctl<TextBox>(safe, "TBCount_100").Text = "3";
-                Ctl<TextBox>(safe, "txtEndOfDay").Text = "300";
-                Call(safe, "btnOK_Click");
+                Field<TextBox>(safe, "TBCount_100").Text = "3";
+                Field<TextBox>(safe, "txtEndOfDay").Text = "300";
+                Click(safe, "btnOK_Click");
                 Assert.Equal(300m, SessionVariables.SafeAmtValue);
             }
             Assert.Equal(new[] { "reserve", "safe" }, raised);
@@ -331,7 +199,7 @@ namespace ObdeRo.Tests
         [Fact]
         public void Closing_the_shift_closes_its_row_with_the_counted_cash()
         {
-            using (var dialogs = new Dialogs()
+            using (var dialogs = new Dialogs { Answer = m => DialogResult.Yes }
                 .On<ShiftCloseCashInHand>(f =>
                 {
                     f.TBCount[0].Text = "1";   // 100

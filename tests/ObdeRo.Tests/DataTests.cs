@@ -2,10 +2,10 @@ using System;
 using System.Data;
 using System.Data.SqlClient;
 using System.IO;
-using System.Reflection;
 using Microsoft.ApplicationBlocks.Data;
 using ObdeRo.App_Code;
 using Xunit;
+using static ObdeRo.Tests.TestEnv;
 
 namespace ObdeRo.Tests
 {
@@ -16,21 +16,10 @@ namespace ObdeRo.Tests
     /// </summary>
     public class DataTests : IDisposable
     {
-        static readonly string Today = DateTime.Now.ToString("MM/dd/yyyy");
-        readonly string dir;
-        readonly string oldPath, oldConn;
+        readonly TestEnv env = new TestEnv();
 
         public DataTests()
         {
-            dir = Path.Combine(Path.GetTempPath(), "DataTests" + Guid.NewGuid().ToString("N"));
-            Directory.CreateDirectory(dir);
-            oldPath = (string)Static("filepath");
-            oldConn = (string)Static("SqlCEConnString");
-            // The same form as ApplicationGlobals.cs builds: folder + "\\RMSWebCE.sdf".
-            string path = dir + "\\RMSWebCE.sdf";
-            Static("filepath", path);
-            Static("SqlCEConnString", "Data Source=" + path);
-            LocalDatabase.EnsureCreated();
             SessionVariables.OrgID = "28";
             SessionVariables.WorkingShift = "1";
             SessionVariables.EmpID = "1";
@@ -38,22 +27,13 @@ namespace ObdeRo.Tests
 
         public void Dispose()
         {
-            Static("filepath", oldPath);
-            Static("SqlCEConnString", oldConn);
-            try { Directory.Delete(dir, true); } catch (IOException) { }
-        }
-
-        static object Static(string name, object value = null)
-        {
-            FieldInfo f = typeof(SQLCEHelper).GetField(name, BindingFlags.Static | BindingFlags.Public | BindingFlags.NonPublic);
-            if (value != null) f.SetValue(null, value);
-            return f.GetValue(null);
+            env.Dispose();
         }
 
         [Fact]
         public void FreshInstallGetsTheSchemaAndStartRowsButNoSubscriber()
         {
-            Assert.True(File.Exists(Path.Combine(dir, "RMSWebCE.sdf")));
+            Assert.True(File.Exists(Path.Combine(env.Dir, "RMSWebCE.sdf")));
             Assert.Equal(0m, SafeRegister.GetCurrSafeAmt());
             Assert.Equal(1, SafeRegister.GetSafeRecord().Rows.Count);
             Assert.Single(SQLCEHelper.GetDTRecord("SELECT * FROM ReserveAmt").Rows);
@@ -125,24 +105,15 @@ namespace ObdeRo.Tests
         [Fact]
         public void LiveQueriesAreAnsweredFromTheReplacementServerFile()
         {
-            string bin = Path.GetDirectoryName(typeof(DataTests).Assembly.Location);
-            string live = Path.Combine(bin, "RMSLive.db");
+            string live = Path.Combine(BinDir, "RMSLive.db");
             File.Delete(live);
-            AppDomain domain = AppDomain.CreateDomain("Live", null, new AppDomainSetup
-            {
-                ApplicationBase = bin,
-                ConfigurationFile = Path.Combine(bin, "ObdeRo.Tests.dll.config")
-            });
+            string[] answers = null;
             try
             {
-                domain.DoCallBack(AskLive);
-                Assert.Equal(new[] { "CUST00001", "CUST00008", "Ann Lee", "12.50", "1", "1", "Void", "~/img/1.png", "100.00" }, (string[])domain.GetData("answers"));
+                InDomain(AskLive, domain => answers = (string[])domain.GetData("answers"));
             }
-            finally
-            {
-                AppDomain.Unload(domain);
-                File.Delete(live);
-            }
+            finally { File.Delete(live); }
+            Assert.Equal(new[] { "CUST00001", "CUST00008", "Ann Lee", "12.50", "1", "1", "Void", "~/img/1.png", "100.00" }, answers);
         }
 
         // Runs in the domain that reads App.config (RMSLiveConnectionString = RMSLive.db beside the exe).

@@ -1,14 +1,12 @@
 using System;
 using System.Collections.Generic;
 using System.Data;
-using System.Data.SqlServerCe;
-using System.IO;
 using System.Linq;
-using System.Reflection;
 using System.Windows.Forms;
 using Microsoft.Reporting.WinForms;
 using ObdeRo.App_Code;
 using Xunit;
+using static ObdeRo.Tests.TestEnv;
 
 namespace ObdeRo.Tests
 {
@@ -19,115 +17,51 @@ namespace ObdeRo.Tests
     /// </summary>
     public class ReportTests : IDisposable
     {
-        static readonly Type Helper = typeof(EndOfDay).Assembly.GetType("ObdeRo.App_Code.SQLCEHelper");
-        static readonly string Today = DateTime.Now.ToString("MM/dd/yyyy");
         static readonly string Yesterday = DateTime.Now.AddDays(-1).ToString("MM/dd/yyyy");
-
-        readonly string dir;
-        readonly string oldPath, oldConn;
+        readonly TestEnv env = new TestEnv();
 
         public ReportTests()
         {
-            dir = Path.Combine(Path.GetTempPath(), "ReportTests" + Guid.NewGuid().ToString("N"));
-            Directory.CreateDirectory(dir);
-            string path = Path.Combine(dir, "RMSWebCE.sdf");
-            oldPath = (string)Static("filepath");
-            oldConn = (string)Static("SqlCEConnString");
-            Static("filepath", path);
-            Static("SqlCEConnString", "Data Source=" + path);
-            LocalDatabase.EnsureCreated();
-
             SessionVariables.OrgID = "28";
             SessionVariables.BLID = "1";
-            LoggedEmp.CreateDTTable();
-            AlnorexGlobleMth.CreateLaterSyncTable();
         }
 
         public void Dispose()
         {
-            foreach (Form f in Application.OpenForms.Cast<Form>().ToList())
-                f.Dispose();
-            Static("filepath", oldPath);
-            Static("SqlCEConnString", oldConn);
-            try { Directory.Delete(dir, true); } catch (IOException) { }
-        }
-
-        static object Static(string name, object value = null)
-        {
-            FieldInfo f = Helper.GetField(name, BindingFlags.Static | BindingFlags.Public | BindingFlags.NonPublic);
-            if (value != null) f.SetValue(null, value);
-            return f.GetValue(null);
-        }
-
-        static T Field<T>(object o, string name)
-        {
-            return (T)o.GetType().GetField(name, BindingFlags.Instance | BindingFlags.Public | BindingFlags.NonPublic).GetValue(o);
-        }
-
-        static void Call(object o, string name, params object[] args)
-        {
-            o.GetType().GetMethod(name, BindingFlags.Instance | BindingFlags.Public | BindingFlags.NonPublic).Invoke(o, args);
-        }
-
-        static DataTable Query(string sql)
-        {
-            DataTable dt = new DataTable();
-            using (SqlCeConnection con = new SqlCeConnection((string)Static("SqlCEConnString")))
-            using (SqlCeCommand cmd = new SqlCeCommand(sql, con))
-                new SqlCeDataAdapter(cmd).Fill(dt);
-            return dt;
-        }
-
-        static int Exec(string sql)
-        {
-            using (SqlCeConnection con = new SqlCeConnection((string)Static("SqlCEConnString")))
-            using (SqlCeCommand cmd = new SqlCeCommand(sql, con))
-            {
-                con.Open();
-                return cmd.ExecuteNonQuery();
-            }
+            env.Dispose();
         }
 
         static int LastID(string table)
         {
-            return Convert.ToInt32(Query("SELECT MAX(ID) FROM " + table).Rows[0][0]);
+            return Convert.ToInt32(Rows("SELECT MAX(ID) FROM " + table).Rows[0][0]);
         }
 
-        /// <summary>Runs the action while a timer closes every modal dialog it opens; returns their type names.</summary>
+        /// <summary>Runs the action while Dialogs closes every window it opens; returns their type names.</summary>
         static List<string> ClosingDialogs(Action action)
         {
-            List<string> seen = new List<string>();
-            Timer timer = new Timer { Interval = 200 };
-            timer.Tick += delegate
+            using (Dialogs d = new Dialogs())
             {
-                foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f.Modal).ToList())
-                {
-                    seen.Add(f.GetType().Name);
-                    f.Close();
-                }
-            };
-            timer.Start();
-            try { action(); }
-            finally { timer.Stop(); timer.Dispose(); }
-            return seen;
+                action();
+                return d.Messages.Select(m => m.Split(':')[0]).ToList();
+            }
         }
 
         // Opening count of the day, written as StartOfDay writes it.
         static void StartOfDayRow(string date, string total)
         {
-            Exec("INSERT INTO StartOfDay (Date,DateTime,EmpID,Hundred,Fifty,Twenty,Ten,Five,One,Half,Quater,Dime,Nickel,Penny,Total,EODStatus) VALUES ('"
+            Sql("INSERT INTO StartOfDay (Date,DateTime,EmpID,Hundred,Fifty,Twenty,Ten,Five,One,Half,Quater,Dime,Nickel,Penny,Total,EODStatus) VALUES ('"
                 + date + "','" + DateTime.Now.ToString("dddd, dd MMMM yyyy HH:mm:ss") + "','1','2','0','0','0','0','0','0','0','0','0','0','" + total + "','False')");
         }
 
         static int Category(string name)
         {
-            Exec("INSERT INTO ItemCategories (OrgID,Name) VALUES (28,'" + name + "')");
+            Sql("INSERT INTO ItemCategories (OrgID,Name) VALUES (28,'" + name + "')");
             return LastID("ItemCategories");
         }
 
         static int Item(string name, int category)
         {
-            Exec("INSERT INTO Item (OrgID,Name,Category) VALUES (28,'" + name + "'," + category + ")");
+            Sql("INSERT INTO Item (OrgID,Name,Category) VALUES (28,'" + name + "'," + category + ")");
             return LastID("Item");
         }
 
@@ -145,9 +79,9 @@ namespace ObdeRo.Tests
                 lines.Columns.Add(c);
             lines.Rows.Add(itemID, "Item" + itemID, qty, total / qty, total, 0, 0, 0, 0, total);
             new InvDetails().InsertInvDetails(lines, invID);
-            Exec("INSERT INTO InvPayment (InvID,PayType) VALUES (" + invID + ",'" + inv.PayType + "')");
+            Sql("INSERT INTO InvPayment (InvID,PayType) VALUES (" + invID + ",'" + inv.PayType + "')");
             if (cardType != null)
-                Exec("INSERT INTO InvoiceDigitalPayment (InvID,InvAmt,CardType) VALUES ('" + invNo + "','" + total + "','" + cardType + "')");
+                Sql("INSERT INTO InvoiceDigitalPayment (InvID,InvAmt,CardType) VALUES ('" + invNo + "','" + total + "','" + cardType + "')");
         }
 
         /// <summary>Two cash sales and one card sale today, plus an unpaid bill that no report counts.</summary>
@@ -173,7 +107,7 @@ namespace ObdeRo.Tests
             TodaysSales();
             using (ViewInvoiceRpt form = new ViewInvoiceRpt())
             {
-                Call(form, "ViewInvoiceRpt_Load", form, EventArgs.Empty);
+                Click(form, "ViewInvoiceRpt_Load");
                 DataTable shown = (DataTable)Field<DataGridView>(form, "dataGridViewX").DataSource;
 
                 Assert.Equal("3", Value(shown, "InvCount"));
@@ -184,7 +118,7 @@ namespace ObdeRo.Tests
                     shown.Rows.Cast<DataRow>().Skip(20).Take(4).Select(r => r["Value"].ToString()).ToArray());
 
                 ReportViewer viewer = Field<ReportViewer>(Field<ViewZRpt>(form, "ZRpt"), "reportViewer1");
-                Call(form, "btnPrint_Click", form, EventArgs.Empty);
+                Click(form, "btnPrint_Click");
                 Assert.Equal(@"RDLCReports\XReport.rdlc", viewer.LocalReport.ReportPath);
                 DataTable printed = (DataTable)viewer.LocalReport.DataSources["DataSet2"].Value;
                 Assert.Equal("25.50", printed.Rows[0][21].ToString());
@@ -237,23 +171,16 @@ namespace ObdeRo.Tests
         static void OpenDay()
         {
             StartOfDayRow(Today, "200");
-            Exec("INSERT INTO ShiftRegister (ShiftID,Date,OpeningTime,OpenBy,Opening,CloseStatus) VALUES ('1','" + Yesterday + "','09:00:00',1,'200','True')");
-            Exec("INSERT INTO ShiftRegister (ShiftID,Date,OpeningTime,OpenBy,Opening,CloseStatus) VALUES ('1','" + Today + "','09:00:00',1,'200','False')");
+            Sql("INSERT INTO ShiftRegister (ShiftID,Date,OpeningTime,OpenBy,Opening,CloseStatus) VALUES ('1','" + Yesterday + "','09:00:00',1,'200','True')");
+            Sql("INSERT INTO ShiftRegister (ShiftID,Date,OpeningTime,OpenBy,Opening,CloseStatus) VALUES ('1','" + Today + "','09:00:00',1,'200','False')");
             int shiftToday = LastID("ShiftRegister");
-            Exec("INSERT INTO EmployeeRegister (ShiftID,EmpID,Date,ClockInTime,ClockOutTime,ClockOutStatus,Status,OT) VALUES ('" + (shiftToday - 1) + "','1','" + Yesterday + "','09:00:00','18:00:00','True','True','False')");
+            Sql("INSERT INTO EmployeeRegister (ShiftID,EmpID,Date,ClockInTime,ClockOutTime,ClockOutStatus,Status,OT) VALUES ('" + (shiftToday - 1) + "','1','" + Yesterday + "','09:00:00','18:00:00','True','True','False')");
             foreach (string emp in new[] { "1", "2" })
             {
-                Exec("INSERT INTO EmployeeRegister (ShiftID,EmpID,Date,ClockInTime,ClockOutTime,ClockOutStatus,Status,OT) VALUES ('" + shiftToday + "','" + emp + "','" + Today + "','09:00:00','','False','True','False')");
+                Sql("INSERT INTO EmployeeRegister (ShiftID,EmpID,Date,ClockInTime,ClockOutTime,ClockOutStatus,Status,OT) VALUES ('" + shiftToday + "','" + emp + "','" + Today + "','09:00:00','','False','True','False')");
                 LoggedEmp.InsertDTTable(new[] { emp, "000" + emp, "Emp " + emp, "Cashier", "True", "False" });
             }
             SessionVariables.EmpID = "1";
-        }
-
-        static void Count(EndOfDay eod, string button, int times)
-        {
-            Button b = Field<Button>(eod, button);
-            for (int i = 0; i < times; i++)
-                Call(eod, "Counter_Increament", b, EventArgs.Empty);
         }
 
         [Fact]
@@ -265,31 +192,31 @@ namespace ObdeRo.Tests
             List<string> dialogs;
             using (EndOfDay eod = new EndOfDay())
             {
-                Count(eod, "BtnIncrease_100", 3);
-                Count(eod, "BtnIncrease_50", 1);
+                Tap(eod, "Counter_Increament", "BtnIncrease_100", 3);
+                Tap(eod, "Counter_Increament", "BtnIncrease_50", 1);
                 Field<TextBox>(eod, "TBDeposit").Text = "100";
                 Assert.Equal("250.00", Field<TextBox>(eod, "TBRegister").Text);
-                dialogs = ClosingDialogs(() => Call(eod, "btnStartOfDay_Click", eod, EventArgs.Empty));
+                dialogs = ClosingDialogs(() => Click(eod, "btnStartOfDay_Click"));
             }
 
             Assert.Equal(new[] { "EODReceipt" }, dialogs);
-            DataRow eodRow = Query("SELECT * FROM EndOfDay").Rows.Cast<DataRow>().Single();
+            DataRow eodRow = Rows("SELECT * FROM EndOfDay").Rows.Cast<DataRow>().Single();
             Assert.Equal(Today, eodRow["Date"].ToString());
             Assert.Equal(350m, Convert.ToDecimal(eodRow["Total"]));
             Assert.Equal(100m, Convert.ToDecimal(eodRow["Deposit"]));
             Assert.Equal(250m, Convert.ToDecimal(eodRow["Register"]));
-            Assert.Equal(100m, Convert.ToDecimal(Query("SELECT CurrAmt FROM SafeAmt").Rows[0][0]));
-            Assert.Equal(100m, Convert.ToDecimal(Query("SELECT TotalIn FROM SafeAmtUpdate").Rows[0][0]));
-            Assert.Equal("True", Query("SELECT EODStatus FROM StartOfDay").Rows[0][0].ToString());
-            DataRow shift = Query("SELECT * FROM ShiftRegister WHERE Date = '" + Today + "'").Rows[0];
+            Assert.Equal(100m, Convert.ToDecimal(Rows("SELECT CurrAmt FROM SafeAmt").Rows[0][0]));
+            Assert.Equal(100m, Convert.ToDecimal(Rows("SELECT TotalIn FROM SafeAmtUpdate").Rows[0][0]));
+            Assert.Equal("True", Rows("SELECT EODStatus FROM StartOfDay").Rows[0][0].ToString());
+            DataRow shift = Rows("SELECT * FROM ShiftRegister WHERE Date = '" + Today + "'").Rows[0];
             Assert.Equal("True", shift["CloseStatus"].ToString());
             Assert.Equal(250m, Convert.ToDecimal(shift["AmtInRegister"]));
-            Assert.Equal("Close", Query("SELECT Type FROM ShiftCashDetails").Rows[0][0].ToString());
+            Assert.Equal("Close", Rows("SELECT Type FROM ShiftCashDetails").Rows[0][0].ToString());
 
-            DataTable todays = Query("SELECT * FROM EmployeeRegister WHERE Date = '" + Today + "'");
+            DataTable todays = Rows("SELECT * FROM EmployeeRegister WHERE Date = '" + Today + "'");
             Assert.Equal(2, todays.Rows.Count);
             Assert.All(todays.Rows.Cast<DataRow>(), r => Assert.Equal("True", r["ClockOutStatus"].ToString()));
-            Assert.Equal("18:00:00", Query("SELECT ClockOutTime FROM EmployeeRegister WHERE Date = '" + Yesterday + "'").Rows[0][0].ToString());
+            Assert.Equal("18:00:00", Rows("SELECT ClockOutTime FROM EmployeeRegister WHERE Date = '" + Yesterday + "'").Rows[0][0].ToString());
             Assert.Empty(LoggedEmp.TempEmpDT.Rows);
 
             Assert.False(sales.Visible);
@@ -303,13 +230,13 @@ namespace ObdeRo.Tests
             List<string> dialogs;
             using (EndOfDay eod = new EndOfDay())
             {
-                Count(eod, "BtnIncrease_100", 3);
-                dialogs = ClosingDialogs(() => Call(eod, "btnStartOfDay_Click", eod, EventArgs.Empty));
+                Tap(eod, "Counter_Increament", "BtnIncrease_100", 3);
+                dialogs = ClosingDialogs(() => Click(eod, "btnStartOfDay_Click"));
             }
             Assert.Empty(dialogs);
-            Assert.Empty(Query("SELECT * FROM EndOfDay").Rows);
-            Assert.Equal("False", Query("SELECT EODStatus FROM StartOfDay").Rows[0][0].ToString());
-            Assert.Equal(0m, Convert.ToDecimal(Query("SELECT CurrAmt FROM SafeAmt").Rows[0][0]));
+            Assert.Empty(Rows("SELECT * FROM EndOfDay").Rows);
+            Assert.Equal("False", Rows("SELECT EODStatus FROM StartOfDay").Rows[0][0].ToString());
+            Assert.Equal(0m, Convert.ToDecimal(Rows("SELECT CurrAmt FROM SafeAmt").Rows[0][0]));
             Assert.Equal(2, LoggedEmp.TempEmpDT.Rows.Count);
         }
     }

@@ -12,6 +12,7 @@ using System.Xml.Linq;
 using ObdeRo.App_Code;
 using ObdeRo.Charge;
 using Xunit;
+using static ObdeRo.Tests.TestEnv;
 
 namespace ObdeRo.Tests
 {
@@ -22,62 +23,18 @@ namespace ObdeRo.Tests
     /// </summary>
     public class SaleTests : IDisposable
     {
-        static readonly Type Helper = typeof(ItemCartPage).Assembly.GetType("ObdeRo.App_Code.SQLCEHelper");
-
-        readonly string dir;
-        readonly string oldPath, oldConn;
+        readonly TestEnv env = new TestEnv();
 
         public SaleTests()
         {
-            dir = Path.Combine(Path.GetTempPath(), "SaleTests" + Guid.NewGuid().ToString("N"));
-            Directory.CreateDirectory(dir);
-            oldPath = (string)Static("filepath");
-            oldConn = (string)Static("SqlCEConnString");
-            UseDatabase(Path.Combine(dir, "RMSWebCE.sdf"));
-            LocalDatabase.EnsureCreated();
+            SessionVariables.OrgID = "28";
+            SessionVariables.BLID = "1";
+            SessionVariables.EmpID = "1";
         }
 
         public void Dispose()
         {
-            foreach (Form f in Application.OpenForms.Cast<Form>().ToList())
-                f.Dispose();
-            Static("filepath", oldPath);
-            Static("SqlCEConnString", oldConn);
-            try { Directory.Delete(dir, true); } catch (IOException) { }
-        }
-
-        static void UseDatabase(string path)
-        {
-            Static("filepath", path);
-            Static("SqlCEConnString", "Data Source=" + path);
-            SessionVariables.OrgID = "28";
-            SessionVariables.BLID = "1";
-            SessionVariables.EmpID = "1";
-            SessionVariables.CustID = 0;
-            SessionVariables.InvID = "0";
-            DTInvoiceDetails.CreateDTTable();
-        }
-
-        static object Static(string name, object value = null)
-        {
-            FieldInfo f = Helper.GetField(name, BindingFlags.Static | BindingFlags.Public | BindingFlags.NonPublic);
-            if (value != null) f.SetValue(null, value);
-            return f.GetValue(null);
-        }
-
-        static T Field<T>(object o, string name)
-        {
-            return (T)o.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic).GetValue(o);
-        }
-
-        static DataTable Query(string sql)
-        {
-            return SQLCEParamHelper.GetTable(sql);
-        }
-
-        static void Exec(string sql, params object[] values)
-        {
-            Assert.Equal(1, SQLCEParamHelper.Execute(sql, values));
+            env.Dispose();
         }
 
         static decimal Stock(int item)
@@ -88,16 +45,16 @@ namespace ObdeRo.Tests
         /// <summary>One category with four items: Tea 2.50 (10% tax on top), Cake 4.00, Soda 1.20 (tax included), Free 0.00.</summary>
         static int[] SampleItems()
         {
-            Exec("INSERT INTO Tax (Name,Value) VALUES ('VAT',10)");
-            Exec("INSERT INTO ItemCategories (OrgID,Name) VALUES (28,'Drinks')");
+            Sql("INSERT INTO Tax (Name,Value) VALUES ('VAT',10)");
+            Sql("INSERT INTO ItemCategories (OrgID,Name) VALUES (28,'Drinks')");
             var items = new List<int>();
             foreach (var it in new[] { new { Name = "Tea", Price = 2.50m, Tax = 1, Incl = false }, new { Name = "Cake", Price = 4.00m, Tax = 0, Incl = false },
                                        new { Name = "Soda", Price = 1.20m, Tax = 1, Incl = true }, new { Name = "Free", Price = 0m, Tax = 0, Incl = false } })
             {
-                Exec("INSERT INTO Item (OrgID,Name,Category,SalesTaxDefinition,TaxInclude) VALUES (28,@p0,1,@p1,@p2)", it.Name, it.Tax, it.Incl);
-                int id = Convert.ToInt32(Query("SELECT MAX(ID) FROM Item").Rows[0][0]);
-                Exec("INSERT INTO ItemPrice (ItemId,SalesPrice,BasicOriginalPrice) VALUES (@p0,@p1,@p1)", id, it.Price);
-                Exec("INSERT INTO QuickStock (ItemID,GodownNumber,Quantity,SecondaryQuantity) VALUES (@p0,1,10,0)", id);
+                Sql("INSERT INTO Item (OrgID,Name,Category,SalesTaxDefinition,TaxInclude) VALUES (28,@p0,1,@p1,@p2)", it.Name, it.Tax, it.Incl);
+                int id = Convert.ToInt32(Rows("SELECT MAX(ID) FROM Item").Rows[0][0]);
+                Sql("INSERT INTO ItemPrice (ItemId,SalesPrice,BasicOriginalPrice) VALUES (@p0,@p1,@p1)", id, it.Price);
+                Sql("INSERT INTO QuickStock (ItemID,GodownNumber,Quantity,SecondaryQuantity) VALUES (@p0,1,10,0)", id);
                 items.Add(id);
             }
             return items.ToArray();
@@ -109,41 +66,17 @@ namespace ObdeRo.Tests
             SQLCEParamHelper.Execute("UPDATE PaymentType SET IsDefault=@p0 WHERE PaymentType=@p1", true, payMode);
         }
 
-        /// <summary>
-        /// Runs the action while a timer hands each modal dialog it opens to act (which returns
-        /// true when it has dealt with the dialog) or else closes it; returns what each dialog said.
-        /// </summary>
-        static List<string> Dialogs(Action action, Func<Form, bool> act = null)
+        /// <summary>Runs the action while Dialogs closes every window it opens; returns what they said.</summary>
+        static List<string> Answered(Action action)
         {
-            List<string> seen = new List<string>();
-            HashSet<Form> handled = new HashSet<Form>();
-            System.Windows.Forms.Timer timer = new System.Windows.Forms.Timer { Interval = 100 };
-            timer.Tick += delegate
+            using (Dialogs d = new Dialogs())
             {
-                foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f.Modal && f.Visible && !handled.Contains(f)).ToList())
-                {
-                    handled.Add(f);
-                    seen.Add(f.GetType().Name + ": " + Texts(f));
-                    Form dialog = f;
-                    dialog.BeginInvoke((Action)delegate { if (act == null || !act(dialog)) dialog.Close(); });
-                }
-            };
-            timer.Start();
-            try { action(); }
-            finally { timer.Stop(); timer.Dispose(); }
-            return seen;
+                action();
+                return d.Messages;
+            }
         }
 
-        static string Texts(Control c)
-        {
-            // A message box draws its text itself, so it is read from the box's own string fields.
-            string own = c.GetType().Name == "MessageBoxForm"
-                ? string.Join(" ", c.GetType().GetFields(BindingFlags.Instance | BindingFlags.NonPublic).Where(f => f.FieldType == typeof(string)).Select(f => f.GetValue(c)))
-                : "";
-            return c.Text + " " + own + " " + string.Join(" ", c.Controls.Cast<Control>().Select(Texts));
-        }
-
-        static void Click(object form, string button)
+        static void Press(object form, string button)
         {
             Field<Button>(form, button).PerformClick();
         }
@@ -160,23 +93,27 @@ namespace ObdeRo.Tests
         static void Pick(ItemCartPage page, params int[] items)
         {
             foreach (int item in items)
-                Assert.Empty(Dialogs(() => Field<FlowLayoutPanel>(page, "flpItems").Controls.Cast<Button>().Single(b => (string)b.Tag == item.ToString()).PerformClick()));
+                Assert.Empty(Answered(() => Field<FlowLayoutPanel>(page, "flpItems").Controls.Cast<Button>().Single(b => (string)b.Tag == item.ToString()).PerformClick()));
         }
 
         /// <summary>Charge: on the charge dialog types the tender (null leaves it empty) and presses Cash or Card.</summary>
         static List<string> Charge(ItemCartPage page, string tender, string button)
         {
             bool pressed = false;
-            return Dialogs(() => Click(page, "btnCharge"), f =>
+            using (Dialogs d = new Dialogs().On<NewChargeForm>(f =>
             {
-                if (!(f is NewChargeForm)) return false;
-                if (pressed) { f.Close(); return true; }
-                pressed = true;
-                if (tender != null) Field<TextBox>(f, "TBTendered").Text = tender;
-                Click(f, button);
+                if (!pressed)
+                {
+                    pressed = true;
+                    if (tender != null) Field<TextBox>(f, "TBTendered").Text = tender;
+                    Press(f, button);
+                }
                 if (f.Visible) f.Close();
-                return true;
-            });
+            }))
+            {
+                Press(page, "btnCharge");
+                return d.Messages;
+            }
         }
 
         [Fact]
@@ -192,17 +129,17 @@ namespace ObdeRo.Tests
 
             Assert.Contains(dialogs, d => d.StartsWith("FormShowChange") && d.Contains("39.30"));
             Assert.Equal("39.30", NewChargeForm.M_Change);
-            DataTable inv = Query("SELECT * FROM InvoiceMaster");
+            DataTable inv = Rows("SELECT * FROM InvoiceMaster");
             Assert.Equal(1, inv.Rows.Count);
             Assert.Equal(10.70m, Convert.ToDecimal(inv.Rows[0]["GrandTotal"]));
             Assert.Equal(50m, Convert.ToDecimal(inv.Rows[0]["Tendered"]));
             Assert.Equal(39.30m, Convert.ToDecimal(inv.Rows[0]["Returned"]));
             Assert.Equal("0", inv.Rows[0]["PayMode"].ToString());
             Assert.Equal("True", inv.Rows[0]["InvStatus"].ToString());
-            DataTable lines = Query("SELECT ItemID, Qty, FinalValue FROM InvoiceDetails ORDER BY ItemID");
+            DataTable lines = Rows("SELECT ItemID, Qty, FinalValue FROM InvoiceDetails ORDER BY ItemID");
             Assert.Equal(new[] { it[0] + ":2:5.5", it[1] + ":1:4", it[2] + ":1:1.2" },
                 lines.Rows.Cast<DataRow>().Select(r => r[0] + ":" + Convert.ToDecimal(r[1]).ToString("0.##", CultureInfo.InvariantCulture) + ":" + Convert.ToDecimal(r[2]).ToString("0.##", CultureInfo.InvariantCulture)).ToArray());
-            Assert.Equal("Cash", Query("SELECT PayType FROM InvPayment").Rows[0][0].ToString());
+            Assert.Equal("Cash", Rows("SELECT PayType FROM InvPayment").Rows[0][0].ToString());
             Assert.Equal(new[] { 8m, 9m, 9m, 10m }, it.Select(Stock).ToArray());
             Assert.Equal(0, DTInvoiceDetails.TempDT.Rows.Count);
         }
@@ -219,7 +156,7 @@ namespace ObdeRo.Tests
             List<string> dialogs = Charge(page, tender, "btnCash");
 
             Assert.Contains(dialogs, d => d.Contains("tendered amount"));
-            Assert.Equal(0, Query("SELECT * FROM InvoiceMaster").Rows.Count);
+            Assert.Equal(0, Rows("SELECT * FROM InvoiceMaster").Rows.Count);
             Assert.Equal(2, DTInvoiceDetails.TempDT.Rows.Count);
         }
 
@@ -233,14 +170,14 @@ namespace ObdeRo.Tests
 
             Charge(page, null, "btnCard");
 
-            DataTable inv = Query("SELECT * FROM InvoiceMaster");
+            DataTable inv = Rows("SELECT * FROM InvoiceMaster");
             Assert.Equal("2", inv.Rows[0]["PayMode"].ToString());
-            DataRow card = Query("SELECT * FROM InvoiceDigitalPayment").Rows[0];
+            DataRow card = Rows("SELECT * FROM InvoiceDigitalPayment").Rows[0];
             Assert.Equal(inv.Rows[0]["InvNo"].ToString(), card["InvID"].ToString());
             Assert.Equal(8m, Convert.ToDecimal(card["InvAmt"]));
             Assert.Matches("^[0-9]{6}$", card["AuthCode"].ToString());
             Assert.NotEqual("", card["RefNo"].ToString());
-            Assert.Equal("Card", Query("SELECT PayType FROM InvPayment").Rows[0][0].ToString());
+            Assert.Equal("Card", Rows("SELECT PayType FROM InvPayment").Rows[0][0].ToString());
             Assert.Equal(8m, Stock(it[1]));
         }
 
@@ -257,56 +194,32 @@ namespace ObdeRo.Tests
             List<string> dialogs = Charge(page, null, "btnCard");
 
             Assert.Contains(dialogs, d => d.Contains("Card payment not approved"));
-            Assert.Equal(0, Query("SELECT * FROM InvoiceMaster").Rows.Count);
-            Assert.Equal(0, Query("SELECT * FROM InvoiceDigitalPayment").Rows.Count);
+            Assert.Equal(0, Rows("SELECT * FROM InvoiceMaster").Rows.Count);
+            Assert.Equal(0, Rows("SELECT * FROM InvoiceDigitalPayment").Rows.Count);
             Assert.Equal(10m, Stock(it[3]));
         }
 
-        // Runs in a separate AppDomain whose config names the local card-processing server in
-        // WorldPayUrl, as App.config does for the program.
-        static void DataCapSale()
-        {
-            AppDomain domain = AppDomain.CurrentDomain;
-            UseDatabase((string)domain.GetData("db"));
-            ItemCartPage page = Page();
-            Pick(page, (int)domain.GetData("item"), (int)domain.GetData("item"));
-            Charge(page, null, "btnCard");
-            page.Dispose();
-        }
-
         [Fact]
-        public void DataCapWorldPayCardSaleWritesTheReplysAuthCode()
+        public void DataCapWorldPayCardSaleWritesTheReplysAuthCodeAndMaskedCard()
         {
             int[] it = SampleItems();
             SetPayMode("DataCap WorldPay");
-            string url = Stubs.WorldPayServer.Start(0);
-            string config = Path.Combine(dir, "test.config");
-            AppDomain domain = null;
+            env.Setting("WorldPayUrl", Stubs.WorldPayServer.Start(0));
             try
             {
-                File.WriteAllText(config, new XElement("configuration", new XElement("appSettings",
-                    new XElement("add", new XAttribute("key", "WorldPayUrl"), new XAttribute("value", url)))).ToString());
-                domain = AppDomain.CreateDomain("DataCap", null, new AppDomainSetup
-                {
-                    ApplicationBase = Path.GetDirectoryName(typeof(SaleTests).Assembly.Location),
-                    ConfigurationFile = config
-                });
-                domain.SetData("db", (string)Static("filepath"));
-                domain.SetData("item", it[1]);
-                domain.DoCallBack(DataCapSale);
+                ItemCartPage page = Page();
+                Pick(page, it[1], it[1]);
+                Charge(page, null, "btnCard");
             }
-            finally
-            {
-                if (domain != null) AppDomain.Unload(domain);
-                Stubs.WorldPayServer.Stop();
-            }
+            finally { Stubs.WorldPayServer.Stop(); }
 
-            DataRow inv = Query("SELECT * FROM InvoiceMaster").Rows[0];
+            DataRow inv = Rows("SELECT * FROM InvoiceMaster").Rows[0];
             Assert.Equal("2", inv["PayMode"].ToString());
-            DataRow card = Query("SELECT * FROM InvoiceDigitalPayment").Rows[0];
+            DataRow card = Rows("SELECT * FROM InvoiceDigitalPayment").Rows[0];
             Assert.Equal(inv["InvNo"].ToString(), card["InvID"].ToString());
             Assert.Equal(inv["InvNo"].ToString(), card["RefNo"].ToString());
             Assert.Matches("^[0-9]{6}$", card["AuthCode"].ToString());
+            Assert.Matches("^X+[0-9]{4}$", card["AcctNo"].ToString());
             Assert.Equal(8m, Convert.ToDecimal(card["InvAmt"]));
         }
 
@@ -316,9 +229,9 @@ namespace ObdeRo.Tests
             int[] it = SampleItems();
             ItemCartPage page = Page();
             Pick(page, it[0], it[0], it[1]);
-            Dialogs(() => Click(page, "btnKeepOpen"));
+            Answered(() => Press(page, "btnKeepOpen"));
 
-            DataRow inv = Query("SELECT * FROM InvoiceMaster").Rows[0];
+            DataRow inv = Rows("SELECT * FROM InvoiceMaster").Rows[0];
             Assert.Equal("False", inv["InvStatus"].ToString());
             Assert.Equal(0, DTInvoiceDetails.TempDT.Rows.Count);
             Assert.Equal(10m, Stock(it[0]));
@@ -327,17 +240,17 @@ namespace ObdeRo.Tests
             SessionVariables.InvID = inv["ID"].ToString();
             SessionVariables.ItemCart = "PendingCart";
             SaleFrontPage front = null;
-            Dialogs(() => { front = new SaleFrontPage(); front.Show(); Application.DoEvents(); });
+            Answered(() => { front = new SaleFrontPage(); front.Show(); Application.DoEvents(); });
             Assert.Equal(new[] { it[0] + ":2", it[1] + ":1" },
                 DTInvoiceDetails.TempDT.Rows.Cast<DataRow>().Select(r => r["ID"] + ":" + Convert.ToDecimal(r["Qty"]).ToString("0.##", CultureInfo.InvariantCulture)).OrderBy(s => s).ToArray());
 
             // Paying the reopened bill closes that same invoice and takes the stock once.
             ItemCartPage reopened = Field<ItemCartPage>(front, "objItemCardPage");
             Charge(reopened, "20", "btnCash");
-            DataTable all = Query("SELECT * FROM InvoiceMaster");
+            DataTable all = Rows("SELECT * FROM InvoiceMaster");
             Assert.Equal(1, all.Rows.Count);
             Assert.Equal("True", all.Rows[0]["InvStatus"].ToString());
-            Assert.Equal(2, Query("SELECT * FROM InvoiceDetails").Rows.Count);
+            Assert.Equal(2, Rows("SELECT * FROM InvoiceDetails").Rows.Count);
             Assert.Equal(8m, Stock(it[0]));
         }
 
@@ -346,18 +259,15 @@ namespace ObdeRo.Tests
         {
             SaleFrontPage front = null;
             Form dialog = null;
-            Dialogs(() => { front = new SaleFrontPage(); front.Show(); Application.DoEvents(); });
-            Dialogs(() => front.GetType().GetMethod("label2_Click", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(front, new object[] { null, EventArgs.Empty }),
-                f =>
-                {
-                    if (!(f is DefaultPaymentSetting)) return false;
-                    dialog = f;
-                    ComboBox box = Field<ComboBox>(f, "CBPaymentType");
-                    box.SelectedIndex = box.Items.Cast<DataRowView>().ToList().FindIndex(r => r["PaymentType"].ToString() == "BelviLix");
-                    Click(f, "btnSave");
-                    return true;
-                });
-
+            Answered(() => { front = new SaleFrontPage(); front.Show(); Application.DoEvents(); });
+            using (new Dialogs().On<DefaultPaymentSetting>(f =>
+            {
+                dialog = f;
+                ComboBox box = Field<ComboBox>(f, "CBPaymentType");
+                box.SelectedIndex = box.Items.Cast<DataRowView>().ToList().FindIndex(r => r["PaymentType"].ToString() == "BelviLix");
+                Press(f, "btnSave");
+            }))
+                Click(front, "label2_Click", null);
             dialog.Dispose();   // SaleFrontPage leaves its closed dialog to the finalizer.
             Assert.Equal("BelviLix", Field<Label>(front, "LBLPayMode").Text);
             Assert.Equal("BelviLix", AlnorexGlobleMth.GetPayMode());
@@ -372,11 +282,11 @@ namespace ObdeRo.Tests
             Field<TextBox>(form, "TBTimeOut").Text = "30";
             Field<ComboBox>(form, "CBDeviceType").Text = "IP";
             Field<CheckBox>(form, "CBEnableTipPrompt").Checked = true;
-            Dialogs(() => Click(form, "btnSubmit"));
+            Answered(() => Press(form, "btnSubmit"));
             Field<TextBox>(form, "TBxKey").Text = "key-2";
-            Dialogs(() => Click(form, "btnSubmit"));
+            Answered(() => Press(form, "btnSubmit"));
 
-            Assert.Equal(1, Query("SELECT * FROM PaymentSetting_BelviLix").Rows.Count);
+            Assert.Equal(1, Rows("SELECT * FROM PaymentSetting_BelviLix").Rows.Count);
             PI_BelviLix.PI_BelviLixSettings again = new PI_BelviLix.PI_BelviLixSettings();
             again.Show();
             Assert.Equal("key-2", Field<TextBox>(again, "TBxKey").Text);
@@ -388,15 +298,15 @@ namespace ObdeRo.Tests
         [Fact]
         public void DataCapSettingsCancelDiscardsTheEditInsteadOfSaving()
         {
-            Exec("INSERT INTO PaymentSetting_DataCapWorldPay (PinPadIPAddress,PinPadIPPort,UserID,PromptGratuity,PromptCashBack,PromptForManualEntry,AllowPartialAuth,Override,UseToken,DemandCredit,DemandDebit,SuppressAmt,CollectName,PrintBlankTipLine,MaxCashBack) " +
+            Sql("INSERT INTO PaymentSetting_DataCapWorldPay (PinPadIPAddress,PinPadIPPort,UserID,PromptGratuity,PromptCashBack,PromptForManualEntry,AllowPartialAuth,Override,UseToken,DemandCredit,DemandDebit,SuppressAmt,CollectName,PrintBlankTipLine,MaxCashBack) " +
                  "VALUES ('127.0.0.1',12000,'user-1',@p0,@p0,@p0,@p0,@p0,@p0,@p0,@p0,@p0,@p0,@p0,0)", false);
             FormPaymentSetting form = new FormPaymentSetting();
             form.Show();
             Field<TextBox>(form, "TBWorldPayActiveXUserID").Text = "user-2";
 
-            Dialogs(() => Click(form, "btnWorldPayActiveXCancel"));
+            Answered(() => Press(form, "btnWorldPayActiveXCancel"));
 
-            Assert.Equal("user-1", Query("SELECT UserID FROM PaymentSetting_DataCapWorldPay").Rows[0][0].ToString());
+            Assert.Equal("user-1", Rows("SELECT UserID FROM PaymentSetting_DataCapWorldPay").Rows[0][0].ToString());
             Assert.Equal("user-1", Field<TextBox>(form, "TBWorldPayActiveXUserID").Text);
         }
 

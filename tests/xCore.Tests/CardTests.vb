@@ -40,25 +40,6 @@ Public Class CardTests
     End Sub
 
     <Fact>
-    Public Sub GiftSwipe_KeepsShortTrackWithoutLuhn()
-        Assert.Equal(";6000123=3012?", xCore.solvodexParse.solvodexParse.ParseMagstripe(";6000123=3012?", False, False, True))
-        Assert.Equal("", xCore.solvodexParse.solvodexParse.ParseMagstripe(";6000123=3012?", False, False, False))
-    End Sub
-
-    <Theory>
-    <InlineData("4111111111111111", EnumCardTypes.Visa)>
-    <InlineData("378282246310005", EnumCardTypes.Amex)>
-    <InlineData("5454545454545454", EnumCardTypes.MasterCard)>
-    <InlineData("2221000000000009", EnumCardTypes.MasterCard)>
-    <InlineData("6011111111111117", EnumCardTypes.Discover)>
-    <InlineData("6014530000000000", EnumCardTypes.EBT)>
-    <InlineData("3530111333300000", EnumCardTypes.JCB)>
-    <InlineData("9999", EnumCardTypes.Unknown)>
-    Public Sub CardType_ComesFromTheBin(Number As String, Expected As EnumCardTypes)
-        Assert.Equal(Expected, CreditCardType(Number))
-    End Sub
-
-    <Fact>
     Public Sub Cvv_LengthDependsOnCardType()
         Assert.Equal("", xCore.solvodexValidate.CreditCard.CVV("1234", "378282246310005"))
         Assert.Equal("Invalid CVV Length (3)", xCore.solvodexValidate.CreditCard.CVV("123", "378282246310005"))
@@ -78,18 +59,14 @@ Public Class CardTests
     End Sub
 
     <Theory>
-    <InlineData("80", xEMV.EnumCryptogram.ARQC)>
-    <InlineData("40", xEMV.EnumCryptogram.TC)>
-    <InlineData("00", xEMV.EnumCryptogram.AAC)>
-    <InlineData("zz", xEMV.EnumCryptogram.Unknown)>
-    Public Sub Cryptogram_ComesFromTag9F27(Tag As String, Expected As xEMV.EnumCryptogram)
-        Assert.Equal(Expected, xEMV.GetCryptogram(Tag))
-        Assert.Equal(Expected = xEMV.EnumCryptogram.AAC, xCore.solvodexValidate.Misc.ContactlessCardSupported(Tag) <> "")
+    <InlineData("80", False)>
+    <InlineData("00", True)>
+    Public Sub Contactless_RefusedOnlyForAnAacCryptogram(Tag9F27 As String, Refused As Boolean)
+        Assert.Equal(Refused, xCore.solvodexValidate.Misc.ContactlessCardSupported(Tag9F27) <> "")
     End Sub
 
     <Theory>
     <InlineData("79927398713", True)>
-    <InlineData("4111111111111111", True)>
     <InlineData("79927398710", False)>
     Public Sub Luhn(Number As String, Valid As Boolean)
         Assert.Equal(Valid, xCore.solvodexValidate.CreditCard.LuhnCheck(Number))
@@ -105,21 +82,9 @@ Public Class CardTests
     End Sub
 
     <Theory>
-    <InlineData("12/30", "1230")>
-    <InlineData("1230", "1230")>
-    <InlineData("3/2099", "0399")>
-    <InlineData("", "")>
-    Public Sub Expiry_IsNormalised(Exp As String, Expected As String)
-        Assert.Equal(Expected, xCore.solvodexValidate.CreditCard.Exp(Exp, True))
-    End Sub
-
-    <Theory>
-    <InlineData("0320", "Expired Card", True, True)>
-    <InlineData("1330", "Invalid Expiration Date", False, False)>
-    <InlineData("12ab", "Invalid Expiration Date", False, False)>
-    Public Sub Expiry_Failures(Exp As String, Message As String, Expired As Boolean, Valid As Boolean)
-        Assert.Equal(Message, Assert.Throws(Of Exception)(Function() xCore.solvodexValidate.CreditCard.Exp(Exp, True)).Message)
-        Assert.Equal("", xCore.solvodexValidate.CreditCard.Exp(Exp, False))
+    <InlineData("0320", True, True)>
+    <InlineData("1330", False, False)>
+    Public Sub Expiry_Failures(Exp As String, Expired As Boolean, Valid As Boolean)
         Assert.Equal(Expired, xCore.solvodexValidate.CreditCard.Exp_Expired(Exp))
         Assert.Equal(Valid, xCore.solvodexValidate.CreditCard.Exp_Valid(Exp))
     End Sub

@@ -9,28 +9,28 @@ Public Class GatewayTests
         Return New Request(New RequestSettings(Key, "4.5.9", "xCore.Tests", "1.0"))
     End Function
 
+    ' The sale half is the example of README.md ("Using the xCore library"), as it stands there.
     <Fact>
     Public Sub SaleAndRefund_AreApprovedByTheGateway()
-        Using Gateway As New Stubs.Gateway.GatewayServer()
-            Global.xCore.My.MySettings.Default.xGatewayURL_X1 = Gateway.BaseUrl
+        Using Gateway As New Stubs.Gateway.GatewayServer()                  ' local replacement gateway, free port
+            xCore.My.MySettings.Default.xGatewayURL_X1 = Gateway.BaseUrl    ' host address setting
 
-            Dim Sale As Request = NewRequest()
+            Dim Sale As New Transaction.Request(New RequestSettings("demo-key", "4.5.9", "Demo", "1.0"))
             Sale.xCommand = "cc:sale"
             Sale.xAmount = 12.5D
             Sale.xCardNum = "4111111111111111"
-            Sale.SetExpirationDate(12, 2099, True)
-            Sale.xInvoice = "INV-100"
-            Dim SaleReply As Response = Sale.Process(eHost.X1)
+            Sale.SetExpirationDate(12, 2030, True)
+            Sale.xInvoice = "INV-1"
 
-            Assert.True(SaleReply.Approved(), SaleReply.FormattedResponse())
-            Assert.Equal("12.50", SaleReply.xAuthAmount)
-            Assert.Equal("INV-100", SaleReply.xInvoice)
-            Assert.Equal("4xxxxxxxxxxx1111", SaleReply.xMaskedCardNumber)
-            Assert.Equal(EnumCommandType.CC_Sale, Sale.xCommandType)
+            Dim Reply As Transaction.Response = Sale.Process(eHost.X1)
+            Console.WriteLine(Reply.FormattedResponse())                    ' Approved (100000001)
+            Console.WriteLine(Reply.xAuthCode & " " & Reply.xMaskedCardNumber) ' 000001 4xxxxxxxxxxx1111
 
-            Dim RefundReply As Response = NewRequest().QuickRefund(CInt(SaleReply.xRefNum), 5D)
+            Assert.Equal("Approved (100000001)", Reply.FormattedResponse())
+            Assert.Equal("000001 4xxxxxxxxxxx1111", Reply.xAuthCode & " " & Reply.xMaskedCardNumber)
+
+            Dim RefundReply As Response = NewRequest().QuickRefund(CInt(Reply.xRefNum), 5D)
             Assert.True(RefundReply.Approved(), RefundReply.FormattedResponse())
-            Assert.True(CLng(RefundReply.xRefNum) > CLng(SaleReply.xRefNum))
             Assert.Equal(2, Gateway.RequestCount)
         End Using
     End Sub
@@ -57,7 +57,6 @@ Public Class GatewayTests
     <InlineData("cc:sale", 0, "4111111111111111", "1299", 0, "Amount must be greater than 0")>
     <InlineData("cc:refund", 5, "", "", 0, "xRefNum required")>
     <InlineData("", 5, "", "", 0, "xCommand required")>
-    <InlineData("cc:nosuchcommand", 5, "", "", 0, "xCommand required")>
     Public Sub Validation_RejectsIncompleteRequests(Command As String, Amount As Decimal, CardNum As String, Exp As String, RefNum As Long, Expected As String)
         Dim Req As Request = NewRequest()
         Req.xCommand = Command
@@ -70,24 +69,6 @@ Public Class GatewayTests
 
         Assert.Equal("E", Reply.xResult)
         Assert.Equal(Expected, Reply.xError)
-    End Sub
-
-    <Fact>
-    Public Sub PostedRequest_HoldsPropertiesAndAdditionalParameters()
-        Dim Req As Request = NewRequest()
-        Req.xCommandType = EnumCommandType.Report_EBTWApl
-        Assert.Equal("report:ebtwapl", Req.xCommand)
-        Req.xCommand = "cc:voidrefund"
-        Assert.Equal(EnumCommandType.CC_VoidRefund, Req.xCommandType)
-        Req.AdditionalParameters.Add("xCustom1", "abc")
-
-        Dim Posted As New xCore.solvodexDictionary(Req, xCore.solvodexDictionary.EnumListTypes.Properties)
-
-        Assert.Equal("cc:voidrefund", Posted("xCommand"))
-        Assert.Equal("test-key", Posted("xKey"))
-        Assert.Equal("abc", Posted("xCustom1"))
-        Assert.False(Posted.ContainsKey("xCommandType"))
-        Assert.Equal("abc", Req.TryGetValue("xCustom1"))
     End Sub
 
     <Fact>

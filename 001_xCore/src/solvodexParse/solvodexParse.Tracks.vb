@@ -9,13 +9,7 @@ Partial Public Module solvodexParse
     ''' Without a '%', a text holding '^' is taken as track 1. "" when there is none.
     ''' </summary>
     Public Function GetTrack1(ByVal Magstripe As String) As String
-        Magstripe = Nz(Magstripe, "").Trim
-        Dim Start As Integer = Magstripe.IndexOf("%"c)
-        If Start < 0 Then
-            If Not Magstripe.Contains("^") Then Return ""
-            Start = 0
-        End If
-        Dim Track As String = Magstripe.Substring(Start)
+        Dim Track As String = TrackFrom(Nz(Magstripe, "").Trim, "%"c, "^")
         Dim EndSentinel As Integer = Track.IndexOf("?"c)
         If EndSentinel >= 0 Then Return Track.Substring(0, EndSentinel + 1)
         Dim Track2Start As Integer = Track.IndexOf(";"c)
@@ -32,15 +26,17 @@ Partial Public Module solvodexParse
         Dim Rest As String = Magstripe
         Dim Track1 As String = GetTrack1(Magstripe)
         If Track1 <> "" Then Rest = Magstripe.Substring(Magstripe.IndexOf(Track1, StringComparison.Ordinal) + Track1.Length)
-        Dim Start As Integer = Rest.IndexOf(";"c)
-        If Start < 0 Then
-            If Not Rest.Contains("=") Then Return ""
-            Start = 0
-        End If
-        Dim Track As String = Rest.Substring(Start)
+        Dim Track As String = TrackFrom(Rest, ";"c, "=")
         Dim EndSentinel As Integer = Track.IndexOf("?"c)
         If EndSentinel >= 0 Then Track = Track.Substring(0, EndSentinel + 1)
         Return Track.Trim
+    End Function
+
+    ''' <summary>Text from StartSentinel on; without one, all of it when it holds Marker, else "".</summary>
+    Private Function TrackFrom(ByVal Text As String, ByVal StartSentinel As Char, ByVal Marker As String) As String
+        Dim Start As Integer = Text.IndexOf(StartSentinel)
+        If Start >= 0 Then Return Text.Substring(Start)
+        Return If(Text.Contains(Marker), Text, "")
     End Function
 
     ''' <summary>

@@ -303,8 +303,9 @@ namespace ObdeRo.App_Code
 
         private static string SqlCEConnString = "Data Source=" + filepath;
         private static System.Data.SqlServerCe.SqlCeConnection SqlCEConn;
-        private static System.Data.SqlServerCe.SqlCeCommand SqlCECmd;
-        private static System.Data.SqlServerCe.SqlCeDataAdapter SqlCEDataAdaptor;
+        // Background syncs use these helpers on pool threads too: each thread keeps its own command.
+        [ThreadStatic] private static System.Data.SqlServerCe.SqlCeCommand SqlCECmd;
+        [ThreadStatic] private static System.Data.SqlServerCe.SqlCeDataAdapter SqlCEDataAdaptor;
         private static DataTable DT;
         /// <summary>
         /// Runs the query text exactly as given.

@@ -1,8 +1,4 @@
 using System;
-using System.Data;
-using System.Drawing;
-using System.Windows.Forms;
-using ObdeRo.App_Code;
 
 namespace ObdeRo.Emp
 {
@@ -11,132 +7,16 @@ namespace ObdeRo.Emp
     /// close shift, end of day and logout while tasks are open. "Continue" sets
     /// SaleFrontPage.EPTPEmp false, which lets the action go on; closing with X stops it.
     /// </summary>
-    public class EmpPendingTaskPopup : Form
+    public class EmpPendingTaskPopup : EmpTaskPopup
     {
-        private System.Windows.Forms.Panel panel1;
-        private System.Windows.Forms.Label label1;
-        private System.Windows.Forms.DataGridView DGVTasks;
-        private System.Windows.Forms.Button BtnOK;
-        private System.Windows.Forms.PictureBox pictureBox1;
-        private System.ComponentModel.IContainer components = null;
-
-        public EmpPendingTaskPopup()
+        public EmpPendingTaskPopup() : base("Pending Tasks", "Continue", true)
         {
-            InitializeComponent();
         }
 
-        private void EmpPendingTaskPopup_Load(object sender, EventArgs e)
-        {
-            DGVTasks.DataSource = MyTask.TodayTasks(SessionVariables.EmpID, true);
-        }
-
-        private void BtnOK_Click(object sender, EventArgs e)
+        protected override void BtnOK_Click(object sender, EventArgs e)
         {
             SaleFrontPage.EPTPEmp = false;
-            this.Close();
-        }
-
-        private void pictureBox1_Click(object sender, EventArgs e)
-        {
-            this.Close();
-        }
-
-        protected override void Dispose(bool disposing)
-        {
-            if (disposing && (components != null))
-            {
-                components.Dispose();
-            }
-            base.Dispose(disposing);
-        }
-
-        private void InitializeComponent()
-        {
-            this.panel1 = new System.Windows.Forms.Panel();
-            this.label1 = new System.Windows.Forms.Label();
-            this.DGVTasks = new System.Windows.Forms.DataGridView();
-            this.BtnOK = new System.Windows.Forms.Button();
-            this.pictureBox1 = new System.Windows.Forms.PictureBox();
-            this.panel1.SuspendLayout();
-            ((System.ComponentModel.ISupportInitialize)(this.pictureBox1)).BeginInit();
-            ((System.ComponentModel.ISupportInitialize)(this.DGVTasks)).BeginInit();
-            this.SuspendLayout();
-            // 
-            // panel1
-            // 
-            this.panel1.BackColor = System.Drawing.Color.White;
-            this.panel1.Controls.Add(this.pictureBox1);
-            this.panel1.Controls.Add(this.label1);
-            this.panel1.Controls.Add(this.DGVTasks);
-            this.panel1.Controls.Add(this.BtnOK);
-            this.panel1.Location = new System.Drawing.Point(6, 6);
-            this.panel1.Name = "panel1";
-            this.panel1.Size = new System.Drawing.Size(520, 300);
-            this.panel1.TabIndex = 0;
-            // 
-            // label1
-            // 
-            this.label1.Font = new System.Drawing.Font("Microsoft Sans Serif", 15.25F);
-            this.label1.Location = new System.Drawing.Point(13, 4);
-            this.label1.Name = "label1";
-            this.label1.Size = new System.Drawing.Size(460, 33);
-            this.label1.TabIndex = 0;
-            this.label1.Text = "Pending Tasks";
-            this.label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter;
-            // 
-            // DGVTasks
-            // 
-            this.DGVTasks.AllowUserToAddRows = false;
-            this.DGVTasks.AllowUserToDeleteRows = false;
-            this.DGVTasks.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill;
-            this.DGVTasks.BackgroundColor = System.Drawing.Color.White;
-            this.DGVTasks.Location = new System.Drawing.Point(13, 45);
-            this.DGVTasks.Name = "DGVTasks";
-            this.DGVTasks.ReadOnly = true;
-            this.DGVTasks.RowHeadersVisible = false;
-            this.DGVTasks.Size = new System.Drawing.Size(494, 195);
-            this.DGVTasks.TabIndex = 1;
-            // 
-            // BtnOK
-            // 
-            this.BtnOK.BackColor = System.Drawing.Color.LimeGreen;
-            this.BtnOK.FlatStyle = System.Windows.Forms.FlatStyle.Flat;
-            this.BtnOK.ForeColor = System.Drawing.Color.White;
-            this.BtnOK.Location = new System.Drawing.Point(13, 250);
-            this.BtnOK.Name = "BtnOK";
-            this.BtnOK.Size = new System.Drawing.Size(494, 36);
-            this.BtnOK.TabIndex = 2;
-            this.BtnOK.Text = "Continue";
-            this.BtnOK.UseVisualStyleBackColor = false;
-            this.BtnOK.Click += new System.EventHandler(this.BtnOK_Click);
-            // 
-            // pictureBox1
-            // 
-            this.pictureBox1.Image = global::ObdeRo.Properties.Resources.CloseBtn;
-            this.pictureBox1.Location = new System.Drawing.Point(484, 0);
-            this.pictureBox1.Name = "pictureBox1";
-            this.pictureBox1.Size = new System.Drawing.Size(36, 31);
-            this.pictureBox1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom;
-            this.pictureBox1.TabIndex = 3;
-            this.pictureBox1.TabStop = false;
-            this.pictureBox1.Click += new System.EventHandler(this.pictureBox1_Click);
-            // 
-            // EmpPendingTaskPopup
-            // 
-            this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
-            this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
-            this.BackColor = System.Drawing.Color.Salmon;
-            this.ClientSize = new System.Drawing.Size(532, 312);
-            this.Controls.Add(this.panel1);
-            this.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None;
-            this.Name = "EmpPendingTaskPopup";
-            this.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen;
-            this.Text = "EmpPendingTaskPopup";
-            this.Load += new System.EventHandler(this.EmpPendingTaskPopup_Load);
-            this.panel1.ResumeLayout(false);
-            ((System.ComponentModel.ISupportInitialize)(this.DGVTasks)).EndInit();
-            ((System.ComponentModel.ISupportInitialize)(this.pictureBox1)).EndInit();
-            this.ResumeLayout(false);
+            base.BtnOK_Click(sender, e);
         }
     }
 }

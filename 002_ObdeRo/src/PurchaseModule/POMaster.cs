@@ -5,6 +5,7 @@ using System.Drawing;
 using System.Globalization;
 using System.Windows.Forms;
 using ObdeRo.App_Code;
+using static ObdeRo.App_Code.FormControls;
 
 namespace ObdeRo.PurchaseModule
 {
@@ -15,9 +16,7 @@ namespace ObdeRo.PurchaseModule
     /// </summary>
     public class POMaster : Form
     {
-        public static int OrgID = 0;
-        public static int BLID = 0;
-
+        private int OrgID;
         private DataTable TempDT = new DataTable();
 
         public POMaster()
@@ -27,8 +26,7 @@ namespace ObdeRo.PurchaseModule
 
         private void POMaster_Load(object sender, EventArgs e)
         {
-            OrgID = SessionVariables.OrgID != null && SessionVariables.OrgID != "" ? Convert.ToInt32(SessionVariables.OrgID) : 0;
-            BLID = SessionVariables.BLID != null && SessionVariables.BLID != "" ? Convert.ToInt32(SessionVariables.BLID) : 0;
+            OrgID = SessionOrgID();
             CreateDTTable();
             LoadPOFormBasic();
             LoadPORecords();
@@ -46,7 +44,17 @@ namespace ObdeRo.PurchaseModule
         }
 
         #region Master Details
-        private void LoadPOFormBasic()
+        /// <summary>The session's company as a number, 0 when none is set (POMaster, ReceiveItem).</summary>
+        internal static int SessionOrgID()
+        {
+            return SessionVariables.OrgID != null && SessionVariables.OrgID != "" ? Convert.ToInt32(SessionVariables.OrgID) : 0;
+        }
+
+        /// <summary>
+        /// Fills the business location and supplier lists with those of the company (all of them
+        /// when OrgID is 0).
+        /// </summary>
+        internal static void BindLocationsAndSuppliers(ComboBox DDLBusinessLocation, ComboBox DDLSupplier, int OrgID)
         {
             DataTable DTBL = OrgID == 0 ? SQLCEParamHelper.GetTable("SELECT * FROM BusinessLocation")
                                         : SQLCEParamHelper.GetTable("SELECT * FROM BusinessLocation WHERE CompanyID=@p0", OrgID);
@@ -59,7 +67,11 @@ namespace ObdeRo.PurchaseModule
             DDLSupplier.DataSource = DTSup;
             DDLSupplier.DisplayMember = "Name";
             DDLSupplier.ValueMember = "ID";
+        }
 
+        private void LoadPOFormBasic()
+        {
+            BindLocationsAndSuppliers(DDLBusinessLocation, DDLSupplier, OrgID);
             BindGodown();
             LBLPONumber.Text = NextPONumber();
             LBLDate.Text = DateTime.Now.ToString("MM/dd/yyyy");
@@ -78,21 +90,27 @@ namespace ObdeRo.PurchaseModule
             BindGodown();
         }
 
-        /// <summary>
-        /// "PO" and five digits, one more than the number of the newest order ("PO00001" first).
-        /// </summary>
         private string NextPONumber()
         {
+            return NextCode("PO", "SELECT PONumber FROM POMaster ORDER BY ID DESC");
+        }
+
+        /// <summary>
+        /// The 2-letter prefix and five digits, one more than the number of the newest code that
+        /// LastQry reads first (prefix and "00001" when there is none).
+        /// </summary>
+        internal static string NextCode(string Prefix, string LastQry)
+        {
             int iCode = 1;
-            DataTable DTLast = SQLCEParamHelper.GetTable("SELECT PONumber FROM POMaster ORDER BY ID DESC");
+            DataTable DTLast = SQLCEParamHelper.GetTable(LastQry);
             if (DTLast.Rows.Count > 0)
             {
-                string Last = DTLast.Rows[0]["PONumber"].ToString();
+                string Last = DTLast.Rows[0][0].ToString();
                 int iLast;
                 if (Last.Length > 2 && int.TryParse(Last.Substring(2), out iLast))
                     iCode = iLast + 1;
             }
-            return "PO" + iCode.ToString("00000");
+            return Prefix + iCode.ToString("00000");
         }
 
         private void LoadPORecords()
@@ -256,8 +274,6 @@ namespace ObdeRo.PurchaseModule
         #endregion
 
         #region Designer
-        private Label LBLFormTitle;
-        private Button pictureBoxCloseForm;
         private ComboBox DDLBusinessLocation;
         private ComboBox DDLSupplier;
         private ComboBox DDLGodown;
@@ -272,93 +288,34 @@ namespace ObdeRo.PurchaseModule
         private Button btnCancel;
         private DataGridView GVPOMaster;
 
-        private Label NewLabel(string name, string text, int x, int y, int width)
-        {
-            Label label = new Label();
-            label.Name = name;
-            label.Text = text;
-            label.Font = new Font("Arial", 9.75F);
-            label.ForeColor = Color.White;
-            label.Location = new Point(x, y);
-            label.Size = new Size(width, 20);
-            this.Controls.Add(label);
-            return label;
-        }
-
-        private ComboBox NewCombo(string name, int x, int y)
-        {
-            ComboBox combo = new ComboBox();
-            combo.Name = name;
-            combo.DropDownStyle = ComboBoxStyle.DropDownList;
-            combo.Location = new Point(x, y);
-            combo.Size = new Size(200, 21);
-            this.Controls.Add(combo);
-            return combo;
-        }
-
-        private Button NewButton(string name, string text, int x, int y, int width, EventHandler click)
-        {
-            Button button = new Button();
-            button.Name = name;
-            button.Text = text;
-            button.FlatStyle = FlatStyle.Flat;
-            button.ForeColor = Color.White;
-            button.Location = new Point(x, y);
-            button.Size = new Size(width, 28);
-            button.Click += click;
-            this.Controls.Add(button);
-            return button;
-        }
-
-        private DataGridView NewGrid(string name, int y, int height)
-        {
-            DataGridView grid = new DataGridView();
-            ((System.ComponentModel.ISupportInitialize)(grid)).BeginInit();
-            grid.Name = name;
-            grid.AllowUserToAddRows = false;
-            grid.AllowUserToDeleteRows = false;
-            grid.BackgroundColor = Color.White;
-            grid.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill;
-            grid.Location = new Point(12, y);
-            grid.Size = new Size(876, height);
-            ((System.ComponentModel.ISupportInitialize)(grid)).EndInit();
-            this.Controls.Add(grid);
-            return grid;
-        }
-
         private void InitializeComponent()
         {
             this.SuspendLayout();
-            this.LBLFormTitle = NewLabel("LBLFormTitle", "Purchase Order", 12, 9, 300);
-            this.LBLFormTitle.Font = new Font("Arial", 12F, FontStyle.Bold);
-            this.pictureBoxCloseForm = NewButton("pictureBoxCloseForm", "X", 858, 6, 30, new EventHandler(this.pictureBoxCloseForm_Click));
-            NewLabel("label1", "Business Location", 12, 45, 130);
-            this.DDLBusinessLocation = NewCombo("DDLBusinessLocation", 145, 43);
+            NewTitle(this, "Purchase Order");
+            NewButton(this, "pictureBoxCloseForm", "X", 858, 6, 30, new EventHandler(this.pictureBoxCloseForm_Click));
+            NewLabel(this, "label1", "Business Location", 12, 45, 130);
+            this.DDLBusinessLocation = NewCombo(this, "DDLBusinessLocation", 145, 43, 200);
             this.DDLBusinessLocation.SelectionChangeCommitted += new EventHandler(this.DDLBusinessLocation_SelectionChangeCommitted);
-            NewLabel("label2", "PO Number", 360, 45, 90);
-            this.LBLPONumber = NewLabel("LBLPONumber", "", 455, 45, 120);
-            NewLabel("label3", "Date", 600, 45, 50);
-            this.LBLDate = NewLabel("LBLDate", "", 655, 45, 120);
-            NewLabel("label4", "Supplier", 12, 75, 130);
-            this.DDLSupplier = NewCombo("DDLSupplier", 145, 73);
-            NewLabel("label5", "Godown", 360, 75, 90);
-            this.DDLGodown = NewCombo("DDLGodown", 455, 73);
-            NewLabel("label6", "Notes", 12, 105, 130);
-            this.TBNotes = new TextBox();
-            this.TBNotes.Name = "TBNotes";
-            this.TBNotes.Location = new Point(145, 103);
-            this.TBNotes.Size = new Size(510, 20);
-            this.Controls.Add(this.TBNotes);
-            this.btnByCategory = NewButton("btnByCategory", "Select Items By Category", 680, 100, 208, new EventHandler(this.btnByCategory_Click));
-            this.GVPOItems = NewGrid("GVPOItems", 135, 200);
+            NewLabel(this, "label2", "PO Number", 360, 45, 90);
+            this.LBLPONumber = NewLabel(this, "LBLPONumber", "", 455, 45, 120);
+            NewLabel(this, "label3", "Date", 600, 45, 50);
+            this.LBLDate = NewLabel(this, "LBLDate", "", 655, 45, 120);
+            NewLabel(this, "label4", "Supplier", 12, 75, 130);
+            this.DDLSupplier = NewCombo(this, "DDLSupplier", 145, 73, 200);
+            NewLabel(this, "label5", "Godown", 360, 75, 90);
+            this.DDLGodown = NewCombo(this, "DDLGodown", 455, 73, 200);
+            NewLabel(this, "label6", "Notes", 12, 105, 130);
+            this.TBNotes = NewText(this, "TBNotes", 145, 103, 510);
+            this.btnByCategory = NewButton(this, "btnByCategory", "Select Items By Category", 680, 100, 208, new EventHandler(this.btnByCategory_Click));
+            this.GVPOItems = NewGrid(this, "GVPOItems", 135, 876, 200);
             this.GVPOItems.CellValueChanged += new DataGridViewCellEventHandler(this.GVPOItems_CellValueChanged);
-            NewLabel("label7", "Total Qty", 12, 345, 80);
-            this.LBLTotalQty = NewLabel("LBLTotalQty", "0.00", 95, 345, 100);
-            NewLabel("label8", "Total Amount", 210, 345, 100);
-            this.LBLTotAmount = NewLabel("LBLTotAmount", "0.00", 315, 345, 100);
-            this.btnSave = NewButton("btnSave", "Submit", 688, 340, 95, new EventHandler(this.btnSave_Click));
-            this.btnCancel = NewButton("btnCancel", "Cancel", 793, 340, 95, new EventHandler(this.btnCancel_Click));
-            this.GVPOMaster = NewGrid("GVPOMaster", 380, 160);
+            NewLabel(this, "label7", "Total Qty", 12, 345, 80);
+            this.LBLTotalQty = NewLabel(this, "LBLTotalQty", "0.00", 95, 345, 100);
+            NewLabel(this, "label8", "Total Amount", 210, 345, 100);
+            this.LBLTotAmount = NewLabel(this, "LBLTotAmount", "0.00", 315, 345, 100);
+            this.btnSave = NewButton(this, "btnSave", "Submit", 688, 340, 95, new EventHandler(this.btnSave_Click));
+            this.btnCancel = NewButton(this, "btnCancel", "Cancel", 793, 340, 95, new EventHandler(this.btnCancel_Click));
+            this.GVPOMaster = NewGrid(this, "GVPOMaster", 380, 876, 160);
             this.GVPOMaster.ReadOnly = true;
             // 
             // POMaster

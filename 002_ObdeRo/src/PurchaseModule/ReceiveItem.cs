@@ -3,6 +3,7 @@ using System.Data;
 using System.Drawing;
 using System.Windows.Forms;
 using ObdeRo.App_Code;
+using static ObdeRo.App_Code.FormControls;
 
 namespace ObdeRo.PurchaseModule
 {
@@ -14,9 +15,7 @@ namespace ObdeRo.PurchaseModule
     /// </summary>
     public class ReceiveItem : Form
     {
-        public static int OrgID = 0;
-        public static int BLID = 0;
-
+        private int OrgID;
         private DataTable TempDT = new DataTable();
 
         public ReceiveItem()
@@ -26,8 +25,7 @@ namespace ObdeRo.PurchaseModule
 
         private void ReceiveItem_Load(object sender, EventArgs e)
         {
-            OrgID = SessionVariables.OrgID != null && SessionVariables.OrgID != "" ? Convert.ToInt32(SessionVariables.OrgID) : 0;
-            BLID = SessionVariables.BLID != null && SessionVariables.BLID != "" ? Convert.ToInt32(SessionVariables.BLID) : 0;
+            OrgID = POMaster.SessionOrgID();
             CreateDTTable();
             LoadReceiveFormBasic();
             BindGVReceiveItems();
@@ -46,18 +44,7 @@ namespace ObdeRo.PurchaseModule
         #region Master Details
         private void LoadReceiveFormBasic()
         {
-            DataTable DTBL = OrgID == 0 ? SQLCEParamHelper.GetTable("SELECT * FROM BusinessLocation")
-                                        : SQLCEParamHelper.GetTable("SELECT * FROM BusinessLocation WHERE CompanyID=@p0", OrgID);
-            DDLBusinessLocation.DataSource = DTBL;
-            DDLBusinessLocation.DisplayMember = "BusinessLocationName";
-            DDLBusinessLocation.ValueMember = "ID";
-
-            DataTable DTSup = OrgID == 0 ? SQLCEParamHelper.GetTable("SELECT * FROM Supplier")
-                                         : SQLCEParamHelper.GetTable("SELECT * FROM Supplier WHERE OrgID=@p0", OrgID);
-            DDLSupplier.DataSource = DTSup;
-            DDLSupplier.DisplayMember = "Name";
-            DDLSupplier.ValueMember = "ID";
-
+            POMaster.BindLocationsAndSuppliers(DDLBusinessLocation, DDLSupplier, OrgID);
             BindLocationLists();
             LBLRecItemCode.Text = NextRecItemCode();
             LBLDate.Text = DateTime.Now.ToString("MM/dd/yyyy");
@@ -80,21 +67,9 @@ namespace ObdeRo.PurchaseModule
             BindLocationLists();
         }
 
-        /// <summary>
-        /// "RI" and five digits, one more than the code of the newest receipt ("RI00001" first).
-        /// </summary>
         private string NextRecItemCode()
         {
-            int iCode = 1;
-            DataTable DTLast = SQLCEParamHelper.GetTable("SELECT RecItemCode FROM ReceiveMaster ORDER BY ID DESC");
-            if (DTLast.Rows.Count > 0)
-            {
-                string Last = DTLast.Rows[0]["RecItemCode"].ToString();
-                int iLast;
-                if (Last.Length > 2 && int.TryParse(Last.Substring(Last.Length - 5), out iLast))
-                    iCode = iLast + 1;
-            }
-            return "RI" + iCode.ToString("00000");
+            return POMaster.NextCode("RI", "SELECT RecItemCode FROM ReceiveMaster ORDER BY ID DESC");
         }
 
         private void CBRecViaPO_CheckedChanged(object sender, EventArgs e)
@@ -284,8 +259,6 @@ namespace ObdeRo.PurchaseModule
         #endregion
 
         #region Designer
-        private Label LBLFormTitle;
-        private Button pictureBoxCloseForm;
         private ComboBox DDLBusinessLocation;
         private Label LBLRecItemCode;
         private Label LBLDate;
@@ -305,79 +278,18 @@ namespace ObdeRo.PurchaseModule
         private Button btnSave;
         private Button btnCancel;
 
-        private Label NewLabel(string name, string text, int x, int y, int width)
-        {
-            Label label = new Label();
-            label.Name = name;
-            label.Text = text;
-            label.Font = new Font("Arial", 9.75F);
-            label.ForeColor = Color.White;
-            label.Location = new Point(x, y);
-            label.Size = new Size(width, 20);
-            this.Controls.Add(label);
-            return label;
-        }
-
-        private ComboBox NewCombo(string name, int x, int y)
-        {
-            ComboBox combo = new ComboBox();
-            combo.Name = name;
-            combo.DropDownStyle = ComboBoxStyle.DropDownList;
-            combo.Location = new Point(x, y);
-            combo.Size = new Size(180, 21);
-            this.Controls.Add(combo);
-            return combo;
-        }
-
-        private TextBox NewText(string name, int x, int y, int width)
-        {
-            TextBox text = new TextBox();
-            text.Name = name;
-            text.Location = new Point(x, y);
-            text.Size = new Size(width, 20);
-            this.Controls.Add(text);
-            return text;
-        }
-
-        private DateTimePicker NewDate(string name, int x, int y)
-        {
-            DateTimePicker date = new DateTimePicker();
-            date.Name = name;
-            date.Format = DateTimePickerFormat.Custom;
-            date.CustomFormat = "MM/dd/yyyy";
-            date.Location = new Point(x, y);
-            date.Size = new Size(180, 20);
-            this.Controls.Add(date);
-            return date;
-        }
-
-        private Button NewButton(string name, string text, int x, int y, int width, EventHandler click)
-        {
-            Button button = new Button();
-            button.Name = name;
-            button.Text = text;
-            button.FlatStyle = FlatStyle.Flat;
-            button.ForeColor = Color.White;
-            button.Location = new Point(x, y);
-            button.Size = new Size(width, 28);
-            button.Click += click;
-            this.Controls.Add(button);
-            return button;
-        }
-
         private void InitializeComponent()
         {
             this.SuspendLayout();
-            this.LBLFormTitle = NewLabel("LBLFormTitle", "Purchase Receive", 12, 9, 300);
-            this.LBLFormTitle.Font = new Font("Arial", 12F, FontStyle.Bold);
-            this.pictureBoxCloseForm = NewButton("pictureBoxCloseForm", "X", 858, 6, 30, new EventHandler(this.pictureBoxCloseForm_Click));
-            NewLabel("label1", "Business Location", 12, 45, 125);
-            this.DDLBusinessLocation = NewCombo("DDLBusinessLocation", 140, 43);
+            NewTitle(this, "Purchase Receive");
+            NewButton(this, "pictureBoxCloseForm", "X", 858, 6, 30, new EventHandler(this.pictureBoxCloseForm_Click));
+            NewLabel(this, "label1", "Business Location", 12, 45, 125);
+            this.DDLBusinessLocation = NewCombo(this, "DDLBusinessLocation", 140, 43, 180);
             this.DDLBusinessLocation.SelectionChangeCommitted += new EventHandler(this.DDLBusinessLocation_SelectionChangeCommitted);
-            NewLabel("label2", "Receive No", 330, 45, 90);
-            this.LBLRecItemCode = NewLabel("LBLRecItemCode", "", 425, 45, 120);
-            NewLabel("label3", "Date", 600, 45, 50);
-            this.LBLDate = NewLabel("LBLDate", "", 655, 45, 120);
+            NewLabel(this, "label2", "Receive No", 330, 45, 90);
+            this.LBLRecItemCode = NewLabel(this, "LBLRecItemCode", "", 425, 45, 120);
+            NewLabel(this, "label3", "Date", 600, 45, 50);
+            this.LBLDate = NewLabel(this, "LBLDate", "", 655, 45, 120);
             this.CBRecViaPO = new CheckBox();
             this.CBRecViaPO.Name = "CBRecViaPO";
             this.CBRecViaPO.Text = "Receive Via PO";
@@ -386,48 +298,33 @@ namespace ObdeRo.PurchaseModule
             this.CBRecViaPO.Size = new Size(125, 20);
             this.CBRecViaPO.CheckedChanged += new EventHandler(this.CBRecViaPO_CheckedChanged);
             this.Controls.Add(this.CBRecViaPO);
-            this.DDLPONumber = NewCombo("DDLPONumber", 140, 73);
+            this.DDLPONumber = NewCombo(this, "DDLPONumber", 140, 73, 180);
             this.DDLPONumber.Enabled = false;
-            this.btnLoadPO = NewButton("btnLoadPO", "Load PO Items", 330, 70, 130, new EventHandler(this.btnLoadPO_Click));
+            this.btnLoadPO = NewButton(this, "btnLoadPO", "Load PO Items", 330, 70, 130, new EventHandler(this.btnLoadPO_Click));
             this.btnLoadPO.Enabled = false;
-            NewLabel("label4", "Supplier", 12, 105, 125);
-            this.DDLSupplier = NewCombo("DDLSupplier", 140, 103);
-            NewLabel("label5", "Supplier Inv. No", 330, 105, 120);
-            this.TBSupplierInvoiceNo = NewText("TBSupplierInvoiceNo", 455, 103, 140);
-            NewLabel("label6", "Supplier Inv. Date", 610, 105, 125);
-            this.DTPSupplierInvoiceDate = NewDate("DTPSupplierInvoiceDate", 740, 103);
-            this.DTPSupplierInvoiceDate.Size = new Size(148, 20);
-            NewLabel("label7", "Godown", 12, 135, 125);
-            this.DDLGodown = NewCombo("DDLGodown", 140, 133);
-            NewLabel("label8", "Payment Term", 330, 135, 120);
-            this.TBPaymentTerm = NewText("TBPaymentTerm", 455, 133, 140);
-            NewLabel("label9", "Received On", 610, 135, 125);
-            this.DTPRecOnDate = NewDate("DTPRecOnDate", 740, 133);
-            this.DTPRecOnDate.Size = new Size(148, 20);
-            NewLabel("label10", "No Of Packages", 12, 165, 125);
-            this.TBNoOfPackages = NewText("TBNoOfPackages", 140, 163, 180);
-            NewLabel("label11", "Barcode", 330, 165, 120);
-            this.TBBarcode = NewText("TBBarcode", 455, 163, 140);
+            NewLabel(this, "label4", "Supplier", 12, 105, 125);
+            this.DDLSupplier = NewCombo(this, "DDLSupplier", 140, 103, 180);
+            NewLabel(this, "label5", "Supplier Inv. No", 330, 105, 120);
+            this.TBSupplierInvoiceNo = NewText(this, "TBSupplierInvoiceNo", 455, 103, 140);
+            NewLabel(this, "label6", "Supplier Inv. Date", 610, 105, 125);
+            this.DTPSupplierInvoiceDate = NewDate(this, "DTPSupplierInvoiceDate", 740, 103, 148);
+            NewLabel(this, "label7", "Godown", 12, 135, 125);
+            this.DDLGodown = NewCombo(this, "DDLGodown", 140, 133, 180);
+            NewLabel(this, "label8", "Payment Term", 330, 135, 120);
+            this.TBPaymentTerm = NewText(this, "TBPaymentTerm", 455, 133, 140);
+            NewLabel(this, "label9", "Received On", 610, 135, 125);
+            this.DTPRecOnDate = NewDate(this, "DTPRecOnDate", 740, 133, 148);
+            NewLabel(this, "label10", "No Of Packages", 12, 165, 125);
+            this.TBNoOfPackages = NewText(this, "TBNoOfPackages", 140, 163, 180);
+            NewLabel(this, "label11", "Barcode", 330, 165, 120);
+            this.TBBarcode = NewText(this, "TBBarcode", 455, 163, 140);
             this.TBBarcode.KeyDown += new KeyEventHandler(this.TBBarcode_KeyDown);
-            // 
-            // GVReceiveItems
-            // 
-            this.GVReceiveItems = new DataGridView();
-            ((System.ComponentModel.ISupportInitialize)(this.GVReceiveItems)).BeginInit();
-            this.GVReceiveItems.Name = "GVReceiveItems";
-            this.GVReceiveItems.AllowUserToAddRows = false;
-            this.GVReceiveItems.AllowUserToDeleteRows = false;
-            this.GVReceiveItems.BackgroundColor = Color.White;
-            this.GVReceiveItems.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill;
-            this.GVReceiveItems.Location = new Point(12, 195);
-            this.GVReceiveItems.Size = new Size(876, 230);
+            this.GVReceiveItems = NewGrid(this, "GVReceiveItems", 195, 876, 230);
             this.GVReceiveItems.CellValueChanged += new DataGridViewCellEventHandler(this.GVReceiveItems_CellValueChanged);
-            ((System.ComponentModel.ISupportInitialize)(this.GVReceiveItems)).EndInit();
-            this.Controls.Add(this.GVReceiveItems);
-            NewLabel("label12", "Total Qty", 12, 440, 80);
-            this.LBLTotalQty = NewLabel("LBLTotalQty", "0.00", 95, 440, 100);
-            this.btnSave = NewButton("btnSave", "Submit", 688, 435, 95, new EventHandler(this.btnSave_Click));
-            this.btnCancel = NewButton("btnCancel", "Cancel", 793, 435, 95, new EventHandler(this.btnCancel_Click));
+            NewLabel(this, "label12", "Total Qty", 12, 440, 80);
+            this.LBLTotalQty = NewLabel(this, "LBLTotalQty", "0.00", 95, 440, 100);
+            this.btnSave = NewButton(this, "btnSave", "Submit", 688, 435, 95, new EventHandler(this.btnSave_Click));
+            this.btnCancel = NewButton(this, "btnCancel", "Cancel", 793, 435, 95, new EventHandler(this.btnCancel_Click));
             // 
             // ReceiveItem
             // 

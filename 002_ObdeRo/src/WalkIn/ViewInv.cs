@@ -3,6 +3,7 @@ using System.Data;
 using System.Drawing;
 using System.Windows.Forms;
 using ObdeRo.App_Code;
+using static ObdeRo.App_Code.FormControls;
 
 namespace ObdeRo.WalkIn
 {
@@ -96,7 +97,6 @@ namespace ObdeRo.WalkIn
         }
 
         #region Designer
-        private Label LBLFormTitle;
         private Label LBLInvNo;
         private Label LBLInvDate;
         private Label LBLCustomer;
@@ -110,43 +110,25 @@ namespace ObdeRo.WalkIn
         private Label LBLTendered;
         private DataGridView GVItems;
         private DataGridView GVPayments;
-        private Button btnClose;
 
         private Label NewLabel(string name, int x, int y, int width)
         {
-            Label label = new Label();
-            label.Name = name;
+            Label label = FormControls.NewLabel(this, name, "", x, y, width);
             label.Font = new Font("Arial", 9.75F, FontStyle.Bold);
-            label.ForeColor = Color.White;
-            label.Location = new Point(x, y);
-            label.Size = new Size(width, 20);
-            this.Controls.Add(label);
             return label;
         }
 
         private DataGridView NewGrid(string name, int y, int height)
         {
-            DataGridView grid = new DataGridView();
-            ((System.ComponentModel.ISupportInitialize)(grid)).BeginInit();
-            grid.Name = name;
-            grid.AllowUserToAddRows = false;
-            grid.AllowUserToDeleteRows = false;
+            DataGridView grid = FormControls.NewGrid(this, name, y, 576, height);
             grid.ReadOnly = true;
-            grid.BackgroundColor = Color.White;
-            grid.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill;
-            grid.Location = new Point(12, y);
-            grid.Size = new Size(576, height);
-            ((System.ComponentModel.ISupportInitialize)(grid)).EndInit();
-            this.Controls.Add(grid);
             return grid;
         }
 
         private void InitializeComponent()
         {
             this.SuspendLayout();
-            this.LBLFormTitle = NewLabel("LBLFormTitle", 12, 9, 300);
-            this.LBLFormTitle.Font = new Font("Arial", 12F, FontStyle.Bold);
-            this.LBLFormTitle.Text = "View Bill";
+            NewTitle(this, "View Bill");
             this.LBLInvNo = NewLabel("LBLInvNo", 12, 40, 280);
             this.LBLInvDate = NewLabel("LBLInvDate", 300, 40, 288);
             this.LBLCustomer = NewLabel("LBLCustomer", 12, 62, 280);
@@ -160,18 +142,7 @@ namespace ObdeRo.WalkIn
             this.LBLGrandTotal = NewLabel("LBLGrandTotal", 205, 320, 190);
             this.LBLTendered = NewLabel("LBLTendered", 12, 342, 576);
             this.GVPayments = NewGrid("GVPayments", 368, 110);
-            // 
-            // btnClose
-            // 
-            this.btnClose = new Button();
-            this.btnClose.FlatStyle = FlatStyle.Flat;
-            this.btnClose.ForeColor = Color.White;
-            this.btnClose.Location = new Point(493, 488);
-            this.btnClose.Name = "btnClose";
-            this.btnClose.Size = new Size(95, 28);
-            this.btnClose.Text = "Close";
-            this.btnClose.Click += new EventHandler(this.btnClose_Click);
-            this.Controls.Add(this.btnClose);
+            NewButton(this, "btnClose", "Close", 493, 488, 95, new EventHandler(this.btnClose_Click));
             // 
             // ViewInv
             // 
