@@ -1,20 +1,18 @@
 using System;
-using System.Collections;
 using System.Collections.Generic;
 using System.Data;
 using System.Globalization;
 using System.IO;
 using System.Linq;
 using System.Net;
-using System.Reflection;
 using System.Threading;
-using System.Xml.Linq;
 using System.Windows.Forms;
 using Microsoft.Reporting.WinForms;
 using ObdeRo.App_Code;
 using ObdeRo.PurchaseModule;
 using ObdeRo.WalkIn;
 using Xunit;
+using static ObdeRo.Tests.TestEnv;
 
 namespace ObdeRo.Tests
 {
@@ -24,52 +22,19 @@ namespace ObdeRo.Tests
     /// </summary>
     public class BillsPurchaseSyncTests : IDisposable
     {
-        static readonly string Today = DateTime.Now.ToString("MM/dd/yyyy");
-        readonly string dir;
-        readonly string savedCwd = Directory.GetCurrentDirectory();
-        readonly string savedDb = SQLCEHelper.filepath;
+        readonly TestEnv env = new TestEnv();
 
         public BillsPurchaseSyncTests()
         {
-            dir = Path.Combine(Path.GetTempPath(), "obdero-h8-" + Guid.NewGuid().ToString("N"));
-            Directory.CreateDirectory(Path.Combine(dir, "Files"));
-            Directory.CreateDirectory(Path.Combine(dir, "Other"));
-            File.Copy(Path.Combine(BinDir, "Other", "GranSec.png"), Path.Combine(dir, "Other", "GranSec.png"));
-            Directory.SetCurrentDirectory(dir);
-            UseDatabase(Path.Combine(dir, "RMSWebCE.sdf"));
-            LocalDatabase.EnsureCreated();
             SampleRows();
             SessionVariables.OrgID = "28";
             SessionVariables.BLID = "20";
             SessionVariables.EmpID = "1";
-            AlnorexGlobleMth.CreateLaterSyncTable();
         }
 
         public void Dispose()
         {
-            foreach (Form f in new ArrayList(Application.OpenForms))
-                f.Dispose();
-            Directory.SetCurrentDirectory(savedCwd);
-            UseDatabase(savedDb);
-            try { Directory.Delete(dir, true); } catch (IOException) { }
-        }
-
-        static string BinDir { get { return Path.GetDirectoryName(typeof(BillsPurchaseSyncTests).Assembly.Location); } }
-
-        static void UseDatabase(string path)
-        {
-            SQLCEHelper.filepath = path;
-            typeof(SQLCEHelper).GetField("SqlCEConnString", BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, "Data Source=" + path);
-        }
-
-        static void Sql(string text, params object[] values)
-        {
-            Assert.Equal(1, SQLCEParamHelper.Execute(text, values));
-        }
-
-        static DataTable Rows(string text, params object[] values)
-        {
-            return SQLCEParamHelper.GetTable(text, values);
+            env.Dispose();
         }
 
         // A paid (closed) and a kept (open) walk-in bill of today, two stock items of one
@@ -100,68 +65,6 @@ namespace ObdeRo.Tests
         }
 
         #region helpers
-        static T Field<T>(object o, string name)
-        {
-            return (T)o.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Public | BindingFlags.Instance).GetValue(o);
-        }
-
-        static object Call(object o, string name, params object[] args)
-        {
-            return o.GetType().GetMethod(name, BindingFlags.NonPublic | BindingFlags.Public | BindingFlags.Instance).Invoke(o, args);
-        }
-
-        /// <summary>
-        /// Answers the modal windows the program opens while a step runs: a form of a watched type
-        /// goes to its handler (which closes it when done), every message box is noted and closed.
-        /// The timer ticks inside the modal loops.
-        /// </summary>
-        sealed class Dialogs : IDisposable
-        {
-            readonly System.Windows.Forms.Timer timer = new System.Windows.Forms.Timer { Interval = 150 };
-            readonly Dictionary<Type, Action<Form>> handlers = new Dictionary<Type, Action<Form>>();
-            readonly HashSet<Form> handled = new HashSet<Form>();
-            public readonly List<string> Messages = new List<string>();
-
-            public Dialogs()
-            {
-                timer.Tick += Tick;
-                timer.Start();
-            }
-
-            public Dialogs On<T>(Action<T> handler) where T : Form
-            {
-                handlers[typeof(T)] = f => handler((T)f);
-                return this;
-            }
-
-            void Tick(object sender, EventArgs e)
-            {
-                foreach (Form f in new ArrayList(Application.OpenForms))
-                {
-                    if (!f.Visible || handled.Contains(f))
-                        continue;
-                    Action<Form> handler;
-                    if (handlers.TryGetValue(f.GetType(), out handler))
-                    {
-                        handled.Add(f);
-                        handler(f);
-                    }
-                    else if (f.GetType().FullName.Contains("MessageBox"))
-                    {
-                        handled.Add(f);
-                        Messages.Add(f.Text);
-                        f.Close();
-                    }
-                }
-            }
-
-            public void Dispose()
-            {
-                timer.Stop();
-                timer.Dispose();
-            }
-        }
-
         static List<Control> Cards(FlowLayoutPanel flp)
         {
             return flp.Controls.Cast<Control>().ToList();
@@ -182,10 +85,7 @@ namespace ObdeRo.Tests
 
             public InternetCheck()
             {
-                System.Net.Sockets.TcpListener probe = new System.Net.Sockets.TcpListener(IPAddress.Loopback, 0);
-                probe.Start();
-                int port = ((IPEndPoint)probe.LocalEndpoint).Port;
-                probe.Stop();
+                int port = FreePort();
                 Url = "http://127.0.0.1:" + port + "/generate_204";
                 listener.Prefixes.Add("http://127.0.0.1:" + port + "/");
                 listener.Start();
@@ -335,7 +235,7 @@ namespace ObdeRo.Tests
                 Assert.Equal(2, Field<DataGridView>(order, "GVPOItems").Rows.Count);
                 Field<Button>(order, "btnSave").PerformClick();
                 order.Close();
-                Assert.Equal(new[] { "Attention...." }, dialogs.Messages);
+                Assert.Equal(new[] { "Purchase Order PO00001 Saved Successfully...." }, dialogs.Messages);
             }
         }
 
@@ -440,7 +340,7 @@ namespace ObdeRo.Tests
         public void DrawerPulseReachesThePrintQueueByteForByte()
         {
             AlnorexGlobleMth.OpenCashDrawer_TSP1();
-            byte[] sent = File.ReadAllBytes(Path.Combine(dir, "Files", "Printers", "TSP 143.prn"));
+            byte[] sent = File.ReadAllBytes(Path.Combine(env.Dir, "Files", "Printers", "TSP 143.prn"));
             Assert.Equal(new byte[] { 27, 112, 0, 50, 250 }, sent);
         }
 
@@ -459,52 +359,19 @@ namespace ObdeRo.Tests
             return AlnorexGlobleMth.LaterSyncDT.Rows.Cast<DataRow>().Select(r => r["Name"].ToString()).ToArray();
         }
 
-        // Runs in an AppDomain whose config file names the answering check in InternetCheckUrl,
-        // as App.config does for the program: Manual Sync on the sales screen.
-        static void ManualSync()
-        {
-            AppDomain domain = AppDomain.CurrentDomain;
-            UseDatabase((string)domain.GetData("db"));
-            AlnorexGlobleMth.CreateLaterSyncTable();
-            List<string> messages;
-            int runs;
-            using (Dialogs dialogs = new Dialogs())
-            {
-                SaleFrontPage sale = new SaleFrontPage();
-                runs = SyncsRun(() => Call(sale, "LBMSync_Click", sale, EventArgs.Empty));
-                sale.Dispose();
-                messages = dialogs.Messages;
-            }
-            domain.SetData("runs", runs);
-            domain.SetData("queued", Queued().Length);
-            domain.SetData("messages", string.Join("|", messages));
-        }
-
         [Fact]
         public void ManualSyncWithTheCheckAnsweringRunsTheScopes()
         {
             Sql("INSERT INTO SubscriberInfo (SubCode,DBName,ConnectionString) VALUES ('1379','RMSLive','Data Source=127.0.0.1;Initial Catalog=RMSLive')");
-            string config = Path.Combine(dir, "check.config");
-            AppDomain domain = null;
             using (InternetCheck check = new InternetCheck())
+            using (Dialogs dialogs = new Dialogs())
             {
-                try
-                {
-                    File.WriteAllText(config, new XElement("configuration", new XElement("appSettings",
-                        new XElement("add", new XAttribute("key", "InternetCheckUrl"), new XAttribute("value", check.Url)))).ToString());
-                    domain = AppDomain.CreateDomain("ManualSync", null, new AppDomainSetup { ApplicationBase = BinDir, ConfigurationFile = config });
-                    domain.SetData("db", SQLCEHelper.filepath);
-                    domain.DoCallBack(ManualSync);
-
-                    Assert.Equal(68, (int)domain.GetData("runs"));
-                    Assert.Equal(0, (int)domain.GetData("queued"));
-                    Assert.Equal("", (string)domain.GetData("messages"));
-                    Assert.True(check.Requests >= 69);
-                }
-                finally
-                {
-                    if (domain != null) AppDomain.Unload(domain);
-                }
+                env.Setting("InternetCheckUrl", check.Url);
+                SaleFrontPage sale = new SaleFrontPage();
+                Assert.Equal(68, SyncsRun(() => Click(sale, "LBMSync_Click")));
+                Assert.Empty(Queued());
+                Assert.Empty(dialogs.Messages);
+                Assert.True(check.Requests >= 69);
             }
         }
 

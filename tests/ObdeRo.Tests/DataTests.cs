@@ -107,11 +107,8 @@ namespace ObdeRo.Tests
         {
             string live = Path.Combine(BinDir, "RMSLive.db");
             File.Delete(live);
-            string[] answers = null;
-            try
-            {
-                InDomain(AskLive, domain => answers = (string[])domain.GetData("answers"));
-            }
+            string[] answers;
+            try { answers = (string[])InDomain(AskLive, "answers"); }
             finally { File.Delete(live); }
             Assert.Equal(new[] { "CUST00001", "CUST00008", "Ann Lee", "12.50", "1", "1", "Void", "~/img/1.png", "100.00" }, answers);
         }

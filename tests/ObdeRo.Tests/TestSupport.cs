@@ -217,8 +217,11 @@ namespace ObdeRo.Tests
                 .Select(p => p.Controls.OfType<Label>().First().Text).ToList();
         }
 
-        /// <summary>Runs action in an AppDomain based in the test folder that reads App.config (for code that finds its files beside the exe).</summary>
-        public static void InDomain(CrossAppDomainDelegate action, Action<AppDomain> setup)
+        /// <summary>
+        /// Runs action in an AppDomain based in the test folder that reads App.config (for code that
+        /// finds its files beside the exe) and returns the data it left under result.
+        /// </summary>
+        public static object InDomain(CrossAppDomainDelegate action, string result)
         {
             AppDomain domain = AppDomain.CreateDomain("Test", null, new AppDomainSetup
             {
@@ -227,8 +230,8 @@ namespace ObdeRo.Tests
             });
             try
             {
-                setup(domain);
                 domain.DoCallBack(action);
+                return domain.GetData(result);
             }
             finally { AppDomain.Unload(domain); }
         }
