@@ -11,7 +11,7 @@ runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.cons
 passed=0; failed=0
 run() { # dir dll [xunit options]
   local out line total fail errors skip
-  out=$(cd "$1" && timeout 600 xvfb-run -a mono "$runner" "$2" -noappdomain -parallel none "${@:3}" 2>&1)
+  out=$(cd "$1" && timeout 600 xvfb-run -a -n $((100 + $$ % 800)) mono "$runner" "$2" -noappdomain -parallel none "${@:3}" 2>&1)
   echo "$out"
   line=$(echo "$out" | grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" | tail -1)
   if [ -z "$line" ]; then echo "no result (timed out or crashed): $2 $*"; failed=$((failed+1)); return; fi

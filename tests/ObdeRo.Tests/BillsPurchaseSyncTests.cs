@@ -12,7 +12,6 @@ using ObdeRo.App_Code;
 using ObdeRo.PurchaseModule;
 using ObdeRo.WalkIn;
 using Xunit;
-using static ObdeRo.Tests.TestEnv;
 
 namespace ObdeRo.Tests
 {
@@ -20,21 +19,11 @@ namespace ObdeRo.Tests
     /// Open Bills, the purchase module, the printer and drawer settings and the sync, each run
     /// through the program's own forms on a fresh local database built from RMSWebCE.sql.
     /// </summary>
-    public class BillsPurchaseSyncTests : IDisposable
+    public class BillsPurchaseSyncTests : TestEnv
     {
-        readonly TestEnv env = new TestEnv();
-
-        public BillsPurchaseSyncTests()
+        public BillsPurchaseSyncTests() : base(blid: "20")
         {
             SampleRows();
-            SessionVariables.OrgID = "28";
-            SessionVariables.BLID = "20";
-            SessionVariables.EmpID = "1";
-        }
-
-        public void Dispose()
-        {
-            env.Dispose();
         }
 
         // A paid (closed) and a kept (open) walk-in bill of today, two stock items of one
@@ -340,7 +329,7 @@ namespace ObdeRo.Tests
         public void DrawerPulseReachesThePrintQueueByteForByte()
         {
             AlnorexGlobleMth.OpenCashDrawer_TSP1();
-            byte[] sent = File.ReadAllBytes(Path.Combine(env.Dir, "Files", "Printers", "TSP 143.prn"));
+            byte[] sent = File.ReadAllBytes(Path.Combine(Dir, "Files", "Printers", "TSP 143.prn"));
             Assert.Equal(new byte[] { 27, 112, 0, 50, 250 }, sent);
         }
 
@@ -366,7 +355,7 @@ namespace ObdeRo.Tests
             using (InternetCheck check = new InternetCheck())
             using (Dialogs dialogs = new Dialogs())
             {
-                env.Setting("InternetCheckUrl", check.Url);
+                Setting("InternetCheckUrl", check.Url);
                 SaleFrontPage sale = new SaleFrontPage();
                 Assert.Equal(68, SyncsRun(() => Click(sale, "LBMSync_Click")));
                 Assert.Empty(Queued());

@@ -9,7 +9,6 @@ using System.Windows.Forms;
 using ObdeRo.App_Code;
 using ObdeRo.RegistersAccount;
 using Xunit;
-using static ObdeRo.Tests.TestEnv;
 
 namespace ObdeRo.Tests
 {
@@ -19,25 +18,15 @@ namespace ObdeRo.Tests
     /// on a fresh local database with the sample rows, an open shift of today and a safe holding
     /// 500.00 (three 100s, ten 20s).
     /// </summary>
-    public class CashTests : IDisposable
+    public class CashTests : TestEnv
     {
-        readonly TestEnv env = new TestEnv(sampleRows: true);
-
-        public CashTests()
+        public CashTests() : base(sampleRows: true, blid: "20")
         {
-            SessionVariables.OrgID = "28";
-            SessionVariables.BLID = "20";
-            SessionVariables.EmpID = "1";
             Sql("INSERT INTO ShiftRegister (ShiftID,Date,OpeningTime,OpenBy,Opening,OpenCashDetailID,Billing,TotalBilling,CashIn,CashOut,CloseStatus,Status,ReserveAmtIn,ReserveAmtOut) " +
                 "VALUES ('S1',@p0,'08:00:00',1,100.00,0,50.00,50.00,0,0,0,1,0,0)", Today);
             Sql("INSERT INTO EmployeeRegister (ShiftID,EmpID,Date,ClockInTime,Billing,TotalBilling,VoidRtn,CashIn,CashOut,ClockOutStatus,Status,OT) " +
                 "VALUES (@p1,1,@p0,'08:00:00',0,0,0,0,0,0,1,0)", Today, Rows("SELECT MAX(ID) AS ID FROM ShiftRegister").Rows[0]["ID"].ToString());
             Sql("UPDATE SafeAmt SET CurrAmt=500.00, Curr100=3, Curr20=10");
-        }
-
-        public void Dispose()
-        {
-            env.Dispose();
         }
 
         static decimal Dec(object value)

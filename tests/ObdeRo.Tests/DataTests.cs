@@ -5,7 +5,6 @@ using System.IO;
 using Microsoft.ApplicationBlocks.Data;
 using ObdeRo.App_Code;
 using Xunit;
-using static ObdeRo.Tests.TestEnv;
 
 namespace ObdeRo.Tests
 {
@@ -14,26 +13,17 @@ namespace ObdeRo.Tests
     /// LocalDatabase.EnsureCreated in a temp folder and used through SQLCEHelper and the App_Code
     /// classes with the program's own SQL; the live server answered through SqlHelper.
     /// </summary>
-    public class DataTests : IDisposable
+    public class DataTests : TestEnv
     {
-        readonly TestEnv env = new TestEnv();
-
-        public DataTests()
+        public DataTests() : base(blid: "1")
         {
-            SessionVariables.OrgID = "28";
             SessionVariables.WorkingShift = "1";
-            SessionVariables.EmpID = "1";
-        }
-
-        public void Dispose()
-        {
-            env.Dispose();
         }
 
         [Fact]
         public void FreshInstallGetsTheSchemaAndStartRowsButNoSubscriber()
         {
-            Assert.True(File.Exists(Path.Combine(env.Dir, "RMSWebCE.sdf")));
+            Assert.True(File.Exists(Path.Combine(Dir, "RMSWebCE.sdf")));
             Assert.Equal(0m, SafeRegister.GetCurrSafeAmt());
             Assert.Equal(1, SafeRegister.GetSafeRecord().Rows.Count);
             Assert.Single(SQLCEHelper.GetDTRecord("SELECT * FROM ReserveAmt").Rows);

@@ -5,7 +5,6 @@ using System.Linq;
 using System.Windows.Forms;
 using ObdeRo.App_Code;
 using Xunit;
-using static ObdeRo.Tests.TestEnv;
 
 namespace ObdeRo.Tests
 {
@@ -14,14 +13,13 @@ namespace ObdeRo.Tests
     /// tasks. Each starts from a day opened by employee 1 (Mary, manager); employee 2 (Carl) is a
     /// cashier without the manager tab.
     /// </summary>
-    public class EmployeeTests : IDisposable
+    public class EmployeeTests : TestEnv
     {
-        readonly TestEnv env = new TestEnv(sampleRows: true);
-        readonly SaleFrontPage sfp = StartDay();
+        readonly SaleFrontPage sfp;
 
-        public void Dispose()
+        public EmployeeTests() : base(sampleRows: true)
         {
-            env.Dispose();
+            sfp = StartDay();
         }
 
         string ShiftRID { get { return AlnorexGlobleMth.CurrShiftID(); } }
@@ -242,8 +240,8 @@ namespace ObdeRo.Tests
         {
             ClockInCarl();
             int port = FreePort();
-            env.Setting("MailPort", port.ToString());
-            string mailDir = Path.Combine(env.Dir, "mail");
+            Setting("MailPort", port.ToString());
+            string mailDir = Path.Combine(Dir, "mail");
             using (new Stubs.Smtp.SmtpSink(port, mailDir))
             {
                 Dialogs d = new Dialogs().On<EmpManagerAccessReason>(f =>

@@ -6,7 +6,6 @@ using System.Windows.Forms;
 using Microsoft.Reporting.WinForms;
 using ObdeRo.App_Code;
 using Xunit;
-using static ObdeRo.Tests.TestEnv;
 
 namespace ObdeRo.Tests
 {
@@ -15,21 +14,11 @@ namespace ObdeRo.Tests
     /// RMSWebCE.sdf in a temp folder. Sales are written by InvMaster / InvDetails as the charge
     /// form does.
     /// </summary>
-    public class ReportTests : IDisposable
+    public class ReportTests : TestEnv
     {
         static readonly string Yesterday = DateTime.Now.AddDays(-1).ToString("MM/dd/yyyy");
-        readonly TestEnv env = new TestEnv();
 
-        public ReportTests()
-        {
-            SessionVariables.OrgID = "28";
-            SessionVariables.BLID = "1";
-        }
-
-        public void Dispose()
-        {
-            env.Dispose();
-        }
+        public ReportTests() : base(blid: "1") { }
 
         static int LastID(string table)
         {

@@ -12,7 +12,6 @@ using System.Xml.Linq;
 using ObdeRo.App_Code;
 using ObdeRo.Charge;
 using Xunit;
-using static ObdeRo.Tests.TestEnv;
 
 namespace ObdeRo.Tests
 {
@@ -21,25 +20,13 @@ namespace ObdeRo.Tests
     /// RMSWebCE.sdf in a temp folder: the cart (ItemCartPage), the charge (NewChargeForm) with cash
     /// or a card processor, keeping and reopening a bill, the pay mode and processor settings.
     /// </summary>
-    public class SaleTests : IDisposable
+    public class SaleTests : TestEnv
     {
-        readonly TestEnv env = new TestEnv();
-
-        public SaleTests()
-        {
-            SessionVariables.OrgID = "28";
-            SessionVariables.BLID = "1";
-            SessionVariables.EmpID = "1";
-        }
-
-        public void Dispose()
-        {
-            env.Dispose();
-        }
+        public SaleTests() : base(blid: "1") { }
 
         static decimal Stock(int item)
         {
-            return Convert.ToDecimal(SQLCEParamHelper.GetTable("SELECT Quantity FROM QuickStock WHERE ItemID=@p0", item).Rows[0][0]);
+            return Convert.ToDecimal(Rows("SELECT Quantity FROM QuickStock WHERE ItemID=@p0", item).Rows[0][0]);
         }
 
         /// <summary>One category with four items: Tea 2.50 (10% tax on top), Cake 4.00, Soda 1.20 (tax included), Free 0.00.</summary>
@@ -204,7 +191,7 @@ namespace ObdeRo.Tests
         {
             int[] it = SampleItems();
             SetPayMode("DataCap WorldPay");
-            env.Setting("WorldPayUrl", Stubs.WorldPayServer.Start(0));
+            Setting("WorldPayUrl", Stubs.WorldPayServer.Start(0));
             try
             {
                 ItemCartPage page = Page();

@@ -4,19 +4,13 @@ using System.Linq;
 using System.Windows.Forms;
 using ObdeRo.App_Code;
 using Xunit;
-using static ObdeRo.Tests.TestEnv;
 
 namespace ObdeRo.Tests
 {
     /// <summary>The start: login on the front page, Start of Day, the subscriber check.</summary>
-    public class StartTests : IDisposable
+    public class StartTests : TestEnv
     {
-        readonly TestEnv env = new TestEnv(sampleRows: true);
-
-        public void Dispose()
-        {
-            env.Dispose();
-        }
+        public StartTests() : base(sampleRows: true) { }
 
         [Theory]
         [InlineData("12", "1234", "Enter Complete PIN No")]

@@ -18,21 +18,22 @@ namespace ObdeRo.Tests
     /// (LocalDatabase.EnsureCreated, optionally with the sample rows of stubs/SampleData) in a temp
     /// folder that is also the working folder, a signed-out session, and a watchdog that closes any
     /// window left modal and fails the test. Dispose closes the forms and waits for the background
-    /// syncs the program started.
+    /// syncs the program started. Every test class derives from it.
     /// </summary>
-    internal sealed class TestEnv : IDisposable
+    public abstract class TestEnv : IDisposable
     {
-        public static readonly string Today = DateTime.Now.ToString("MM/dd/yyyy");
-        public static readonly string BinDir = Path.GetDirectoryName(typeof(TestEnv).Assembly.Location);
+        internal static readonly string Today = DateTime.Now.ToString("MM/dd/yyyy");
+        internal static readonly string BinDir = Path.GetDirectoryName(typeof(TestEnv).Assembly.Location);
         static Configuration config;
 
-        public readonly string Dir;
+        internal readonly string Dir;
         readonly string savedCwd = Directory.GetCurrentDirectory();
         readonly Dictionary<string, string> savedSettings = new Dictionary<string, string>();
         readonly Dialogs watchdog = new Dialogs(watchOnly: true);
         readonly int busyThreads = BusyPoolThreads();
 
-        public TestEnv(bool sampleRows = false)
+        /// <summary>blid given: signed in as employee 1 of organisation 28 at that location.</summary>
+        protected TestEnv(bool sampleRows = false, string blid = null)
         {
             UseProgramConfig();
             Dir = Path.Combine(Path.GetTempPath(), "obdero-test-" + Guid.NewGuid().ToString("N"));
@@ -56,10 +57,16 @@ namespace ObdeRo.Tests
             LoggedEmp.CreateDTTable();
             DTInvoiceDetails.CreateDTTable();
             AlnorexGlobleMth.CreateLaterSyncTable();
+            if (blid != null)
+            {
+                SessionVariables.OrgID = "28";
+                SessionVariables.BLID = blid;
+                SessionVariables.EmpID = "1";
+            }
         }
 
         /// <summary>Points SQLCEHelper (and so the whole program) at the database file path.</summary>
-        public static void UseDatabase(string path)
+        internal static void UseDatabase(string path)
         {
             SQLCEHelper.filepath = path;
             typeof(SQLCEHelper).GetField("SqlCEConnString", BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, "Data Source=" + path);
@@ -83,7 +90,7 @@ namespace ObdeRo.Tests
         }
 
         /// <summary>Gives an App.config setting another value for this test (a local server's address).</summary>
-        public void Setting(string key, string value)
+        internal void Setting(string key, string value)
         {
             KeyValueConfigurationElement e = config.AppSettings.Settings[key];
             if (!savedSettings.ContainsKey(key))
@@ -114,18 +121,18 @@ namespace ObdeRo.Tests
             watchdog.Dispose();
         }
 
-        public static void Sql(string text, params object[] values)
+        internal static void Sql(string text, params object[] values)
         {
             Assert.Equal(1, SQLCEParamHelper.Execute(text, values));
         }
 
-        public static DataTable Rows(string text, params object[] values)
+        internal static DataTable Rows(string text, params object[] values)
         {
             return SQLCEParamHelper.GetTable(text, values);
         }
 
         /// <summary>The named field of o, declared on its class or a base class.</summary>
-        public static T Field<T>(object o, string name)
+        internal static T Field<T>(object o, string name)
         {
             for (Type t = o.GetType(); t != null; t = t.BaseType)
             {
@@ -137,7 +144,7 @@ namespace ObdeRo.Tests
         }
 
         /// <summary>Runs the named method of o, declared on its class or a base class.</summary>
-        public static object Call(object o, string name, params object[] args)
+        internal static object Call(object o, string name, params object[] args)
         {
             for (Type t = o.GetType(); t != null; t = t.BaseType)
             {
@@ -149,33 +156,33 @@ namespace ObdeRo.Tests
         }
 
         /// <summary>Runs the named event handler of form, as the click of sender (the form itself when none).</summary>
-        public static void Click(object form, string handler, object sender = null)
+        internal static void Click(object form, string handler, object sender = null)
         {
             Call(form, handler, sender ?? form, EventArgs.Empty);
         }
 
         /// <summary>Presses the named button of form times: its handler runs with the button as sender.</summary>
-        public static void Tap(Control form, string handler, string button, int times = 1)
+        internal static void Tap(Control form, string handler, string button, int times = 1)
         {
             for (int i = 0; i < times; i++)
                 Click(form, handler, form.Controls.Find(button, true).Single());
         }
 
         /// <summary>Types text into the box and presses Enter in it.</summary>
-        public static void Enter(Form f, string box, string text)
+        internal static void Enter(Form f, string box, string text)
         {
             TextBox tb = Field<TextBox>(f, box);
             tb.Text = text;
             Call(f, box + "_KeyDown", tb, new KeyEventArgs(Keys.Return));
         }
 
-        public static List<T> Open<T>() where T : Form
+        internal static List<T> Open<T>() where T : Form
         {
             return Application.OpenForms.OfType<T>().Where(f => f.Visible).ToList();
         }
 
         /// <summary>A free TCP port on 127.0.0.1 for a local server.</summary>
-        public static int FreePort()
+        internal static int FreePort()
         {
             System.Net.Sockets.TcpListener l = new System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0);
             l.Start();
@@ -185,7 +192,7 @@ namespace ObdeRo.Tests
         }
 
         /// <summary>Logs in on a new front page (PIN, password, Login), as a user does.</summary>
-        public static ObdeRoFrontPage Login(string pin, string password)
+        internal static ObdeRoFrontPage Login(string pin, string password)
         {
             ObdeRoFrontPage fp = new ObdeRoFrontPage();
             fp.Show();
@@ -196,7 +203,7 @@ namespace ObdeRo.Tests
         }
 
         /// <summary>Logs employee 1 in, opens the day with 1 x 100 and 2 x 20 (saved, not printed), returns the sales screen.</summary>
-        public static SaleFrontPage StartDay()
+        internal static SaleFrontPage StartDay()
         {
             using (Dialogs d = new Dialogs())
             {
@@ -211,7 +218,7 @@ namespace ObdeRo.Tests
         }
 
         /// <summary>The names on the employee strip of the sales screen.</summary>
-        public static List<string> Strip(SaleFrontPage sfp)
+        internal static List<string> Strip(SaleFrontPage sfp)
         {
             return Field<FlowLayoutPanel>(sfp, "flowLayoutPanel1").Controls.Cast<Control>()
                 .Select(p => p.Controls.OfType<Label>().First().Text).ToList();
@@ -221,7 +228,7 @@ namespace ObdeRo.Tests
         /// Runs action in an AppDomain based in the test folder that reads App.config (for code that
         /// finds its files beside the exe) and returns the data it left under result.
         /// </summary>
-        public static object InDomain(CrossAppDomainDelegate action, string result)
+        internal static object InDomain(CrossAppDomainDelegate action, string result)
         {
             AppDomain domain = AppDomain.CreateDomain("Test", null, new AppDomainSetup
             {
