@@ -29,7 +29,7 @@ namespace ObdeRo
 
         private void DefaultPaymentSetting_Load(object sender, EventArgs e)
         {
-            DataTable DT = SQLCEParamHelper.GetTable("SELECT ID, PaymentType, IsDefault FROM PaymentType WHERE OrgID=@p0", SessionVariables.OrgID);
+            DataTable DT = InvDetails.GetCeTable("SELECT ID, PaymentType, IsDefault FROM PaymentType WHERE OrgID=@p0", SessionVariables.OrgID);
             CBPaymentType.DisplayMember = "PaymentType";
             CBPaymentType.ValueMember = "ID";
             CBPaymentType.DataSource = DT;
@@ -42,8 +42,8 @@ namespace ObdeRo
         {
             if (CBPaymentType.SelectedValue == null)
                 return;
-            SQLCEParamHelper.Execute("UPDATE PaymentType SET IsDefault=@p0 WHERE OrgID=@p1", false, SessionVariables.OrgID);
-            int Result = SQLCEParamHelper.Execute("UPDATE PaymentType SET IsDefault=@p0 WHERE ID=@p1", true, CBPaymentType.SelectedValue.ToString());
+            InvDetails.ExecuteCe("UPDATE PaymentType SET IsDefault=@p0 WHERE OrgID=@p1", false, SessionVariables.OrgID);
+            int Result = InvDetails.ExecuteCe("UPDATE PaymentType SET IsDefault=@p0 WHERE ID=@p1", true, CBPaymentType.SelectedValue.ToString());
             if (Result > 0)
                 SyncTasks.AutoSync_PaymentType();
             if (UpdateEventHandler != null)

@@ -36,7 +36,7 @@ namespace ObdeRo
         private void BindCategories()
         {
             flpCategories.Controls.Clear();
-            DataTable DT = SQLCEParamHelper.GetTable("SELECT ID, Name FROM ItemCategories ORDER BY Name");
+            DataTable DT = InvDetails.GetCeTable("SELECT ID, Name FROM ItemCategories ORDER BY Name");
             for (int i = 0; i < DT.Rows.Count; i++)
             {
                 Button btnCategory = new Button();
@@ -53,7 +53,7 @@ namespace ObdeRo
         private void BindItems(string CategoryID)
         {
             flpItems.Controls.Clear();
-            DataTable DT = SQLCEParamHelper.GetTable("SELECT Item.ID, Item.Name, ItemPrice.SalesPrice FROM Item INNER JOIN ItemPrice ON ItemPrice.ItemId = Item.ID WHERE Item.Category=@p0 ORDER BY Item.Name", CategoryID);
+            DataTable DT = InvDetails.GetCeTable("SELECT Item.ID, Item.Name, ItemPrice.SalesPrice FROM Item INNER JOIN ItemPrice ON ItemPrice.ItemId = Item.ID WHERE Item.Category=@p0 ORDER BY Item.Name", CategoryID);
             for (int i = 0; i < DT.Rows.Count; i++)
             {
                 Button btnItem = new Button();
@@ -80,7 +80,7 @@ namespace ObdeRo
                 return;
             }
 
-            DataTable dtStock = SQLCEParamHelper.GetTable("SELECT * FROM QuickStock WHERE ItemID=@p0", ItemID);
+            DataTable dtStock = InvDetails.GetCeTable("SELECT * FROM QuickStock WHERE ItemID=@p0", ItemID);
             if (dtStock.Rows.Count == 0)
             {
                 AlnorexGlobleMth.ShowAlertBox("Warning", "Item Stock Mismatch");
@@ -96,12 +96,12 @@ namespace ObdeRo
                 return;
             }
 
-            DataTable dtItem = SQLCEParamHelper.GetTable("SELECT * FROM Item WHERE ID=@p0", ItemID);
-            DataTable dtPrice = SQLCEParamHelper.GetTable("SELECT * FROM ItemPrice WHERE ItemId=@p0", ItemID);
+            DataTable dtItem = InvDetails.GetCeTable("SELECT * FROM Item WHERE ID=@p0", ItemID);
+            DataTable dtPrice = InvDetails.GetCeTable("SELECT * FROM ItemPrice WHERE ItemId=@p0", ItemID);
             if (dtItem.Rows.Count == 0 || dtPrice.Rows.Count == 0)
                 return;
             decimal TaxPer = 0;
-            DataTable dtTax = SQLCEParamHelper.GetTable("SELECT * FROM Tax WHERE ID=@p0", dtItem.Rows[0]["SalesTaxDefinition"].ToString());
+            DataTable dtTax = InvDetails.GetCeTable("SELECT * FROM Tax WHERE ID=@p0", dtItem.Rows[0]["SalesTaxDefinition"].ToString());
             if (dtTax.Rows.Count > 0 && dtTax.Rows[0]["Value"].ToString() != "")
                 TaxPer = Convert.ToDecimal(dtTax.Rows[0]["Value"]);
 

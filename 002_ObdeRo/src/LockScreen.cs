@@ -52,7 +52,7 @@ namespace ObdeRo
         private static void CloseLockTiming(string EmpID)
         {
             DateTime Now = DateTime.Now;
-            DataTable DT = SQLCEParamHelper.GetTable("SELECT * FROM EmployeeLockTiming WHERE EmpID=@p0 AND LockOutStatus='0'", EmpID);
+            DataTable DT = InvDetails.GetCeTable("SELECT * FROM EmployeeLockTiming WHERE EmpID=@p0 AND LockOutStatus='0'", EmpID);
             string NotWorking = "";
             if (DT.Rows.Count > 0)
             {
@@ -65,7 +65,7 @@ namespace ObdeRo
                     NotWorking = new TimeSpan(Span.Hours, Span.Minutes, Span.Seconds).ToString();
                 }
             }
-            SQLCEParamHelper.Execute("UPDATE EmployeeLockTiming SET LockOutTime=@p0, LockOutStatus=@p1, NotWorkingTime=@p2 WHERE EmpID=@p3 AND LockOutStatus='0'",
+            InvDetails.ExecuteCe("UPDATE EmployeeLockTiming SET LockOutTime=@p0, LockOutStatus=@p1, NotWorkingTime=@p2 WHERE EmpID=@p3 AND LockOutStatus='0'",
                 Now.ToString("HH:mm:ss"), true, NotWorking, EmpID);
         }
     }

@@ -40,10 +40,10 @@ namespace ObdeRo
             Tasks.Columns.Add("Status", typeof(string));
 
             string CurrDate = DateTime.Now.ToString("MM/dd/yyyy");
-            DataTable DTTask = SQLCEParamHelper.GetTable("SELECT * FROM TaskMaster WHERE OrgID=@p0 AND @p1 BETWEEN StartDate AND EndDate", SessionVariables.OrgID, CurrDate);
+            DataTable DTTask = InvDetails.GetCeTable("SELECT * FROM TaskMaster WHERE OrgID=@p0 AND @p1 BETWEEN StartDate AND EndDate", SessionVariables.OrgID, CurrDate);
             for (int i = 0; i < DTTask.Rows.Count; i++)
             {
-                DataTable DT = SQLCEParamHelper.GetTable("SELECT * FROM TaskDetails WHERE TaskID=@p0 AND EmpID=@p1", DTTask.Rows[i]["ID"].ToString(), EmpID);
+                DataTable DT = InvDetails.GetCeTable("SELECT * FROM TaskDetails WHERE TaskID=@p0 AND EmpID=@p1", DTTask.Rows[i]["ID"].ToString(), EmpID);
                 if (DT.Rows.Count == 0)
                     continue;
                 bool Done = DT.Rows[0]["Status"].ToString() == "True";

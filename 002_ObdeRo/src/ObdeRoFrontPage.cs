@@ -111,7 +111,7 @@ namespace ObdeRo
         private void StartSession(string[] EmpRec, string todayShift)
         {
             SessionVariables.OrgID = CompanyID;
-            DataTable DTBL = SQLCEParamHelper.GetTable("SELECT ID FROM BusinessLocation WHERE CompanyID=@p0 ORDER BY ID", CompanyID);
+            DataTable DTBL = InvDetails.GetCeTable("SELECT ID FROM BusinessLocation WHERE CompanyID=@p0 ORDER BY ID", CompanyID);
             SessionVariables.BLID = DTBL.Rows.Count > 0 ? DTBL.Rows[0]["ID"].ToString() : "";
             SessionVariables.WorkingShift = todayShift;
             // No table in the local database holds shift times (EmployeeShiftSetting holds only the
@@ -127,10 +127,10 @@ namespace ObdeRo
             string ShiftRID = AlnorexGlobleMth.CurrShiftID();
             if (ShiftRID != "")
             {
-                DataTable DTReg = SQLCEParamHelper.GetTable("SELECT ID FROM [EmployeeRegister] WHERE EmpID=@p0 AND ShiftID=@p1 AND ClockOutStatus='0'", EmpRec[0], ShiftRID);
+                DataTable DTReg = InvDetails.GetCeTable("SELECT ID FROM [EmployeeRegister] WHERE EmpID=@p0 AND ShiftID=@p1 AND ClockOutStatus='0'", EmpRec[0], ShiftRID);
                 if (DTReg.Rows.Count == 0)
                 {
-                    SQLCEParamHelper.Execute("INSERT INTO [EmployeeRegister] (ShiftID,EmpID,Date,ClockInTime,Billing,TotalBilling,VoidRtn,CashIn,CashOut,ClockOutTime,ClockOutStatus,Status,OT) VALUES (@p0,@p1,@p2,@p3,'0.00','0.00','0.00','0.00','0.00','',@p4,@p5,@p6)",
+                    InvDetails.ExecuteCe("INSERT INTO [EmployeeRegister] (ShiftID,EmpID,Date,ClockInTime,Billing,TotalBilling,VoidRtn,CashIn,CashOut,ClockOutTime,ClockOutStatus,Status,OT) VALUES (@p0,@p1,@p2,@p3,'0.00','0.00','0.00','0.00','0.00','',@p4,@p5,@p6)",
                         ShiftRID, EmpRec[0], DateTime.Now.ToString("MM/dd/yyyy"), DateTime.Now.ToString("HH:mm:ss"), false, true, false);
                 }
                 Next = new SaleFrontPage();

@@ -18,7 +18,7 @@ namespace ObdeRo
 
         private void OutOfStockItemPopUp_Load(object sender, EventArgs e)
         {
-            DataTable DT = SQLCEParamHelper.GetTable("SELECT Name FROM Item WHERE ID=@p0", DTInvoiceDetails.OutOfStockItem);
+            DataTable DT = InvDetails.GetCeTable("SELECT Name FROM Item WHERE ID=@p0", DTInvoiceDetails.OutOfStockItem);
             string Name = DT.Rows.Count > 0 ? DT.Rows[0]["Name"].ToString() : DTInvoiceDetails.OutOfStockItem;
             LBLMessage.Text = Name + " is out of stock.";
         }

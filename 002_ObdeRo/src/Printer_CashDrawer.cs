@@ -54,13 +54,13 @@ namespace ObdeRo
 
             // Only one drawer can be the default, so the flag of every other row is cleared first.
             if (CBIsDefault.Checked)
-                SQLCEParamHelper.Execute("UPDATE PrinterSetting SET IsDefault=@p0", false);
+                InvDetails.ExecuteCe("UPDATE PrinterSetting SET IsDefault=@p0", false);
 
             int iResult;
             if (HFID.Text == "")
-                iResult = SQLCEParamHelper.Execute("INSERT INTO PrinterSetting (CashDrawerName, IsDefault) VALUES (@p0, @p1)", DrawerName, CBIsDefault.Checked);
+                iResult = InvDetails.ExecuteCe("INSERT INTO PrinterSetting (CashDrawerName, IsDefault) VALUES (@p0, @p1)", DrawerName, CBIsDefault.Checked);
             else
-                iResult = SQLCEParamHelper.Execute("UPDATE PrinterSetting SET CashDrawerName=@p0, IsDefault=@p1 WHERE ID=@p2", DrawerName, CBIsDefault.Checked, Convert.ToInt32(HFID.Text));
+                iResult = InvDetails.ExecuteCe("UPDATE PrinterSetting SET CashDrawerName=@p0, IsDefault=@p1 WHERE ID=@p2", DrawerName, CBIsDefault.Checked, Convert.ToInt32(HFID.Text));
 
             if (iResult > 0)
             {

@@ -49,8 +49,8 @@ namespace ObdeRo.Tests
 
         static void SetPayMode(string payMode)
         {
-            SQLCEParamHelper.Execute("UPDATE PaymentType SET IsDefault=@p0", false);
-            SQLCEParamHelper.Execute("UPDATE PaymentType SET IsDefault=@p0 WHERE PaymentType=@p1", true, payMode);
+            InvDetails.ExecuteCe("UPDATE PaymentType SET IsDefault=@p0", false);
+            InvDetails.ExecuteCe("UPDATE PaymentType SET IsDefault=@p0 WHERE PaymentType=@p1", true, payMode);
         }
 
         /// <summary>Runs the action while Dialogs closes every window it opens; returns what they said.</summary>

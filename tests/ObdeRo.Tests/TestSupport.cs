@@ -123,12 +123,12 @@ namespace ObdeRo.Tests
 
         internal static void Sql(string text, params object[] values)
         {
-            Assert.Equal(1, SQLCEParamHelper.Execute(text, values));
+            Assert.Equal(1, InvDetails.ExecuteCe(text, values));
         }
 
         internal static DataTable Rows(string text, params object[] values)
         {
-            return SQLCEParamHelper.GetTable(text, values);
+            return InvDetails.GetCeTable(text, values);
         }
 
         /// <summary>The named field of o, declared on its class or a base class.</summary>

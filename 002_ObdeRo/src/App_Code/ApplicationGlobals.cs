@@ -97,7 +97,7 @@ namespace ObdeRo.App_Code
         /// Opens a new connection for each call. Any exception returns 0, the same as no rows
         /// affected.
         /// </summary>
-        private static int ExecuteCe(string Qry, params object[] Values)
+        internal static int ExecuteCe(string Qry, params object[] Values)
         {
             try
             {
@@ -114,7 +114,7 @@ namespace ObdeRo.App_Code
         /// <summary>
         /// Any error returns an empty table, so a caller cannot tell a failure from no match.
         /// </summary>
-        private static DataTable GetCeTable(string Qry, params object[] Values)
+        internal static DataTable GetCeTable(string Qry, params object[] Values)
         {
             DataTable DT = new DataTable();
             try

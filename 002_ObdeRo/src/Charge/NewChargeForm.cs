@@ -197,7 +197,7 @@ namespace ObdeRo.Charge
             int ID;
             if (!int.TryParse(SessionVariables.InvID, out ID) || ID <= 0)
                 return 0;
-            DataTable DT = SQLCEParamHelper.GetTable("SELECT ID FROM InvoiceMaster WHERE ID=@p0 AND InvStatus=@p1", ID, false);
+            DataTable DT = InvDetails.GetCeTable("SELECT ID FROM InvoiceMaster WHERE ID=@p0 AND InvStatus=@p1", ID, false);
             return DT.Rows.Count > 0 ? ID : 0;
         }
 
@@ -256,9 +256,9 @@ namespace ObdeRo.Charge
             if (Paid)
             {
                 ObjInvDetails.InsertInvDetails(DTInvoiceDetails.TempDT, InvID);
-                SQLCEParamHelper.Execute("INSERT INTO InvPayment (InvID,PayType) VALUES (@p0,@p1)", InvID, PayType);
+                InvDetails.ExecuteCe("INSERT INTO InvPayment (InvID,PayType) VALUES (@p0,@p1)", InvID, PayType);
                 if (Card != null)
-                    SQLCEParamHelper.Execute("INSERT INTO InvoiceDigitalPayment (InvID,InvAmt,CardType,AcctNo,ExpDate,CardHolderName,AuthCode,RefNo) VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7)",
+                    InvDetails.ExecuteCe("INSERT INTO InvoiceDigitalPayment (InvID,InvAmt,CardType,AcctNo,ExpDate,CardHolderName,AuthCode,RefNo) VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7)",
                         InvNo, Card.InvAmt, Card.CardType, Card.AcctNo, Card.ExpDate, Card.CardHolderName, Card.AuthCode, Card.RefNo);
                 if (SessionVariables.CustID > 0)
                 {
@@ -269,7 +269,7 @@ namespace ObdeRo.Charge
             else
             {
                 foreach (DataRow DR in DTInvoiceDetails.TempDT.Rows)
-                    SQLCEParamHelper.Execute("INSERT INTO InvoiceDetails (InvID,ItemID,Qty,UnitValue,TotalValue,DisPer,DisValue,TaxPer,TaxValue,FinalValue,ItemName) VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10)",
+                    InvDetails.ExecuteCe("INSERT INTO InvoiceDetails (InvID,ItemID,Qty,UnitValue,TotalValue,DisPer,DisValue,TaxPer,TaxValue,FinalValue,ItemName) VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10)",
                         InvID, DR[0], DR[2], DR[3], DR[4], DR[5], DR[6], DR[7], DR[8], DR[9], DR[1]);
             }
             SessionVariables.InvID = InvID.ToString();

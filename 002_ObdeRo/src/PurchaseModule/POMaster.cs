@@ -56,14 +56,14 @@ namespace ObdeRo.PurchaseModule
         /// </summary>
         internal static void BindLocationsAndSuppliers(ComboBox DDLBusinessLocation, ComboBox DDLSupplier, int OrgID)
         {
-            DataTable DTBL = OrgID == 0 ? SQLCEParamHelper.GetTable("SELECT * FROM BusinessLocation")
-                                        : SQLCEParamHelper.GetTable("SELECT * FROM BusinessLocation WHERE CompanyID=@p0", OrgID);
+            DataTable DTBL = OrgID == 0 ? InvDetails.GetCeTable("SELECT * FROM BusinessLocation")
+                                        : InvDetails.GetCeTable("SELECT * FROM BusinessLocation WHERE CompanyID=@p0", OrgID);
             DDLBusinessLocation.DataSource = DTBL;
             DDLBusinessLocation.DisplayMember = "BusinessLocationName";
             DDLBusinessLocation.ValueMember = "ID";
 
-            DataTable DTSup = OrgID == 0 ? SQLCEParamHelper.GetTable("SELECT * FROM Supplier")
-                                         : SQLCEParamHelper.GetTable("SELECT * FROM Supplier WHERE OrgID=@p0", OrgID);
+            DataTable DTSup = OrgID == 0 ? InvDetails.GetCeTable("SELECT * FROM Supplier")
+                                         : InvDetails.GetCeTable("SELECT * FROM Supplier WHERE OrgID=@p0", OrgID);
             DDLSupplier.DataSource = DTSup;
             DDLSupplier.DisplayMember = "Name";
             DDLSupplier.ValueMember = "ID";
@@ -79,7 +79,7 @@ namespace ObdeRo.PurchaseModule
 
         private void BindGodown()
         {
-            DataTable DTGod = SQLCEParamHelper.GetTable("SELECT * FROM Godown WHERE BusinessLocationID=@p0", Convert.ToString(DDLBusinessLocation.SelectedValue));
+            DataTable DTGod = InvDetails.GetCeTable("SELECT * FROM Godown WHERE BusinessLocationID=@p0", Convert.ToString(DDLBusinessLocation.SelectedValue));
             DDLGodown.DataSource = DTGod;
             DDLGodown.DisplayMember = "Name";
             DDLGodown.ValueMember = "ID";
@@ -102,7 +102,7 @@ namespace ObdeRo.PurchaseModule
         internal static string NextCode(string Prefix, string LastQry)
         {
             int iCode = 1;
-            DataTable DTLast = SQLCEParamHelper.GetTable(LastQry);
+            DataTable DTLast = InvDetails.GetCeTable(LastQry);
             if (DTLast.Rows.Count > 0)
             {
                 string Last = DTLast.Rows[0][0].ToString();
@@ -123,12 +123,12 @@ namespace ObdeRo.PurchaseModule
             DTResult.Columns.Add("Total Qty");
             DTResult.Columns.Add("Total Amount");
 
-            DataTable DTPO = OrgID == 0 ? SQLCEParamHelper.GetTable("SELECT * FROM POMaster ORDER BY ID DESC")
-                                        : SQLCEParamHelper.GetTable("SELECT * FROM POMaster WHERE OrgID=@p0 ORDER BY ID DESC", OrgID);
+            DataTable DTPO = OrgID == 0 ? InvDetails.GetCeTable("SELECT * FROM POMaster ORDER BY ID DESC")
+                                        : InvDetails.GetCeTable("SELECT * FROM POMaster WHERE OrgID=@p0 ORDER BY ID DESC", OrgID);
             foreach (DataRow PO in DTPO.Rows)
             {
                 string SupplierName = "";
-                DataTable DTSup = SQLCEParamHelper.GetTable("SELECT Name FROM Supplier WHERE ID=@p0", PO["Supplier"].ToString());
+                DataTable DTSup = InvDetails.GetCeTable("SELECT Name FROM Supplier WHERE ID=@p0", PO["Supplier"].ToString());
                 if (DTSup.Rows.Count > 0)
                     SupplierName = DTSup.Rows[0]["Name"].ToString();
                 DTResult.Rows.Add(PO["ID"].ToString(), PO["PONumber"].ToString(), PO["PODate"].ToString(), SupplierName,
@@ -162,11 +162,11 @@ namespace ObdeRo.PurchaseModule
 
             for (int i = 0; i < IDs.Length && i < Qtys.Length; i++)
             {
-                DataTable DTItem = SQLCEParamHelper.GetTable("SELECT * FROM Item WHERE ID=@p0", IDs[i]);
+                DataTable DTItem = InvDetails.GetCeTable("SELECT * FROM Item WHERE ID=@p0", IDs[i]);
                 if (DTItem.Rows.Count == 0)
                     continue;
                 string UnitPrice = "0.00";
-                DataTable DTPrice = SQLCEParamHelper.GetTable("SELECT BasicOriginalPrice FROM ItemPrice WHERE ItemId=@p0", IDs[i]);
+                DataTable DTPrice = InvDetails.GetCeTable("SELECT BasicOriginalPrice FROM ItemPrice WHERE ItemId=@p0", IDs[i]);
                 if (DTPrice.Rows.Count > 0 && DTPrice.Rows[0][0].ToString() != "")
                     UnitPrice = Convert.ToDecimal(DTPrice.Rows[0][0]).ToString("0.00");
 
@@ -233,21 +233,21 @@ namespace ObdeRo.PurchaseModule
 
         private int SubmitPORecord()
         {
-            int iRE = SQLCEParamHelper.Execute("INSERT INTO POMaster (OrgID,BusinessLocation,PONumber,PODate,Supplier,Godown,Notes,TotalQty,TotalAmount,CreatedBy) VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9)",
+            int iRE = InvDetails.ExecuteCe("INSERT INTO POMaster (OrgID,BusinessLocation,PONumber,PODate,Supplier,Godown,Notes,TotalQty,TotalAmount,CreatedBy) VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9)",
                 OrgID, Convert.ToString(DDLBusinessLocation.SelectedValue), LBLPONumber.Text, LBLDate.Text,
                 Convert.ToString(DDLSupplier.SelectedValue), Convert.ToString(DDLGodown.SelectedValue), TBNotes.Text,
                 Convert.ToDecimal(LBLTotalQty.Text), Convert.ToDecimal(LBLTotAmount.Text), SessionVariables.EmpID);
             if (iRE == 0)
                 return 0;
 
-            DataTable DTNew = SQLCEParamHelper.GetTable("SELECT ID FROM POMaster WHERE PONumber=@p0 ORDER BY ID DESC", LBLPONumber.Text);
+            DataTable DTNew = InvDetails.GetCeTable("SELECT ID FROM POMaster WHERE PONumber=@p0 ORDER BY ID DESC", LBLPONumber.Text);
             if (DTNew.Rows.Count == 0)
                 return 0;
             int MID = Convert.ToInt32(DTNew.Rows[0][0]);
 
             foreach (DataRow Row in TempDT.Rows)
             {
-                SQLCEParamHelper.Execute("INSERT INTO POProducts (MID,PID,Quantity,UnitPrice,SubTotal) VALUES (@p0,@p1,@p2,@p3,@p4)",
+                InvDetails.ExecuteCe("INSERT INTO POProducts (MID,PID,Quantity,UnitPrice,SubTotal) VALUES (@p0,@p1,@p2,@p3,@p4)",
                     MID, Row["ID"], Convert.ToDecimal(Row["Quantity"]), Convert.ToDecimal(Row["UnitPrice"]), Convert.ToDecimal(Row["SubTotal"]));
             }
             return MID;

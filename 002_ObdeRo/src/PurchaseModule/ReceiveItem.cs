@@ -53,11 +53,11 @@ namespace ObdeRo.PurchaseModule
         private void BindLocationLists()
         {
             string Location = Convert.ToString(DDLBusinessLocation.SelectedValue);
-            DDLGodown.DataSource = SQLCEParamHelper.GetTable("SELECT * FROM Godown WHERE BusinessLocationID=@p0", Location);
+            DDLGodown.DataSource = InvDetails.GetCeTable("SELECT * FROM Godown WHERE BusinessLocationID=@p0", Location);
             DDLGodown.DisplayMember = "Name";
             DDLGodown.ValueMember = "ID";
 
-            DDLPONumber.DataSource = SQLCEParamHelper.GetTable("SELECT ID, PONumber FROM POMaster WHERE BusinessLocation=@p0 ORDER BY ID DESC", Location);
+            DDLPONumber.DataSource = InvDetails.GetCeTable("SELECT ID, PONumber FROM POMaster WHERE BusinessLocation=@p0 ORDER BY ID DESC", Location);
             DDLPONumber.DisplayMember = "PONumber";
             DDLPONumber.ValueMember = "ID";
         }
@@ -87,16 +87,16 @@ namespace ObdeRo.PurchaseModule
             if (DDLPONumber.SelectedValue == null)
                 return;
             string POID = Convert.ToString(DDLPONumber.SelectedValue);
-            DataTable DTPO = SQLCEParamHelper.GetTable("SELECT * FROM POMaster WHERE ID=@p0", POID);
+            DataTable DTPO = InvDetails.GetCeTable("SELECT * FROM POMaster WHERE ID=@p0", POID);
             if (DTPO.Rows.Count == 0)
                 return;
             SelectValue(DDLSupplier, DTPO.Rows[0]["Supplier"]);
             SelectValue(DDLGodown, DTPO.Rows[0]["Godown"]);
 
             CreateDTTable();
-            foreach (DataRow Line in SQLCEParamHelper.GetTable("SELECT * FROM POProducts WHERE MID=@p0", POID).Rows)
+            foreach (DataRow Line in InvDetails.GetCeTable("SELECT * FROM POProducts WHERE MID=@p0", POID).Rows)
             {
-                DataTable DTItem = SQLCEParamHelper.GetTable("SELECT * FROM Item WHERE ID=@p0", Line["PID"].ToString());
+                DataTable DTItem = InvDetails.GetCeTable("SELECT * FROM Item WHERE ID=@p0", Line["PID"].ToString());
                 if (DTItem.Rows.Count > 0)
                     TempDT.Rows.Add(Convert.ToInt32(Line["PID"]), DTItem.Rows[0]["Barcode"].ToString(), DTItem.Rows[0]["Name"].ToString(),
                                     Convert.ToDecimal(Line["Quantity"]).ToString("0.00"), "0.00");
@@ -134,7 +134,7 @@ namespace ObdeRo.PurchaseModule
 
         private void ProductSelect(string Barcode)
         {
-            DataTable DTItem = SQLCEParamHelper.GetTable("SELECT * FROM Item WHERE Barcode=@p0", Barcode);
+            DataTable DTItem = InvDetails.GetCeTable("SELECT * FROM Item WHERE Barcode=@p0", Barcode);
             if (DTItem.Rows.Count == 0)
             {
                 MessageBox.Show("Item Not Found....");
@@ -202,7 +202,7 @@ namespace ObdeRo.PurchaseModule
             string Godown = Convert.ToString(DDLGodown.SelectedValue);
             string PONumber = CBRecViaPO.Checked && DDLPONumber.SelectedValue != null ? DDLPONumber.Text : "";
 
-            int iRE = SQLCEParamHelper.Execute("INSERT INTO ReceiveMaster (OrgID,BusinessLocation,RecItemCode,RecItemDate,RecOnDate,RecViaPO,PONumber,Supplier,SupplierInvoiceNo,PaymentTerm,SupplierInvoiceDate,Godown,ReceivingEmp,NumberOfPackages) VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,@p11,@p12,@p13)",
+            int iRE = InvDetails.ExecuteCe("INSERT INTO ReceiveMaster (OrgID,BusinessLocation,RecItemCode,RecItemDate,RecOnDate,RecViaPO,PONumber,Supplier,SupplierInvoiceNo,PaymentTerm,SupplierInvoiceDate,Godown,ReceivingEmp,NumberOfPackages) VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,@p11,@p12,@p13)",
                 OrgID, Convert.ToString(DDLBusinessLocation.SelectedValue), RecItemCode, LBLDate.Text,
                 DTPRecOnDate.Value.ToString("MM/dd/yyyy"), CBRecViaPO.Checked.ToString(), PONumber,
                 Convert.ToString(DDLSupplier.SelectedValue), TBSupplierInvoiceNo.Text, TBPaymentTerm.Text,
@@ -210,7 +210,7 @@ namespace ObdeRo.PurchaseModule
             if (iRE == 0)
                 return 0;
 
-            DataTable DTNew = SQLCEParamHelper.GetTable("SELECT ID FROM ReceiveMaster WHERE RecItemCode=@p0 ORDER BY ID DESC", RecItemCode);
+            DataTable DTNew = InvDetails.GetCeTable("SELECT ID FROM ReceiveMaster WHERE RecItemCode=@p0 ORDER BY ID DESC", RecItemCode);
             if (DTNew.Rows.Count == 0)
                 return 0;
             int MID = Convert.ToInt32(DTNew.Rows[0][0]);
@@ -218,18 +218,18 @@ namespace ObdeRo.PurchaseModule
             foreach (DataRow Row in TempDT.Rows)
             {
                 decimal CSQty = Convert.ToDecimal(Row["CSQty"]);
-                int iRP = SQLCEParamHelper.Execute("INSERT INTO ReceiveProducts (MID,PID,CSQty,BTLSQty) VALUES (@p0,@p1,@p2,@p3)",
+                int iRP = InvDetails.ExecuteCe("INSERT INTO ReceiveProducts (MID,PID,CSQty,BTLSQty) VALUES (@p0,@p1,@p2,@p3)",
                     MID, Row["ID"], CSQty, Convert.ToDecimal(Row["BTLSQty"]));
                 if (iRP == 0)
                     continue;
 
-                DataTable DTStock = SQLCEParamHelper.GetTable("SELECT ID FROM QuickStock WHERE ItemID=@p0 AND GodownNumber=@p1", Row["ID"], Godown);
+                DataTable DTStock = InvDetails.GetCeTable("SELECT ID FROM QuickStock WHERE ItemID=@p0 AND GodownNumber=@p1", Row["ID"], Godown);
                 if (DTStock.Rows.Count > 0)
-                    SQLCEParamHelper.Execute("UPDATE QuickStock SET Quantity=Quantity+@p0 WHERE ItemID=@p1 AND GodownNumber=@p2", CSQty, Row["ID"], Godown);
+                    InvDetails.ExecuteCe("UPDATE QuickStock SET Quantity=Quantity+@p0 WHERE ItemID=@p1 AND GodownNumber=@p2", CSQty, Row["ID"], Godown);
                 else
-                    SQLCEParamHelper.Execute("INSERT INTO QuickStock (ItemID,GodownNumber,Quantity) VALUES (@p0,@p1,@p2)", Row["ID"], Godown, CSQty);
+                    InvDetails.ExecuteCe("INSERT INTO QuickStock (ItemID,GodownNumber,Quantity) VALUES (@p0,@p1,@p2)", Row["ID"], Godown, CSQty);
 
-                SQLCEParamHelper.Execute("INSERT INTO StockLedger (Godown,ProductID,Date,TransactionStockIn,TransactionStockOut,Narration,DocumentType,DocumentNo,Status) VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8)",
+                InvDetails.ExecuteCe("INSERT INTO StockLedger (Godown,ProductID,Date,TransactionStockIn,TransactionStockOut,Narration,DocumentType,DocumentNo,Status) VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8)",
                     Godown, Row["ID"], LBLDate.Text, CSQty, 0m, "Receiving Stock", "Receiving", RecItemCode, true);
             }
             return MID;

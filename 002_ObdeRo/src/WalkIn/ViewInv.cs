@@ -33,7 +33,7 @@ namespace ObdeRo.WalkIn
 
         private void BindInvoice(string InvID)
         {
-            DataTable DTInv = SQLCEParamHelper.GetTable("SELECT * FROM InvoiceMaster WHERE ID=@p0", InvID);
+            DataTable DTInv = InvDetails.GetCeTable("SELECT * FROM InvoiceMaster WHERE ID=@p0", InvID);
             if (DTInv.Rows.Count == 0)
             {
                 AlnorexGlobleMth.ShowAlertBox("Error", "Invoice ID Not Found");
@@ -42,7 +42,7 @@ namespace ObdeRo.WalkIn
             DataRow Inv = DTInv.Rows[0];
 
             string CustName = Inv["InvType"].ToString();
-            DataTable DTCust = SQLCEParamHelper.GetTable("SELECT FirstName FROM Customer WHERE ID=@p0", Inv["Customer"].ToString());
+            DataTable DTCust = InvDetails.GetCeTable("SELECT FirstName FROM Customer WHERE ID=@p0", Inv["Customer"].ToString());
             if (DTCust.Rows.Count > 0)
                 CustName = DTCust.Rows[0]["FirstName"].ToString();
 
@@ -66,12 +66,12 @@ namespace ObdeRo.WalkIn
             DTItems.Columns.Add("Qty");
             DTItems.Columns.Add("Unit Price");
             DTItems.Columns.Add("Total");
-            DataTable DTDetails = SQLCEParamHelper.GetTable("SELECT * FROM InvoiceDetails WHERE InvID=@p0", InvID);
+            DataTable DTDetails = InvDetails.GetCeTable("SELECT * FROM InvoiceDetails WHERE InvID=@p0", InvID);
             foreach (DataRow Line in DTDetails.Rows)
             {
                 // Lines without a stock item (ItemID 0) carry their own name, as on the printed bill.
                 string ItemName = Line["ItemName"].ToString();
-                DataTable DTItem = SQLCEParamHelper.GetTable("SELECT Name FROM Item WHERE ID=@p0", Line["ItemID"].ToString());
+                DataTable DTItem = InvDetails.GetCeTable("SELECT Name FROM Item WHERE ID=@p0", Line["ItemID"].ToString());
                 if (DTItem.Rows.Count > 0)
                     ItemName = DTItem.Rows[0]["Name"].ToString();
                 DTItems.Rows.Add(ItemName, Line["Qty"].ToString(), Line["UnitValue"].ToString(), Line["TotalValue"].ToString());
@@ -84,9 +84,9 @@ namespace ObdeRo.WalkIn
             DTPay.Columns.Add("Card No");
             DTPay.Columns.Add("Amount");
             DTPay.Columns.Add("Auth Code");
-            foreach (DataRow Pay in SQLCEParamHelper.GetTable("SELECT * FROM InvPayment WHERE InvID=@p0", InvID).Rows)
+            foreach (DataRow Pay in InvDetails.GetCeTable("SELECT * FROM InvPayment WHERE InvID=@p0", InvID).Rows)
                 DTPay.Rows.Add(Pay["PayType"].ToString(), "", "", "", "");
-            foreach (DataRow Card in SQLCEParamHelper.GetTable("SELECT * FROM InvoiceDigitalPayment WHERE InvID=@p0", Inv["InvNo"].ToString()).Rows)
+            foreach (DataRow Card in InvDetails.GetCeTable("SELECT * FROM InvoiceDigitalPayment WHERE InvID=@p0", Inv["InvNo"].ToString()).Rows)
                 DTPay.Rows.Add("Card", Card["CardType"].ToString(), Card["AcctNo"].ToString(), Card["InvAmt"].ToString(), Card["AuthCode"].ToString());
             GVPayments.DataSource = DTPay;
         }
