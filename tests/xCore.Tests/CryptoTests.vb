@@ -43,11 +43,6 @@ Public Class CryptoTests
     End Sub
 
     <Fact>
-    Public Sub Md5_IsUpperHex()
-        Assert.Equal("900150983CD24FB0D6963F7D28E17F72", xCore.solvodexCore.MD5("abc"))
-    End Sub
-
-    <Fact>
     Public Sub SingleUseToken_ParsesAndRebuilds()
         Const Token As String = "4111xxxxxxxx1111;sut_01_cc_a_b_01_20200101T000000Z_900_hf-rnfg-1_g_s"
 

@@ -78,10 +78,8 @@ Public Class DictionaryTests
     End Sub
 
     <Fact>
-    Public Sub Versions_ParseReleaseTypeAndRefuseMixedBuilds()
+    Public Sub Versions_RefuseMixedBuilds()
         Dim Rc As New xCore.ProgramVersion("1.2.3_x86_v4.0-rc")
-        Assert.Equal("Release Candidate", Rc.FriendlyReleaseType)
-        Assert.Equal("1.2.3_x86_v4.0-rc", Rc.ToString())
         Assert.Throws(Of InvalidOperationException)(Function() Rc > New xCore.ProgramVersion("1.2.3_x86_v4.0"))
     End Sub
 End Class

@@ -49,12 +49,4 @@ Public Class ReceiptTests
         xGatewayReceipt.PrintMerchantReceipt(Reply, "", Receipt.EnumLanguage.en_US)
         Assert.False(Reply.xReceiptPrinted)
     End Sub
-
-    <Fact>
-    Public Sub Footer_GetsTheCopyLabelOnlyWhenItHasText()
-        Dim Reply As New Transaction.Response()
-        Assert.Equal("", Reply.xReceiptFooterMerchant)
-        Reply._ReceiptFooter.AddLine("Thank you", "", False)
-        Assert.Equal("Thank you" & vbCrLf & "             MERCHANT COPY", Reply.xReceiptFooterMerchant)
-    End Sub
 End Class

@@ -3,6 +3,7 @@ using System.Collections.Generic;
 using System.Configuration;
 using System.Data;
 using System.Windows.Forms;
+using ObdeRo.App_Code;
 using ObdeRo.Core;
 
 namespace ObdeRo.Infrastructure
@@ -80,7 +81,7 @@ namespace ObdeRo.Infrastructure
     {
         public static DataTable ReadResTranToday()
         {
-            return ReserveData.Query("SELECT * FROM ReserveAmtUpdate WHERE Date=@p0 ORDER BY ID", DateTime.Now.ToString("MM/dd/yyyy"));
+            return InvDetails.GetCeTable("SELECT * FROM ReserveAmtUpdate WHERE Date=@p0 ORDER BY ID", DateTime.Now.ToString("MM/dd/yyyy"));
         }
     }
 }

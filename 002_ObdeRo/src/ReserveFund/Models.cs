@@ -11,16 +11,6 @@ namespace POS.Core.ViewModels
 
 namespace POS.Core.Interfaces
 {
-    using ObdeRo.Core.Models;
-
-    /// <summary>
-    /// The reserve fund look-ups the screen asks for.
-    /// </summary>
-    public interface IReserveDomain
-    {
-        InOutStatus VerifyReserve();
-        bool RetrieveReserveFund(string status);
-    }
 }
 
 namespace ObdeRo.Core.Models

@@ -1,9 +1,7 @@
 using System;
 using System.Data;
-using System.Data.SqlServerCe;
 using ObdeRo.App_Code;
 using ObdeRo.Core.Models;
-using POS.Core.Interfaces;
 
 namespace ObdeRo.Core
 {
@@ -11,7 +9,7 @@ namespace ObdeRo.Core
     /// Reads the reserve fund records: the ReserveAmtUpdate table, one row per fund change (TotalIn
     /// for cash added, TotalOut for cash withdrawn, FinalAmt the balance after it).
     /// </summary>
-    public class ReserveDomain : IReserveDomain
+    public class ReserveDomain
     {
         /// <summary>
         /// Value 0 (withdraw) when the newest change added cash, otherwise Value 1 (add).
@@ -19,7 +17,7 @@ namespace ObdeRo.Core
         public InOutStatus VerifyReserve()
         {
             InOutStatus status = new InOutStatus { Value = 1, EmpardUpdate = "", DateUpdate = "" };
-            DataTable dt = ReserveData.Query("SELECT TOP(1) * FROM ReserveAmtUpdate ORDER BY ID DESC");
+            DataTable dt = InvDetails.GetCeTable("SELECT TOP(1) * FROM ReserveAmtUpdate ORDER BY ID DESC");
             if (dt.Rows.Count > 0)
             {
                 DataRow row = dt.Rows[0];
@@ -43,7 +41,7 @@ namespace ObdeRo.Core
 
         internal static string CurrentRecordID(string status)
         {
-            DataTable dt = ReserveData.Query("SELECT TOP(1) * FROM ReserveAmtUpdate ORDER BY ID DESC");
+            DataTable dt = InvDetails.GetCeTable("SELECT TOP(1) * FROM ReserveAmtUpdate ORDER BY ID DESC");
             if (dt.Rows.Count > 0 && dt.Rows[0]["Date"].ToString() == DateTime.Now.ToString("MM/dd/yyyy") && Direction(dt.Rows[0]) == status)
                 return dt.Rows[0]["ID"].ToString();
             return null;
@@ -66,13 +64,13 @@ namespace ObdeRo.Core
         public void CreateReserveFund(decimal amount, string reason, Employee emp, bool isIn = true)
         {
             decimal after = ReserveData.Balance() + (isIn ? amount : -amount);
-            ReserveData.Execute(@"INSERT INTO ReserveAmtUpdate (Date,Time,EmpID,CountIn100,CountIn50,CountIn20,CountIn10,CountIn5,CountIn1,
+            InvDetails.ExecuteCe(@"INSERT INTO ReserveAmtUpdate (Date,Time,EmpID,CountIn100,CountIn50,CountIn20,CountIn10,CountIn5,CountIn1,
                 CountInQuarter,CountInDime,CountInNickel,CountInPenny,CountOut100,CountOut50,CountOut20,CountOut10,CountOut5,
                 CountOut1,CountOutQuarter,CountOutDime,CountOutNickel,CountOutPenny,TotalIn,TotalOut,FinalAmt,UpdationReason,Status)
                 VALUES (@p0,@p1,@p2,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,@p3,@p4,@p5,@p6,1)",
                 DateTime.Now.ToString("MM/dd/yyyy"), DateTime.Now.ToString("HH:mm:ss"), emp.EmployeeID,
                 isIn ? amount : 0, isIn ? 0 : amount, after, reason);
-            DataTable dt = ReserveData.Query("SELECT MAX(ID) AS ID FROM ReserveAmtUpdate");
+            DataTable dt = InvDetails.GetCeTable("SELECT MAX(ID) AS ID FROM ReserveAmtUpdate");
             ReserveData.SetBalance(after, emp, dt.Rows[0]["ID"].ToString());
         }
 
@@ -85,7 +83,7 @@ namespace ObdeRo.Core
                 return;
             }
             decimal after = ReserveData.Balance() + (isIn ? amount : -amount);
-            ReserveData.Execute("UPDATE ReserveAmtUpdate SET " + (isIn ? "TotalIn=TotalIn+@p0" : "TotalOut=TotalOut+@p0") +
+            InvDetails.ExecuteCe("UPDATE ReserveAmtUpdate SET " + (isIn ? "TotalIn=TotalIn+@p0" : "TotalOut=TotalOut+@p0") +
                 ",FinalAmt=@p1,Time=@p2,EmpID=@p3,UpdationReason=@p4 WHERE ID=@p5",
                 amount, after, DateTime.Now.ToString("HH:mm:ss"), emp.EmployeeID, reason, id);
             ReserveData.SetBalance(after, emp, id);
@@ -113,45 +111,14 @@ namespace ObdeRo.Core
     }
 
     /// <summary>
-    /// Parameterised access to the local database for the reserve fund classes.
+    /// The reserve fund balance, kept in the single ReserveAmt row.
     /// </summary>
     internal static class ReserveData
     {
-        static string ConnString { get { return "Data Source=" + SQLCEHelper.filepath; } }
-
-        internal static DataTable Query(string sql, params object[] values)
-        {
-            DataTable dt = new DataTable();
-            using (SqlCeConnection con = new SqlCeConnection(ConnString))
-            {
-                con.Open();
-                SqlCeCommand cmd = Command(sql, con, values);
-                new SqlCeDataAdapter(cmd).Fill(dt);
-            }
-            return dt;
-        }
-
-        internal static int Execute(string sql, params object[] values)
-        {
-            using (SqlCeConnection con = new SqlCeConnection(ConnString))
-            {
-                con.Open();
-                return Command(sql, con, values).ExecuteNonQuery();
-            }
-        }
-
-        static SqlCeCommand Command(string sql, SqlCeConnection con, object[] values)
-        {
-            SqlCeCommand cmd = new SqlCeCommand(sql, con);
-            for (int i = 0; i < values.Length; i++)
-                cmd.Parameters.AddWithValue("@p" + i, values[i] ?? DBNull.Value);
-            return cmd;
-        }
-
         /// <summary>The reserve balance, ReserveAmt.CurrAmt; 0 when the table is empty.</summary>
         internal static decimal Balance()
         {
-            DataTable dt = Query("SELECT CurrAmt FROM ReserveAmt");
+            DataTable dt = InvDetails.GetCeTable("SELECT CurrAmt FROM ReserveAmt");
             decimal amount = 0;
             if (dt.Rows.Count > 0)
                 decimal.TryParse(dt.Rows[0]["CurrAmt"].ToString(), out amount);
@@ -161,9 +128,9 @@ namespace ObdeRo.Core
         /// <summary>ReserveAmt holds a single row; it is created on the first change.</summary>
         internal static void SetBalance(decimal amount, Employee emp, string recordId)
         {
-            int res = Execute("UPDATE ReserveAmt SET CurrAmt=@p0,LastUpdatedBy=@p1,LastUpdateCount=@p2", amount, emp.EmployeeID, recordId);
+            int res = InvDetails.ExecuteCe("UPDATE ReserveAmt SET CurrAmt=@p0,LastUpdatedBy=@p1,LastUpdateCount=@p2", amount, emp.EmployeeID, recordId);
             if (res == 0)
-                Execute(@"INSERT INTO ReserveAmt (CurrAmt,Curr100,Curr50,Curr20,Curr10,Curr5,Curr1,CurrQuarter,CurrDime,CurrNickel,CurrPenny,LastUpdatedBy,LastUpdateCount)
+                InvDetails.ExecuteCe(@"INSERT INTO ReserveAmt (CurrAmt,Curr100,Curr50,Curr20,Curr10,Curr5,Curr1,CurrQuarter,CurrDime,CurrNickel,CurrPenny,LastUpdatedBy,LastUpdateCount)
                     VALUES (@p0,0,0,0,0,0,0,0,0,0,0,@p1,@p2)", amount, emp.EmployeeID, recordId);
         }
     }
