@@ -39,6 +39,3 @@ INSERT INTO [QuickStock] ([ItemID], [GodownNumber], [Quantity], [SecondaryQuanti
 INSERT INTO [QuickStock] ([ItemID], [GodownNumber], [Quantity], [SecondaryQuantity]) VALUES (2, 1, '50.00', '0.00');
 INSERT INTO [QuickStock] ([ItemID], [GodownNumber], [Quantity], [SecondaryQuantity]) VALUES (3, 1, '20.00', '0.00');
 INSERT INTO [Customer] ([ID], [CustomerCode], [FirstName], [LastName]) VALUES (1, 'CUST00001', 'Walk', 'In');
-
--- The subscriber this install was set up for; its live server is the local stand-in.
-INSERT INTO [SubscriberInfo] ([SubCode], [DBName], [ConnectionString]) VALUES ('SAMPLE', 'RMSLive', 'Data Source=127.0.0.1;Initial Catalog=RMSLive;Integrated Security=True');

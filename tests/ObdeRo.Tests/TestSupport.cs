@@ -44,7 +44,11 @@ namespace ObdeRo.Tests
             UseDatabase(Path.Combine(Dir, "RMSWebCE.sdf"));
             LocalDatabase.EnsureCreated();
             if (sampleRows)
+            {
                 Stubs.SampleData.Load(SQLCEHelper.filepath);
+                // A test begins as a registered install: the subscriber check is already met.
+                Sql("INSERT INTO SubscriberInfo (SubCode,DBName,ConnectionString) VALUES ('TEST','RMSLive','Data Source=127.0.0.1;Initial Catalog=RMSLive')");
+            }
             SessionVariables.EmpID = null;
             SessionVariables.OrgID = null;
             SessionVariables.BLID = null;
