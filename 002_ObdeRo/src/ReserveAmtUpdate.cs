@@ -135,8 +135,7 @@ namespace ObdeRo
                         SubmitTrue();
                         // The totals are reloaded from storage after SubmitTrue, so the previous
                         // amount shows the saved total rather than the amount just typed in. The
-                        // In/Out box is then set equal to it so that a second Submit with no new
-                        // counting hits the "no updation" branch.
+                        // In/Out box then starts the next count from it.
                         TBPreAmt.Text = Math.Round(((decimal)CashDenomination.GetTotalCashDenomination()), 2).ToString();
                         TBUpdationAmtIn.Text = TBPreAmt.Text;
                         TBUpdatedAmt.Text = "0";

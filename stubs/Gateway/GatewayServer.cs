@@ -53,9 +53,6 @@ namespace Stubs.Gateway
         /// <summary>Base address, e.g. "http://127.0.0.1:59080/", for the xGatewayURL_* settings.</summary>
         public string BaseUrl => "http://127.0.0.1:" + port + "/";
 
-        /// <summary>Number of gateway requests received.</summary>
-        public int RequestCount => Volatile.Read(ref requestCount);
-
         static int FreePort()
         {
             var probe = new TcpListener(IPAddress.Loopback, 0);

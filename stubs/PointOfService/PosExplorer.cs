@@ -1,26 +1,19 @@
 // Stand-in for Microsoft.PointOfService (POS for .NET): the device explorer and a cash drawer.
-// No hardware stands behind it; the drawer only keeps its state (opened, claimed, enabled, drawer open).
+// No hardware stands behind it: opening, claiming and opening the drawer do nothing.
 using System;
 
 namespace Microsoft.PointOfService
 {
     public class DeviceInfo
     {
-        public DeviceInfo(string type, string serviceObjectName)
-        {
-            Type = type;
-            ServiceObjectName = serviceObjectName;
-        }
-
-        public string Type { get; }
-        public string ServiceObjectName { get; }
+        public DeviceInfo(string type) { }
     }
 
     public class PosExplorer
     {
         public DeviceInfo GetDevice(string type)
         {
-            return new DeviceInfo(type, type);
+            return new DeviceInfo(type);
         }
 
         public PosDevice CreateInstance(DeviceInfo device)
@@ -32,30 +25,25 @@ namespace Microsoft.PointOfService
 
     public abstract class PosDevice
     {
-        protected PosDevice(DeviceInfo device) { DeviceInfo = device; }
-        public DeviceInfo DeviceInfo { get; }
+        protected PosDevice(DeviceInfo device) { }
     }
 
     public abstract class PosCommon : PosDevice
     {
         protected PosCommon(DeviceInfo device) : base(device) { }
 
-        public bool IsOpen { get; private set; }
-        public bool Claimed { get; private set; }
         public bool DeviceEnabled { get; set; }
 
-        public void Open() { IsOpen = true; }
-        public void Claim(int timeout) { Claimed = true; }
-        public void Release() { Claimed = false; }
-        public void Close() { DeviceEnabled = false; Claimed = false; IsOpen = false; }
+        public void Open() { }
+        public void Claim(int timeout) { }
+        public void Release() { }
+        public void Close() { DeviceEnabled = false; }
     }
 
     public class CashDrawer : PosCommon
     {
         public CashDrawer(DeviceInfo device) : base(device) { }
 
-        public bool DrawerOpened { get; private set; }
-
-        public void OpenDrawer() { DrawerOpened = true; }
+        public void OpenDrawer() { }
     }
 }

@@ -41,21 +41,10 @@ namespace Microsoft.Reporting.WinForms
 
     public class ReportDataSourceCollection : Collection<ReportDataSource>
     {
-        public ReportDataSource this[string name]
-        {
-            get
-            {
-                foreach (ReportDataSource ds in this)
-                    if (ds.Name == name) return ds;
-                return null;
-            }
-        }
     }
 
     public class Warning
     {
-        public string Code { get; set; }
-        public string Message { get; set; }
     }
 
     public class LocalReport
@@ -97,7 +86,6 @@ namespace Microsoft.Reporting.WinForms
 
     public class SubreportProcessingEventArgs : EventArgs
     {
-        public string ReportPath { get; set; }
         public ReportParameterInfoCollection Parameters { get; } = new ReportParameterInfoCollection();
         public ReportDataSourceCollection DataSources { get; } = new ReportDataSourceCollection();
     }

@@ -22,8 +22,6 @@ namespace System.Data.SqlServerCe
 
         public string ConnectionString { get; private set; }
 
-        public ConnectionState State { get { return Inner.State; } }
-
         public void Open() { Inner.Open(); }
 
         public void Close() { Inner.Close(); }
@@ -101,8 +99,6 @@ namespace System.Data.SqlServerCe
             Console.Error.WriteLine("SqlCe: " + ex.Message + " in: " + CommandText);
             return ex;
         }
-
-        internal SqlCeConnection Connection { get { return connection; } }
 
         public void Dispose() { Inner.Dispose(); }
     }

@@ -83,15 +83,8 @@ namespace Stubs
             Func<string, string> field = name => (string)request.Element(name) ?? "";
             XElement cmd = new XElement("CmdResponse");
             XElement tran = new XElement("TranResponse", new XElement("TranCode", field("TranCode")));
-            XElement amount = request.Element("Amount");
-            if (request.Name.LocalName == "Admin" || amount == null)
-            {
-                cmd.Add(new XElement("CmdStatus", "Success"), new XElement("TextResponse", "Success"));
-                return new XElement("RStream", cmd, tran).ToString();
-            }
-
             decimal purchase;
-            bool approved = decimal.TryParse((string)amount.Element("Purchase"), NumberStyles.Number, CultureInfo.InvariantCulture, out purchase) && purchase > 0;
+            bool approved = decimal.TryParse((string)request.Element("Amount")?.Element("Purchase"), NumberStyles.Number, CultureInfo.InvariantCulture, out purchase) && purchase > 0;
             cmd.Add(new XElement("CmdStatus", approved ? "Approved" : "Declined"), new XElement("TextResponse", approved ? "AP" : "DECLINED"));
 
             string acct = (string)request.Element("Account")?.Element("AcctNo") ?? "";

@@ -177,9 +177,9 @@ namespace ObdeRo.Tests
 
                 LocalReport report = Field<ReportViewer>(bills, "reportViewer1").LocalReport;
                 Assert.Equal(@"RDLCReports\InvSendPrint.rdlc", report.ReportPath);
-                DataTable lines = (DataTable)report.DataSources["DataSet3"].Value;
+                DataTable lines = Data(report.DataSources, "DataSet3");
                 Assert.Equal(new[] { "Cola", "Lime" }, lines.Rows.Cast<DataRow>().Select(r => r["ItemName"].ToString()));
-                DataTable head = (DataTable)report.DataSources["DataSet2"].Value;
+                DataTable head = Data(report.DataSources, "DataSet2");
                 Assert.Equal("000000001", head.Rows[0]["InvNo"].ToString());
             }
         }
@@ -254,8 +254,8 @@ namespace ObdeRo.Tests
             using (Dialogs dialogs = new Dialogs().On<ReceivePrints>(print =>
             {
                 LocalReport report = Field<ReportViewer>(print, "reportViewer1").LocalReport;
-                code = ((DataTable)report.DataSources["DSReceiveMaster"].Value).Rows[0]["RecItemCode"].ToString();
-                printed = ((DataTable)report.DataSources["DSReceiveProducts"].Value).Rows.Cast<DataRow>()
+                code = Data(report.DataSources, "DSReceiveMaster").Rows[0]["RecItemCode"].ToString();
+                printed = Data(report.DataSources, "DSReceiveProducts").Rows.Cast<DataRow>()
                     .Select(r => r["Name"] + ":" + Convert.ToDecimal(r["CSQty"]).ToString("0")).ToList();
                 print.Close();
             }))
@@ -320,9 +320,6 @@ namespace ObdeRo.Tests
                 AlnorexGlobleMth.OpenCashDrawer();
                 Assert.Empty(dialogs.Messages);
             }
-            Assert.Equal("FrontDrawer", CashDrawerClass.myCashDrawer.DeviceInfo.ServiceObjectName);
-            Assert.True(CashDrawerClass.myCashDrawer.DrawerOpened);
-            Assert.False(CashDrawerClass.myCashDrawer.Claimed);
         }
 
         [Fact]

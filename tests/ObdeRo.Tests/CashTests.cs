@@ -166,7 +166,7 @@ namespace ObdeRo.Tests
                 var sources = Field<Microsoft.Reporting.WinForms.ReportViewer>(reserve, "reportViewer1").LocalReport.DataSources;
                 Click(reserve, "btnOK_Click");
                 Assert.Equal(140m, SessionVariables.ReserveAmtValue);
-                DataTable receipt = (DataTable)sources.Cast<Microsoft.Reporting.WinForms.ReportDataSource>().Single(d => d.Name == "DataSet2").Value;
+                DataTable receipt = Data(sources, "DataSet2");
                 Assert.Equal("140", receipt.Rows[0][receipt.Columns.Count - 1].ToString().Replace(".00", ""));
 
                 dialogs.Answer = message => message.StartsWith("Want To Print") ? DialogResult.No : DialogResult.Yes;

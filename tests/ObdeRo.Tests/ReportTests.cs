@@ -109,7 +109,7 @@ namespace ObdeRo.Tests
                 ReportViewer viewer = Field<ReportViewer>(Field<ViewZRpt>(form, "ZRpt"), "reportViewer1");
                 Click(form, "btnPrint_Click");
                 Assert.Equal(@"RDLCReports\XReport.rdlc", viewer.LocalReport.ReportPath);
-                DataTable printed = (DataTable)viewer.LocalReport.DataSources["DataSet2"].Value;
+                DataTable printed = Data(viewer.LocalReport.DataSources, "DataSet2");
                 Assert.Equal("25.50", printed.Rows[0][21].ToString());
             }
         }
@@ -142,14 +142,14 @@ namespace ObdeRo.Tests
                 // Print: one master row per day of the range; each day's body comes from the subreport.
                 ReportViewer viewer = Field<ReportViewer>(form, "reportViewer1");
                 Call(form, "PrintZReceipt");
-                Assert.Equal(2, ((DataTable)viewer.LocalReport.DataSources["DataSet1"].Value).Rows.Count);
+                Assert.Equal(2, Data(viewer.LocalReport.DataSources, "DataSet1").Rows.Count);
                 SubreportProcessingEventArgs sub = new SubreportProcessingEventArgs();
                 ReportParameterInfo date = new ReportParameterInfo { Name = "ReportDate" };
                 date.Values.Add(DateTime.Today.ToString());
                 sub.Parameters.Add(date);
                 Call(form, "NewZReportProcessing", viewer.LocalReport, sub);
-                Assert.Equal("25.50", ((DataTable)sub.DataSources["DataSet1"].Value).Rows[0]["SBTCash"].ToString());
-                Assert.Equal(2, ((DataTable)sub.DataSources["DataSet2"].Value).Rows.Count);
+                Assert.Equal("25.50", Data(sub.DataSources, "DataSet1").Rows[0]["SBTCash"].ToString());
+                Assert.Equal(2, Data(sub.DataSources, "DataSet2").Rows.Count);
             }
         }
 

@@ -228,6 +228,12 @@ namespace ObdeRo.Tests
                 .Select(p => p.Controls.OfType<Label>().First().Text).ToList();
         }
 
+        /// <summary>The table handed to a report under name.</summary>
+        internal static DataTable Data(Microsoft.Reporting.WinForms.ReportDataSourceCollection sources, string name)
+        {
+            return (DataTable)sources.Single(s => s.Name == name).Value;
+        }
+
         /// <summary>
         /// Runs action in an AppDomain based in the test folder that reads App.config (for code that
         /// finds its files beside the exe) and returns the data it left under result.

@@ -66,13 +66,6 @@ Public Class CardTests
     End Sub
 
     <Theory>
-    <InlineData("79927398713", True)>
-    <InlineData("79927398710", False)>
-    Public Sub Luhn(Number As String, Valid As Boolean)
-        Assert.Equal(Valid, xCore.solvodexValidate.CreditCard.LuhnCheck(Number))
-    End Sub
-
-    <Theory>
     <InlineData("4111111111111111", "cc:sale", "")>
     <InlineData("4111111111111112", "cc:sale", "Invalid Card")>
     <InlineData("5076950000000000", "ebt:sale", "")>

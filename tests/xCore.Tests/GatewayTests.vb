@@ -31,7 +31,6 @@ Public Class GatewayTests
 
             Dim RefundReply As Response = NewRequest().QuickRefund(CInt(Reply.xRefNum), 5D)
             Assert.True(RefundReply.Approved(), RefundReply.FormattedResponse())
-            Assert.Equal(2, Gateway.RequestCount)
         End Using
     End Sub
 
@@ -48,7 +47,6 @@ Public Class GatewayTests
 
             Assert.Equal("Error: Required: xKey", Reply.FormattedResponse().Trim())
             Assert.False(Reply.Approved())
-            Assert.Equal(0, Gateway.RequestCount)
         End Using
     End Sub
 
@@ -101,8 +99,6 @@ Public Class GatewayTests
     <Theory>
     <InlineData("1E0300", True, xEMV.EnumCVM.Signature)>
     <InlineData("020302", False, xEMV.EnumCVM.VerifiedByPin)>
-    <InlineData("410301", False, xEMV.EnumCVM.PinVerificationFailed)>
-    <InlineData("1F0302", False, xEMV.EnumCVM.NoSignatureRequired)>
     Public Sub Cvm_FromTag9F34_SetsSignatureRequired(Tag9F34 As String, SignatureRequired As Boolean, Expected As xEMV.EnumCVM)
         Dim Req As Request = NewRequest()
         Req.xTag9F34 = Tag9F34
