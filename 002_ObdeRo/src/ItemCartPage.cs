@@ -35,7 +35,7 @@ namespace ObdeRo
 
         private void BindCategories()
         {
-            flpCategories.Controls.Clear();
+            while (flpCategories.Controls.Count > 0) flpCategories.Controls[0].Dispose();
             DataTable DT = InvDetails.GetCeTable("SELECT ID, Name FROM ItemCategories ORDER BY Name");
             for (int i = 0; i < DT.Rows.Count; i++)
             {
@@ -52,7 +52,7 @@ namespace ObdeRo
 
         private void BindItems(string CategoryID)
         {
-            flpItems.Controls.Clear();
+            while (flpItems.Controls.Count > 0) flpItems.Controls[0].Dispose();
             DataTable DT = InvDetails.GetCeTable("SELECT Item.ID, Item.Name, ItemPrice.SalesPrice FROM Item INNER JOIN ItemPrice ON ItemPrice.ItemId = Item.ID WHERE Item.Category=@p0 ORDER BY Item.Name", CategoryID);
             for (int i = 0; i < DT.Rows.Count; i++)
             {

@@ -144,10 +144,12 @@ CREATE TABLE [PaymentSetting_BelviLix] ([ID] INT IDENTITY(1,1) PRIMARY KEY, [xKe
 CREATE TABLE [SubscriberInfo] ([ID] INT IDENTITY(1,1) PRIMARY KEY, [SubCode] NVARCHAR(20), [DBName] NVARCHAR(100), [ConnectionString] NVARCHAR(500));
 
 -- Rows every new install needs: one reserve and one safe balance (their updates have no WHERE),
--- and the pay modes the program knows; none is default until one is chosen.
+-- the pay modes the program knows (none is default until one is chosen), and the DataCap WorldPay
+-- settings row ID 1 that FormPaymentSetting updates: an empty table's values, the pin pad on 127.0.0.1.
 INSERT INTO [ReserveAmt] ([CurrAmt], [Curr100], [Curr50], [Curr20], [Curr10], [Curr5], [Curr1], [CurrQuarter], [CurrDime], [CurrNickel], [CurrPenny], [LastInOutBy], [LastInOutCount], [LastUpdatedBy], [LastUpdateCount]) VALUES ('0.00', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0);
 INSERT INTO [SafeAmt] ([CurrAmt], [Curr100], [Curr50], [Curr20], [Curr10], [Curr5], [Curr1], [CurrQuarter], [CurrDime], [CurrNickel], [CurrPenny], [LastInOutBy], [LastInOutCount], [LastUpdatedBy]) VALUES ('0.00', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0);
 INSERT INTO [PaymentType] ([OrgID], [PaymentType], [IsDefault]) VALUES (28, 'DataCap WorldPay', 'False');
 INSERT INTO [PaymentType] ([OrgID], [PaymentType], [IsDefault]) VALUES (28, 'BelviLix', 'False');
 INSERT INTO [PaymentType] ([OrgID], [PaymentType], [IsDefault]) VALUES (28, 'WorldPay ActiveX', 'False');
 INSERT INTO [PaymentType] ([OrgID], [PaymentType], [IsDefault]) VALUES (28, 'Vantiv', 'False');
+INSERT INTO [PaymentSetting_DataCapWorldPay] ([PinPadIPAddress], [PinPadIPPort], [MACAddress], [IPHostName], [IPPort], [ComPort], [TranDeviceID], [SecureDevice], [UserID], [AuthCode], [MerchantID], [OperatorID], [TerminalID], [UserTrace], [Memo], [PromptGratuity], [PromptCashBack], [PromptForManualEntry], [AllowPartialAuth], [Override], [UseToken], [DemandCredit], [DemandDebit], [SuppressAmt], [CollectName], [PrintBlankTipLine], [MaxCashBack]) VALUES ('127.0.0.1', 12000, '', '127.0.0.1', '9000', 'COM1', 'YOUR_TRAN_DEVICE_ID', 'CloudEMV1', 'DemoTestUser', 'YOUR_AUTH_CODE', 'YOUR_MERCHANT_ID', 'test', '001', 'DEV', 'ObdeRo', 'False', 'False', 'False', 'False', 'False', 'False', 'False', 'False', 'False', 'False', 'False', '0.00');

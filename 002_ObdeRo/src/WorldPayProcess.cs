@@ -45,9 +45,7 @@ public class WorldPayProcess
         requestStream.Close();
 
         //Process Response
-        HttpWebResponse res = (HttpWebResponse)req.GetResponse();
-
-
+        using (HttpWebResponse res = (HttpWebResponse)req.GetResponse())
         if (res.StatusCode == HttpStatusCode.OK)
         {
             Stream resStream = res.GetResponseStream();

@@ -123,6 +123,11 @@ namespace ObdeRo.Tests
             Assert.Equal(39.30m, Convert.ToDecimal(inv.Rows[0]["Returned"]));
             Assert.Equal("0", inv.Rows[0]["PayMode"].ToString());
             Assert.Equal("True", inv.Rows[0]["InvStatus"].ToString());
+            Assert.Matches("^[0-9]{2}:[0-9]{2}:[0-9]{2}$", inv.Rows[0]["InvTime"].ToString());
+            SessionVariables.PrintInvCode = inv.Rows[0]["ID"].ToString();
+            ObdeRo.WalkIn.ViewInv view = new ObdeRo.WalkIn.ViewInv();
+            view.Show();
+            Assert.Equal("Date : " + inv.Rows[0]["InvDate"] + " " + inv.Rows[0]["InvTime"], Field<Label>(view, "LBLInvDate").Text);
             DataTable lines = Rows("SELECT ItemID, Qty, FinalValue FROM InvoiceDetails ORDER BY ItemID");
             Assert.Equal(new[] { it[0] + ":2:5.5", it[1] + ":1:4", it[2] + ":1:1.2" },
                 lines.Rows.Cast<DataRow>().Select(r => r[0] + ":" + Convert.ToDecimal(r[1]).ToString("0.##", CultureInfo.InvariantCulture) + ":" + Convert.ToDecimal(r[2]).ToString("0.##", CultureInfo.InvariantCulture)).ToArray());
@@ -187,7 +192,7 @@ namespace ObdeRo.Tests
         }
 
         [Fact]
-        public void DataCapWorldPayCardSaleWritesTheReplysAuthCodeAndMaskedCard()
+        public void DataCapWorldPayCardSalesWriteTheReplysAuthCodeAndMaskedCard()
         {
             int[] it = SampleItems();
             SetPayMode("DataCap WorldPay");
@@ -195,19 +200,27 @@ namespace ObdeRo.Tests
             try
             {
                 ItemCartPage page = Page();
-                Pick(page, it[1], it[1]);
-                Charge(page, null, "btnCard");
+                // Three in one run: each sale gives its connection back (two are allowed per host).
+                for (int i = 0; i < 3; i++)
+                {
+                    Pick(page, it[1], it[1]);
+                    Assert.DoesNotContain(Charge(page, null, "btnCard"), m => m.Contains("not approved"));
+                }
             }
             finally { Stubs.WorldPayServer.Stop(); }
 
-            DataRow inv = Rows("SELECT * FROM InvoiceMaster").Rows[0];
-            Assert.Equal("2", inv["PayMode"].ToString());
-            DataRow card = Rows("SELECT * FROM InvoiceDigitalPayment").Rows[0];
-            Assert.Equal(inv["InvNo"].ToString(), card["InvID"].ToString());
-            Assert.Equal(inv["InvNo"].ToString(), card["RefNo"].ToString());
-            Assert.Matches("^[0-9]{6}$", card["AuthCode"].ToString());
-            Assert.Matches("^X+[0-9]{4}$", card["AcctNo"].ToString());
-            Assert.Equal(8m, Convert.ToDecimal(card["InvAmt"]));
+            DataTable invs = Rows("SELECT * FROM InvoiceMaster ORDER BY ID"), cards = Rows("SELECT * FROM InvoiceDigitalPayment ORDER BY ID");
+            Assert.Equal(3, cards.Rows.Count);
+            for (int i = 0; i < 3; i++)
+            {
+                DataRow inv = invs.Rows[i], card = cards.Rows[i];
+                Assert.Equal("2", inv["PayMode"].ToString());
+                Assert.Equal(inv["InvNo"].ToString(), card["InvID"].ToString());
+                Assert.Equal(inv["InvNo"].ToString(), card["RefNo"].ToString());
+                Assert.Matches("^[0-9]{6}$", card["AuthCode"].ToString());
+                Assert.Matches("^X+[0-9]{4}$", card["AcctNo"].ToString());
+                Assert.Equal(8m, Convert.ToDecimal(card["InvAmt"]));
+            }
         }
 
         [Fact]
@@ -239,6 +252,23 @@ namespace ObdeRo.Tests
             Assert.Equal("True", all.Rows[0]["InvStatus"].ToString());
             Assert.Equal(2, Rows("SELECT * FROM InvoiceDetails").Rows.Count);
             Assert.Equal(8m, Stock(it[0]));
+        }
+
+        [Fact]
+        public void SwitchingCategoryShowsOnlyItsItemsAndDisposesTheOldTiles()
+        {
+            SampleItems();
+            Sql("INSERT INTO ItemCategories (OrgID,Name) VALUES (28,'Food')");
+            Sql("INSERT INTO Item (OrgID,Name,Category) VALUES (28,'Soup',2)");
+            Sql("INSERT INTO ItemPrice (ItemId,SalesPrice,BasicOriginalPrice) VALUES (5,3.00,3.00)");
+            ItemCartPage page = Page();
+            FlowLayoutPanel items = Field<FlowLayoutPanel>(page, "flpItems");
+            List<Control> drinks = items.Controls.Cast<Control>().ToList();
+
+            Field<FlowLayoutPanel>(page, "flpCategories").Controls.Cast<Button>().Single(b => b.Text == "Food").PerformClick();
+
+            Assert.Equal(new[] { "5" }, items.Controls.Cast<Control>().Select(b => (string)b.Tag));
+            Assert.True(drinks.Count == 4 && drinks.All(b => b.IsDisposed));
         }
 
         [Fact]
@@ -283,12 +313,15 @@ namespace ObdeRo.Tests
         }
 
         [Fact]
-        public void DataCapSettingsCancelDiscardsTheEditInsteadOfSaving()
+        public void DataCapSettingsSaveOnANewInstallAndCancelKeepsTheStoredValues()
         {
-            Sql("INSERT INTO PaymentSetting_DataCapWorldPay (PinPadIPAddress,PinPadIPPort,UserID,PromptGratuity,PromptCashBack,PromptForManualEntry,AllowPartialAuth,Override,UseToken,DemandCredit,DemandDebit,SuppressAmt,CollectName,PrintBlankTipLine,MaxCashBack) " +
-                 "VALUES ('127.0.0.1',12000,'user-1',@p0,@p0,@p0,@p0,@p0,@p0,@p0,@p0,@p0,@p0,@p0,0)", false);
+            FormPaymentSetting first = new FormPaymentSetting();
+            first.Show();
+            Field<TextBox>(first, "TBWorldPayActiveXUserID").Text = "user-1";
+            Assert.Contains(Answered(() => Press(first, "btnWorldPayActiveXSubmit")), m => m.Contains("Successfully Updated"));
             FormPaymentSetting form = new FormPaymentSetting();
             form.Show();
+            Assert.Equal("user-1", Field<TextBox>(form, "TBWorldPayActiveXUserID").Text);
             Field<TextBox>(form, "TBWorldPayActiveXUserID").Text = "user-2";
 
             Answered(() => Press(form, "btnWorldPayActiveXCancel"));

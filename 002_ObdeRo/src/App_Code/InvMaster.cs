@@ -49,8 +49,8 @@ namespace ObdeRo.App_Code
 
 
 
-            string InsInMaster = "INSERT INTO InvoiceMaster (OrgID,BLID,InvType,InvNo,InvDate,Customer,PayMode,PayStatus,TotalQty,TaxValue,DiscountValue,Gratuity,TotalValue,GrandTotal,Tendered,Returned,Cashier,InvStatus) " +
-                "VALUES ('" + SessionVariables.OrgID + "','" + SessionVariables.BLID + "','" + SqlText(InvType) + "','" + SqlText(InvNo) + "','" + SqlText(InvDate) + "','" + Customer + "','" + PayMode + "','" + SqlText(PayStatus) + "','" + TotalQty + "','" + TaxValue + "','" + DiscountValue + "','" + Gratuity + "','" + TotalValue + "','" + GrandTotal + "','" + Tendered + "','" + Returned + "','" + Cashier + "','" + InvStatus + "')";
+            string InsInMaster = "INSERT INTO InvoiceMaster (OrgID,BLID,InvType,InvNo,InvDate,InvTime,Customer,PayMode,PayStatus,TotalQty,TaxValue,DiscountValue,Gratuity,TotalValue,GrandTotal,Tendered,Returned,Cashier,InvStatus) " +
+                "VALUES ('" + SessionVariables.OrgID + "','" + SessionVariables.BLID + "','" + SqlText(InvType) + "','" + SqlText(InvNo) + "','" + SqlText(InvDate) + "','" + SqlText(InvTime) + "','" + Customer + "','" + PayMode + "','" + SqlText(PayStatus) + "','" + TotalQty + "','" + TaxValue + "','" + DiscountValue + "','" + Gratuity + "','" + TotalValue + "','" + GrandTotal + "','" + Tendered + "','" + Returned + "','" + Cashier + "','" + InvStatus + "')";
             int Created = SQLCEHelper.InsertRecord(InsInMaster);
             if (Created > 0)
             {
