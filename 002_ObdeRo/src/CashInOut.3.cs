@@ -384,10 +384,9 @@ namespace ObdeRo
                         {
                             TotalCashInHandOut -= 100.0;
                         }
-                        // This guard tests the remaining total separately from the removed amount,
-                        // so if the remaining total is zero or below, the removed amount can fall
-                        // while the remaining total stays put and the two no longer balance.
-                        if (TotalCashInHandFullOut > 0.0 && CurrCounterOut > 0)
+                        // The remaining total gets the face value back with every count taken back,
+                        // even when an over-count has left it at zero or below.
+                        if (CurrCounterOut > 0)
                         {
                             TotalCashInHandFullOut += 100.0;
                         }
@@ -417,7 +416,7 @@ namespace ObdeRo
                         {
                             TotalCashInHandOut -= 50.0;
                         }
-                        if (TotalCashInHandFullOut > 0.0 && CurrCounterOut > 0)
+                        if (CurrCounterOut > 0)
                         {
                             TotalCashInHandFullOut += 50.0;
                         }
@@ -443,7 +442,7 @@ namespace ObdeRo
                         {
                             TotalCashInHandOut -= 20.0;
                         }
-                        if (TotalCashInHandFullOut > 0.0 && CurrCounterOut > 0)
+                        if (CurrCounterOut > 0)
                         {
                             TotalCashInHandFullOut += 20.0;
                         }
@@ -469,7 +468,7 @@ namespace ObdeRo
                         {
                             TotalCashInHandOut -= 10.0;
                         }
-                        if (TotalCashInHandFullOut > 0.0 && CurrCounterOut > 0)
+                        if (CurrCounterOut > 0)
                         {
                             TotalCashInHandFullOut += 10.0;
                         }
@@ -495,7 +494,7 @@ namespace ObdeRo
                         {
                             TotalCashInHandOut -= 5.0;
                         }
-                        if (TotalCashInHandFullOut > 0.0 && CurrCounterOut > 0)
+                        if (CurrCounterOut > 0)
                         {
                             TotalCashInHandFullOut += 5.0;
                         }
@@ -522,7 +521,7 @@ namespace ObdeRo
                         {
                             TotalCashInHandOut -= 1.0;
                         }
-                        if (TotalCashInHandFullOut > 0.0 && CurrCounterOut > 0)
+                        if (CurrCounterOut > 0)
                         {
                             TotalCashInHandFullOut += 1.0;
                         }
@@ -551,7 +550,7 @@ namespace ObdeRo
                         {
                             TotalCashInHandOut -= 0.25;
                         }
-                        if (TotalCashInHandFullOut > 0.0 && CurrCounterOut > 0)
+                        if (CurrCounterOut > 0)
                         {
                             TotalCashInHandFullOut += 0.25;
                         }
@@ -580,7 +579,7 @@ namespace ObdeRo
                             // above zero in the guard on the next tap.
                             TotalCashInHandOut -= 0.1;
                         }
-                        if (TotalCashInHandFullOut > 0.0 && CurrCounterOut > 0)
+                        if (CurrCounterOut > 0)
                         {
                             TotalCashInHandFullOut += 0.1;
                         }
@@ -606,7 +605,7 @@ namespace ObdeRo
                         {
                             TotalCashInHandOut -= 0.05;
                         }
-                        if (TotalCashInHandFullOut > 0.0 && CurrCounterOut > 0)
+                        if (CurrCounterOut > 0)
                         {
                             TotalCashInHandFullOut += 0.05;
                         }
@@ -634,7 +633,7 @@ namespace ObdeRo
                             // negative leftover in place of zero, because of double rounding.
                             TotalCashInHandOut -= 0.01;
                         }
-                        if (TotalCashInHandFullOut > 0.0 && CurrCounterOut > 0)
+                        if (CurrCounterOut > 0)
                         {
                             TotalCashInHandFullOut += 0.01;
                         }

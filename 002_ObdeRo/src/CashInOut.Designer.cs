@@ -2230,7 +2230,7 @@ namespace ObdeRo
             this.TBReason.BorderStyle = BorderStyle.FixedSingle;
             this.TBReason.Font = new Font("Times New Roman", 18F, FontStyle.Regular, GraphicsUnit.Point, ((byte)(0)));
             this.TBReason.ForeColor = Color.FromArgb(0, 141, 53);
-            this.TBReason.Location = new Point(633, 318);
+            this.TBReason.Location = new Point(633, 378);
             this.TBReason.Margin = new Padding(0);
             this.TBReason.Multiline = true;
             this.TBReason.Name = "TBReason";

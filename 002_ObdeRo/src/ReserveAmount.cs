@@ -71,6 +71,8 @@ namespace ObdeRo
             // 
             // ReserveAmount
             // 
+            this.AutoScaleDimensions = new SizeF(6F, 13F);
+            this.AutoScaleMode = AutoScaleMode.Font;
             this.BackColor = Color.White;
             this.ClientSize = new Size(872, 531);
             this.Controls.Add(this.PnlHost);

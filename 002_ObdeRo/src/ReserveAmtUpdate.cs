@@ -818,7 +818,6 @@ namespace ObdeRo
             // "\r\n0", which double.TryParse does not accept under default settings, so an
             // untouched box counts as 0 here.
             double.TryParse(TBPreAmt.Text, out double TotalPreAmount);
-            double.TryParse(TBUpdatedAmt.Text, out double TotalUpdatedAmount);
             ReserveDomain ORetrieveReserve = new ReserveDomain();
             if (PnlIn.Visible == true)
             {
@@ -831,10 +830,8 @@ namespace ObdeRo
                 {
                     OReserveTran.CreateReserveFund(Convert.ToDecimal(UpdationAmtIn), TBUpdationReason.Text, employee);
                 }
-                // Update logs TBPreAmt against TBUpdatedAmt in both directions. TBUpdatedAmt is
-                // filled only by the In-side counters, so on the Out side the "after" value is
-                // whatever that box held, and Submit resets it to "0" after Update returns.
-                Update(TotalPreAmount, TotalUpdatedAmount, InOutStatus.IsIn_Current, "added");
+                // Update logs TBPreAmt as the balance before and the stored balance as the one after.
+                Update(TotalPreAmount, (double)ReserveData.Balance(), InOutStatus.IsIn_Current, "added");
             }
             else
             {
@@ -847,7 +844,7 @@ namespace ObdeRo
                 {
                     OReserveTran.CreateReserveFund(Convert.ToDecimal(UpdationAmtOut), TBUpdationReason.Text, employee, false);
                 }
-                Update(TotalPreAmount, TotalUpdatedAmount, InOutStatus.IsOut_Current, "removed");
+                Update(TotalPreAmount, (double)ReserveData.Balance(), InOutStatus.IsOut_Current, "removed");
             }
         }
 

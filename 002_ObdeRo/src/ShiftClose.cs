@@ -1,6 +1,5 @@
 using System;
 using System.Data;
-using System.Data.SqlServerCe;
 using System.Drawing;
 using System.Windows.Forms;
 using ObdeRo.App_Code;
@@ -31,7 +30,7 @@ namespace ObdeRo
 
         private void ShiftClose_Load(object sender, EventArgs e)
         {
-            DataTable dt = Query("SELECT * FROM ShiftRegister WHERE Date=@p0 AND CloseStatus <> 1 ORDER BY ID DESC", DateTime.Now.ToString("MM/dd/yyyy"));
+            DataTable dt = InvDetails.GetCeTable("SELECT * FROM ShiftRegister WHERE Date=@p0 AND CloseStatus <> 1 ORDER BY ID DESC", DateTime.Now.ToString("MM/dd/yyyy"));
             if (dt.Rows.Count == 0)
             {
                 LBLShift.Text = "No open shift today.";
@@ -65,7 +64,7 @@ namespace ObdeRo
                 AlnorexGlobleMth.ShowAlertBox("Error", "Count the cash in the register first.");
                 return;
             }
-            int inserted = Execute(@"INSERT INTO ShiftCashDetails (Type,Hundred,Fifty,Twenty,Ten,Five,One,Half,Quater,Dime,Nickel,Penny,Total)
+            int inserted = InvDetails.ExecuteCe(@"INSERT INTO ShiftCashDetails (Type,Hundred,Fifty,Twenty,Ten,Five,One,Half,Quater,Dime,Nickel,Penny,Total)
                 VALUES ('Close',@p0,@p1,@p2,@p3,@p4,@p5,0,@p6,@p7,@p8,@p9,@p10)",
                 Counts[0], Counts[1], Counts[2], Counts[3], Counts[4], Counts[5], Counts[6], Counts[7], Counts[8], Counts[9], Counted);
             if (inserted == 0)
@@ -73,8 +72,8 @@ namespace ObdeRo
                 AlnorexGlobleMth.ShowAlertBox("Error", "Failed to insert ShiftClose Cash Details !");
                 return;
             }
-            string cashDetailID = Query("SELECT MAX(ID) AS ID FROM ShiftCashDetails").Rows[0]["ID"].ToString();
-            int updated = Execute(@"UPDATE ShiftRegister SET ClosingTime=@p0, CloseBy=@p1, Closing=@p2, CloseCashDetailID=@p3,
+            string cashDetailID = InvDetails.GetCeTable("SELECT MAX(ID) AS ID FROM ShiftCashDetails").Rows[0]["ID"].ToString();
+            int updated = InvDetails.ExecuteCe(@"UPDATE ShiftRegister SET ClosingTime=@p0, CloseBy=@p1, Closing=@p2, CloseCashDetailID=@p3,
                 AmtInRegister=@p2, AmtToDeposite=0, CloseStatus=1 WHERE ID=@p4",
                 DateTime.Now.ToString("HH:mm:ss"), SessionVariables.EmpID, Counted, cashDetailID, ShiftRegisterID);
             SyncTasks.AutoSync_ShiftCashDetails();
@@ -93,34 +92,6 @@ namespace ObdeRo
             decimal amount;
             decimal.TryParse(value.ToString(), out amount);
             return amount;
-        }
-
-        private static DataTable Query(string sql, params object[] values)
-        {
-            DataTable dt = new DataTable();
-            using (SqlCeConnection con = new SqlCeConnection("Data Source=" + SQLCEHelper.filepath))
-            {
-                con.Open();
-                new SqlCeDataAdapter(Command(sql, con, values)).Fill(dt);
-            }
-            return dt;
-        }
-
-        private static int Execute(string sql, params object[] values)
-        {
-            using (SqlCeConnection con = new SqlCeConnection("Data Source=" + SQLCEHelper.filepath))
-            {
-                con.Open();
-                return Command(sql, con, values).ExecuteNonQuery();
-            }
-        }
-
-        private static SqlCeCommand Command(string sql, SqlCeConnection con, object[] values)
-        {
-            SqlCeCommand cmd = new SqlCeCommand(sql, con);
-            for (int i = 0; i < values.Length; i++)
-                cmd.Parameters.AddWithValue("@p" + i, values[i]);
-            return cmd;
         }
 
         private void InitializeComponent()

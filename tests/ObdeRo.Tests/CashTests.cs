@@ -3,6 +3,7 @@ using System.Collections.Generic;
 using System.Collections.Specialized;
 using System.Configuration;
 using System.Data;
+using System.Drawing;
 using System.IO;
 using System.Linq;
 using System.Windows.Forms;
@@ -15,8 +16,8 @@ namespace ObdeRo.Tests
     /// <summary>
     /// Cash in and out (CashInOut), the reserve fund (ReserveAmount / ReserveAmtUpdate), the
     /// reserve and safe counts, and closing a shift, each driven through the program's own forms
-    /// on a fresh local database with the sample rows, an open shift of today and a safe holding
-    /// 500.00 (three 100s, ten 20s).
+    /// on a fresh local database with the sample rows, an open shift of today, a safe holding
+    /// 500.00 (three 100s, ten 20s) and a reserve holding 55.00 (one 50, one 5).
     /// </summary>
     public class CashTests : TestEnv
     {
@@ -27,6 +28,7 @@ namespace ObdeRo.Tests
             Sql("INSERT INTO EmployeeRegister (ShiftID,EmpID,Date,ClockInTime,Billing,TotalBilling,VoidRtn,CashIn,CashOut,ClockOutStatus,Status,OT) " +
                 "VALUES (@p1,1,@p0,'08:00:00',0,0,0,0,0,0,1,0)", Today, Rows("SELECT MAX(ID) AS ID FROM ShiftRegister").Rows[0]["ID"].ToString());
             Sql("UPDATE SafeAmt SET CurrAmt=500.00, Curr100=3, Curr20=10");
+            Sql("UPDATE ReserveAmt SET CurrAmt=55.00, Curr50=1, Curr5=1");
         }
 
         static decimal Dec(object value)
@@ -112,33 +114,64 @@ namespace ObdeRo.Tests
             Assert.Equal(500m, Dec(Rows("SELECT * FROM SafeAmt").Rows[0]["CurrAmt"]));
         }
 
+        // Two 50s out of the one held are refused; taken back to one with "-", the reserve keeps 55 less 50.
+        [Fact]
+        public void Reserve_out_taken_back_after_a_refusal_saves_the_rest()
+        {
+            CashInOut form = new CashInOut();
+            using (var dialogs = new Dialogs { Answer = m => DialogResult.Yes })
+            {
+                form.Show();
+                Click(form, "BtnFromReserve_Click");
+                TextBox reason = Field<TextBox>(form, "TBReason");
+                Assert.DoesNotContain(reason.Parent.Controls.Cast<Control>(), c => c != reason && c.Visible && c.Bounds.IntersectsWith(reason.Bounds));
+                Click(form, "BtnOutCount_Click");
+                Tap(form, "CounterOut_Increament", "BtnIncreaseOut_50", 2);
+                reason.Text = "To register";
+                Click(form, "BtnSubmit_Click");
+                Tap(form, "CounterOut_Decreament", "BtnDecreaseOut_50");
+                Click(form, "BtnSubmit_Click");
+                Assert.Equal(2, dialogs.Messages.Count);
+                Assert.StartsWith("You Can Not Select More then  1", dialogs.Messages[0]);
+            }
+            DataRow reserve = Rows("SELECT * FROM ReserveAmt").Rows[0];
+            Assert.Equal(5m, Dec(reserve["CurrAmt"]));
+            Assert.Equal(0, Convert.ToInt32(reserve["Curr50"]));
+            Assert.Equal(1, Convert.ToInt32(reserve["Curr5"]));
+        }
+
         [Fact]
         public void Reserve_fund_add_and_withdraw_change_the_reserve_and_write_the_log()
         {
             using (var dialogs = new Dialogs { Answer = m => DialogResult.Yes })
             {
-                // Two 100s in.
+                // Two 100s in, in a window that shows the whole screen.
                 ReserveAmount window = new ReserveAmount();
                 window.Show();
                 Control screen = Field<Panel>(window, "PnlHost").Controls[0];
+                Rectangle inside = window.RectangleToScreen(window.ClientRectangle);
+                Assert.All(screen.Controls.Cast<Control>().Where(c => c.Visible), c => Assert.True(inside.Contains(c.RectangleToScreen(c.ClientRectangle)), c.Name));
                 Tap(screen, "Counter_Increament", "BtnIncrease_100", 2);
                 Field<TextBox>(screen, "TBUpdationReason").Text = "Change fund";
                 Click(screen, "BtnSubmit_Click");
-                Assert.Equal(200m, Dec(Rows("SELECT CurrAmt FROM ReserveAmt").Rows[0][0]));
-                Assert.Equal(200m, Dec(Field<TextBox>(screen, "TBPreAmt").Text));
+                Assert.Equal(255m, Dec(Rows("SELECT CurrAmt FROM ReserveAmt").Rows[0][0]));
                 window.Close();
 
-                // One 50 out, in the window opened again.
-                window = new ReserveAmount();
-                window.Show();
-                screen = Field<Panel>(window, "PnlHost").Controls[0];
-                Click(screen, "BtnOutCount_Click");
-                Tap(screen, "CounterOut_Enable", "btnOut_50");
-                Tap(screen, "CounterOut_Increament", "BtnIncreaseOut_50");
-                Click(screen, "BtnSubmit_Click");
+                // One 50 out, in the window opened from the sales screen; Cancel closes it.
+                dialogs.On<ReserveAmount>(f =>
+                {
+                    screen = Field<Panel>(f, "PnlHost").Controls[0];
+                    Click(screen, "BtnOutCount_Click");
+                    Tap(screen, "CounterOut_Enable", "btnOut_50");
+                    Tap(screen, "CounterOut_Increament", "BtnIncreaseOut_50");
+                    Click(screen, "BtnSubmit_Click");
+                    Tap(screen, "BtnCancel_Click", "BtnCancel");
+                });
+                Click(new SaleFrontPage(), "LBReserveAmt_Click");
                 Assert.Equal(new[] { "Entered Amount sucessfully added to cashier fund!", "Withdrawn Amount sucessfully removed from cashier fund!" }, dialogs.Messages);
             }
-            Assert.Equal(150m, Dec(Rows("SELECT CurrAmt FROM ReserveAmt").Rows[0][0]));
+            Assert.Empty(Open<ReserveAmount>());
+            Assert.Equal(205m, Dec(Rows("SELECT CurrAmt FROM ReserveAmt").Rows[0][0]));
             DataTable changes = Rows("SELECT * FROM ReserveAmtUpdate ORDER BY ID");
             Assert.Equal(new[] { 200m, 0m }, changes.Rows.Cast<DataRow>().Select(r => Dec(r["TotalIn"])));
             Assert.Equal(new[] { 0m, 50m }, changes.Rows.Cast<DataRow>().Select(r => Dec(r["TotalOut"])));
@@ -147,8 +180,10 @@ namespace ObdeRo.Tests
             string[] lines = File.ReadAllLines(log).Where(l => l != "").ToArray();
             Assert.Equal(2, lines.Length);
             Assert.Contains("UPDATE IN", lines[0]);
+            Assert.Contains("|AMT # BEFORE UPDATE:55|AMT # AFTER UPDATE:255|AMT # UPDATED:200 added", lines[0]);
             Assert.Contains("Reason for updating cashier reserve fundChange fund", lines[0]);
             Assert.Contains("UPDATE OUT", lines[1]);
+            Assert.Contains("|AMT # AFTER UPDATE:205|", lines[1]);
         }
 
         [Fact]

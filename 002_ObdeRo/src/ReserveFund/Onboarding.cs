@@ -34,14 +34,16 @@ namespace xJWS.Onboarding
         /// </summary>
         public static void ShowPanel(Control screen)
         {
-            if (Host == null)
+            // Kept aside: showing the cashier options closes the window, which clears Host.
+            Control host = Host;
+            if (host == null)
                 return;
-            Host.SuspendLayout();
-            while (Host.Controls.Count > 0)
-                Host.Controls[0].Dispose();
+            host.SuspendLayout();
+            while (host.Controls.Count > 0)
+                host.Controls[0].Dispose();
             screen.Dock = DockStyle.Fill;
-            Host.Controls.Add(screen);
-            Host.ResumeLayout();
+            host.Controls.Add(screen);
+            host.ResumeLayout();
         }
     }
 
