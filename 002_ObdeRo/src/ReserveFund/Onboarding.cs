@@ -34,16 +34,15 @@ namespace xJWS.Onboarding
         /// </summary>
         public static void ShowPanel(Control screen)
         {
-            // Kept aside: showing the cashier options closes the window, which clears Host.
-            Control host = Host;
-            if (host == null)
+            if (Host == null)
                 return;
-            host.SuspendLayout();
-            while (host.Controls.Count > 0)
-                host.Controls[0].Dispose();
+            Host.SuspendLayout();
+            while (Host.Controls.Count > 0)
+                Host.Controls[0].Dispose();
             screen.Dock = DockStyle.Fill;
-            host.Controls.Add(screen);
-            host.ResumeLayout();
+            Host.Controls.Add(screen);
+            // Showing the cashier options closes the window, which clears Host.
+            Host?.ResumeLayout();
         }
     }
 
