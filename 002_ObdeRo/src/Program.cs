@@ -9,8 +9,8 @@ namespace ObdeRo
     static class Program
     {
         /// <summary>
-        /// The start: the local database, the subscriber check, the in-memory tables, then the
-        /// front (login) page. The program ends when its last window closes.
+        /// The start: the local database, the subscriber check, the sync scopes, the in-memory tables,
+        /// then the front (login) page. The program ends when its last window closes.
         /// </summary>
         [STAThread]
         static void Main()
@@ -35,6 +35,9 @@ namespace ObdeRo
                     return;
             }
 
+            // The client's scopes are read from the server's, so the server is provisioned first.
+            SQLAndSQLCESync.SetServerProvision();
+            SyncDB.ProvisionClient();
             AlnorexGlobleMth.CreateLaterSyncTable();
             LoggedEmp.CreateDTTable();
 

@@ -1143,6 +1143,7 @@ namespace ObdeRo
                 t.Start();
                 Thread.Sleep(5000);
                 ObdeRo.App_Code.SyncDB.SyncDatLogout();
+                ObdeRo.App_Code.SyncDB.Re_Sync_Process();
                 t.Abort();
             }
             else

@@ -90,7 +90,7 @@ namespace Microsoft.ApplicationBlocks.Data
             }
         }
 
-        static SqliteConnection Open(string connectionString)
+        internal static SqliteConnection Open(string connectionString)
         {
             string path = TSqlRewriter.DataSourcePath(connectionString, true);
             lock (createLock)

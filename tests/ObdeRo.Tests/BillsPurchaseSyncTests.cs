@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Configuration;
 using System.Data;
 using System.Globalization;
 using System.IO;
@@ -7,6 +8,7 @@ using System.Linq;
 using System.Net;
 using System.Threading;
 using System.Windows.Forms;
+using Microsoft.ApplicationBlocks.Data;
 using Microsoft.Reporting.WinForms;
 using ObdeRo.App_Code;
 using ObdeRo.PurchaseModule;
@@ -352,16 +354,43 @@ namespace ObdeRo.Tests
         public void ManualSyncWithTheCheckAnsweringRunsTheScopes()
         {
             Sql("INSERT INTO SubscriberInfo (SubCode,DBName,ConnectionString) VALUES ('1379','RMSLive','Data Source=127.0.0.1;Initial Catalog=RMSLive')");
-            using (InternetCheck check = new InternetCheck())
-            using (Dialogs dialogs = new Dialogs())
+            ConnectionStringSettings live = ConfigurationManager.ConnectionStrings["RMSLiveConnectionString"];
+            string saved = live.ConnectionString;
+            live.ConnectionString = "Data Source=" + Path.Combine(Dir, "RMSLive.db");
+            // Offline, a background sync queues its scope (BusinessLocation, which the manual sync does not run itself).
+            SyncDB.BackgroundSync("BusinessLocation");
+            Assert.Equal(new[] { "BusinessLocationScope" }, Queued());
+            try
             {
-                Setting("InternetCheckUrl", check.Url);
-                SaleFrontPage sale = new SaleFrontPage();
-                Assert.Equal(68, SyncsRun(() => Click(sale, "LBMSync_Click")));
-                Assert.Empty(Queued());
-                Assert.Empty(dialogs.Messages);
-                Assert.True(check.Requests >= 69);
+                using (InternetCheck check = new InternetCheck())
+                using (Dialogs dialogs = new Dialogs())
+                {
+                    Setting("InternetCheckUrl", check.Url);
+                    SaleFrontPage sale = new SaleFrontPage();
+                    Assert.Equal(69, SyncsRun(() => Click(sale, "LBMSync_Click")));
+                    Assert.Empty(Queued());
+                    Assert.Equal("Main Store", Live("SELECT BusinessLocationName FROM BusinessLocation WHERE ID=20"));
+                    Assert.Equal("000000001:2:1", Live("SELECT InvNo || ':' || (SELECT COUNT(*) FROM InvoiceDetails WHERE InvID=1) || ':' || (SELECT COUNT(*) FROM InvPayment WHERE InvID=1) FROM InvoiceMaster WHERE ID=1"));
+
+                    // A new item of the back office comes down on the next sync and can be picked in Walk In.
+                    SqlHelper.ExecuteNonQuery(Connection.connect(), CommandType.Text, "INSERT INTO Item (ID,OrgID,Name,Category) VALUES (13,28,'Mint',3)");
+                    SqlHelper.ExecuteNonQuery(Connection.connect(), CommandType.Text, "INSERT INTO ItemPrice (ItemId,SalesPrice) VALUES (13,1.75)");
+                    SqlHelper.ExecuteNonQuery(Connection.connect(), CommandType.Text, "INSERT INTO QuickStock (ItemID,GodownNumber,Quantity) VALUES (13,1,5)");
+                    Click(sale, "LBMSync_Click");
+                    ItemCartPage page = new ItemCartPage();
+                    page.Show();
+                    Field<FlowLayoutPanel>(page, "flpItems").Controls.Cast<Button>().Single(b => (string)b.Tag == "13").PerformClick();
+                    Assert.Equal("Mint", DTInvoiceDetails.TempDT.Rows[0]["Name"]);
+                    Assert.Empty(dialogs.Messages);
+                    Assert.True(check.Requests >= 70);
+                }
             }
+            finally { live.ConnectionString = saved; }
+        }
+
+        static string Live(string sql)
+        {
+            return SqlHelper.ExecuteScalar(Connection.connect(), CommandType.Text, sql).ToString();
         }
 
         [Fact]
