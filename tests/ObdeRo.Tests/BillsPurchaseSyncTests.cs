@@ -350,7 +350,7 @@ namespace ObdeRo.Tests
         [Fact]
         public void ManualSyncWithTheCheckAnsweringRunsTheScopes()
         {
-            Sql("INSERT INTO SubscriberInfo (SubCode,DBName,ConnectionString) VALUES ('1379','RMSLive','Data Source=127.0.0.1;Initial Catalog=RMSLive')");
+            Sql("INSERT INTO SubscriberInfo (SubCode,DBName,ConnectionString) VALUES ('TEST','RMSLive','Data Source=127.0.0.1;Initial Catalog=RMSLive')");
             ConnectionStringSettings live = ConfigurationManager.ConnectionStrings["RMSLiveConnectionString"];
             string saved = live.ConnectionString;
             live.ConnectionString = "Data Source=" + Path.Combine(Dir, "RMSLive.db");
