@@ -871,7 +871,7 @@ namespace ObdeRo
 
                 //Get End Of Day Details 
                 
-                string strstartOfDay = "SELECT * FROM EndOfDay WHERE Date LIKE '" + DateTime.Now.ToString("MM/dd/yyyy") + "'";
+                string strstartOfDay = "SELECT * FROM EndOfDay WHERE Date LIKE '" + DateTime.Now.ToString("MM/dd/yyyy") + "' Order By ID DESC";
                 DataTable dtstartofday = SQLCEHelper.GetDTRecord(strstartOfDay);
                 if (dtstartofday.Rows.Count > 0)
                 {

@@ -52,7 +52,7 @@ namespace ObdeRo
         /// <summary>
         /// Rebuilds the on-screen Z report for each day from TBStartDate to TBEndDate. It writes
         /// that day's totals into the labels, then snapshots the labels as one row of DTZ. After
-        /// the loop the labels show the last day that had paid invoices.
+        /// the loop the labels show the last day that had paid invoices, or 0.00 when none had.
         /// </summary>
         void BindZReprot()
         {
@@ -98,8 +98,8 @@ namespace ObdeRo
             DateTime dt1 = DateTime.Parse(TBStartDate.Text);
             DateTime dt2 = DateTime.Parse(TBEndDate.Text);
 
-            // Each day is handled on its own. Days with no Success invoices add no row and leave
-            // the labels as the previous day set them.
+            // Each day is handled on its own. Days with no Success invoices add no row; they set
+            // the labels (to 0.00) only while no earlier day had sales.
             foreach (DateTime dtRange in GetDateRange(dt1, dt2))
             {
                 // Opening balance for this day. It stays 0 when no StartOfDay row exists.
@@ -135,7 +135,7 @@ namespace ObdeRo
                 string inSql = "SELECT * FROM InvoiceMaster WHERE InvDate LIKE '" + dtRange.ToString("MM/dd/yyyy") + "' AND PayStatus = 'Success'";
                 DataTable DTInDr = SQLCEHelper.GetDTRecord(inSql);
 
-                if (DTInDr.Rows.Count > 0)
+                if (DTInDr.Rows.Count > 0 || DTZ.Rows.Count == 0)
                 {
                     decimal tend = Convert.ToDecimal(0.00);
                     decimal grandTotal = Convert.ToDecimal(0.00);
@@ -277,6 +277,7 @@ namespace ObdeRo
 
                     // The value order must match the DTZ column order declared above, because
                     // GetNewZRptData copies by position.
+                    if (DTInDr.Rows.Count > 0)
                     DTZ.Rows.Add(new object[] {
                         LBLReportDate.Text,LBLReportTime.Text,LBLStartDate.Text,LBLEndDate.Text,LBLRegister.Text,LBLBatch.Text,
                         LBLSBTCash.Text,LBLSBTCheck.Text,LBLSBTCoupon.Text,LBLSBTCC.Text,LBLSBTDC.Text,LBLSBTCustChargeAcc.Text,
@@ -288,20 +289,15 @@ namespace ObdeRo
                         LBLOTCashOnHand.Text
                     });
 
-                    // Runs once per day that has sales, and each run rebuilds the category grid
+                    // Runs once per day that sets the labels, and each run rebuilds the category grid
                     // over the whole date range. The grid ends up holding the same full-range
                     // result.
                     CatWiseSale();
                 }
             }
             
-            // The repeater is bound only when at least one day produced a row. Otherwise it keeps
-            // whatever it showed before.
-            if (DTZ.Rows.Count > 0)
-            {
-                RegisterReceiptDataSet DSZData = GetNewZRptData(DTZ);
-                dataRepeater1.DataSource = DSZData.Tables["NewZReport"];
-            }
+            RegisterReceiptDataSet DSZData = GetNewZRptData(DTZ);
+            dataRepeater1.DataSource = DSZData.Tables["NewZReport"];
         }
 
         /// <summary>

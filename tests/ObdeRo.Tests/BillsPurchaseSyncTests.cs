@@ -285,21 +285,26 @@ namespace ObdeRo.Tests
             {
                 PurchaseReturn ret = new PurchaseReturn();
                 ret.Show();
-                Field<CheckBox>(ret, "CBAllowRIENumber").Checked = true;
-                Field<TextBox>(ret, "TBBarcode").Text = "B11";
-                Call(ret, "ProductSelect", "Barcode");
-                DataGridView grid = Field<DataGridView>(ret, "GVPurchaseReturnInner");
-                grid.Rows[0].Cells["ReturnQty"].Value = "3";
-                Field<Button>(ret, "btnSave").PerformClick();
+                // Two returns in the same window: Cola 3, then Lime 1.
+                foreach (string item in new[] { "B11:3", "B12:1" })
+                {
+                    Field<CheckBox>(ret, "CBAllowRIENumber").Checked = true;
+                    Field<TextBox>(ret, "TBBarcode").Text = item.Split(':')[0];
+                    Call(ret, "ProductSelect", "Barcode");
+                    Field<DataGridView>(ret, "GVPurchaseReturnInner").Rows[0].Cells["ReturnQty"].Value = item.Split(':')[1];
+                    Field<Button>(ret, "btnSave").PerformClick();
+                }
                 ret.Close();
             }
 
             Assert.Equal(7m, Convert.ToDecimal(Rows("SELECT Quantity FROM QuickStock WHERE ItemID=11").Rows[0][0]));
+            Assert.Equal(3m, Convert.ToDecimal(Rows("SELECT Quantity FROM QuickStock WHERE ItemID=12").Rows[0][0]));
             DataTable ledger = Rows("SELECT * FROM StockLedger WHERE DocumentType='Returning'");
-            Assert.Equal(1, ledger.Rows.Count);
+            Assert.Equal(2, ledger.Rows.Count);
             Assert.Equal("11", ledger.Rows[0]["ProductID"].ToString());
             Assert.Equal(3m, Convert.ToDecimal(ledger.Rows[0]["TransactionStockOut"]));
-            Assert.Equal(1, Rows("SELECT * FROM PurReturnMaster WHERE PRNumber='PR00001'").Rows.Count);
+            Assert.Equal(new[] { "PR00001", "PR00002" }, Rows("SELECT PRNumber FROM PurReturnMaster ORDER BY ID").Rows.Cast<DataRow>().Select(r => r[0].ToString()));
+            Assert.Equal(new[] { "11:3", "12:1" }, Rows("SELECT PID, Quantity FROM PurReturnProducts ORDER BY ID").Rows.Cast<DataRow>().Select(r => r[0] + ":" + Convert.ToDecimal(r[1]).ToString("0")));
         }
 
         [Fact]

@@ -150,6 +150,13 @@ namespace ObdeRo.Tests
                 Call(form, "NewZReportProcessing", viewer.LocalReport, sub);
                 Assert.Equal("25.50", ((DataTable)sub.DataSources["DataSet1"].Value).Rows[0]["SBTCash"].ToString());
                 Assert.Equal(2, ((DataTable)sub.DataSources["DataSet2"].Value).Rows.Count);
+
+                // Generate for yesterday only: no sales and no categories, not what today showed before.
+                Field<DateTimePicker>(form, "TBEndDate").Value = DateTime.Today.AddDays(-1);
+                Click(form, "btnFilter_Click");
+                Assert.Empty(((DataTable)Field<Microsoft.VisualBasic.PowerPacks.DataRepeater>(form, "dataRepeater1").DataSource).Rows);
+                Assert.Equal("0.00 0.00 0.00", string.Join(" ", new[] { "LBLSBTCash", "LBLSBTCC", "LBLSBTTotalSales" }.Select(l => Field<Label>(form, l).Text)));
+                Assert.Empty(((DataTable)Field<DataGridView>(form, "dataGridViewCB").DataSource).Rows);
             }
         }
 
@@ -176,20 +183,24 @@ namespace ObdeRo.Tests
         public void EndOfDayDepositsToTheSafeClosesTheDayAndClocksOutOnlyTodaysRows()
         {
             OpenDay();
+            // An earlier close of today (before a new Start of Day): the receipt must show this one's.
+            Sql("INSERT INTO EndOfDay (Date,EmpID,Hundred,Fifty,Twenty,Ten,Five,One,Half,Quater,Dime,Nickel,Penny,Total) VALUES (@p0,1,9,0,0,0,0,0,0,0,0,0,0,900)", Today);
             Form sales = new Form { Name = "SaleFrontPage" };
             sales.Show();
-            List<string> dialogs;
+            DataTable receipt = null;
             using (EndOfDay eod = new EndOfDay())
+            using (Dialogs d = new Dialogs().On<EODReceipt>(r => { receipt = (DataTable)Field<DataGridView>(r, "dataGridViewX").DataSource; r.Close(); }))
             {
                 Tap(eod, "Counter_Increament", "BtnIncrease_100", 3);
                 Tap(eod, "Counter_Increament", "BtnIncrease_50", 1);
                 Field<TextBox>(eod, "TBDeposit").Text = "100";
                 Assert.Equal("250.00", Field<TextBox>(eod, "TBRegister").Text);
-                dialogs = ClosingDialogs(() => Click(eod, "btnStartOfDay_Click"));
+                Click(eod, "btnStartOfDay_Click");
+                Assert.Empty(d.Messages);
             }
 
-            Assert.Equal(new[] { "EODReceipt" }, dialogs);
-            DataRow eodRow = Rows("SELECT * FROM EndOfDay").Rows.Cast<DataRow>().Single();
+            Assert.Equal(new[] { 3m, 1m, 350m }, new[] { "HundredCount", "FiftyCount", "Total" }.Select(f => Convert.ToDecimal(Value(receipt, f))));
+            DataRow eodRow = Rows("SELECT * FROM EndOfDay ORDER BY ID DESC").Rows[0];
             Assert.Equal(Today, eodRow["Date"].ToString());
             Assert.Equal(350m, Convert.ToDecimal(eodRow["Total"]));
             Assert.Equal(100m, Convert.ToDecimal(eodRow["Deposit"]));

@@ -1261,7 +1261,6 @@ namespace ObdeRo.PurchaseModule
             BindSupplier();
             LBLDate.Text = DateTime.Now.ToString("MM/dd/yyyy");
             CBAllowRIENumber.Checked = false;
-            LBLDate.Text = "";
             TBBarcode.Text = "";
             TBItemName.Text = "";
             TBSearchCode.Text = "";
