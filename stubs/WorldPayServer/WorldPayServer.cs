@@ -24,7 +24,6 @@ namespace Stubs
         private const string PadCardNo = "4111111111111111", PadCardType = "VISA";
 
         private static readonly object sync = new object();
-        private static HttpListener listener;
         private static long lastAuth;
 
         /// <summary>Starts listening on 127.0.0.1 (port 0 takes a free port); returns the address to post to.</summary>
@@ -40,17 +39,9 @@ namespace Stubs
             HttpListener l = new HttpListener();
             l.Prefixes.Add("http://127.0.0.1:" + port + "/");
             l.Start();
-            listener = l;
             Thread thread = new Thread(() => Serve(l)) { IsBackground = true };
             thread.Start();
             return "http://127.0.0.1:" + port + "/ProcessEMVTransaction";
-        }
-
-        public static void Stop()
-        {
-            HttpListener l = listener;
-            listener = null;
-            if (l != null) l.Close();
         }
 
         private static void Serve(HttpListener l)

@@ -197,17 +197,13 @@ namespace ObdeRo.Tests
             int[] it = SampleItems();
             SetPayMode("DataCap WorldPay");
             Setting("WorldPayUrl", Stubs.WorldPayServer.Start(0));
-            try
+            ItemCartPage page = Page();
+            // Three in one run: each sale gives its connection back (two are allowed per host).
+            for (int i = 0; i < 3; i++)
             {
-                ItemCartPage page = Page();
-                // Three in one run: each sale gives its connection back (two are allowed per host).
-                for (int i = 0; i < 3; i++)
-                {
-                    Pick(page, it[1], it[1]);
-                    Assert.DoesNotContain(Charge(page, null, "btnCard"), m => m.Contains("not approved"));
-                }
+                Pick(page, it[1], it[1]);
+                Assert.DoesNotContain(Charge(page, null, "btnCard"), m => m.Contains("not approved"));
             }
-            finally { Stubs.WorldPayServer.Stop(); }
 
             DataTable invs = Rows("SELECT * FROM InvoiceMaster ORDER BY ID"), cards = Rows("SELECT * FROM InvoiceDigitalPayment ORDER BY ID");
             Assert.Equal(3, cards.Rows.Count);
