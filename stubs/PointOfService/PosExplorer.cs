@@ -6,32 +6,28 @@ namespace Microsoft.PointOfService
 {
     public class DeviceInfo
     {
-        public DeviceInfo(string type) { }
     }
 
     public class PosExplorer
     {
         public DeviceInfo GetDevice(string type)
         {
-            return new DeviceInfo(type);
+            return new DeviceInfo();
         }
 
         public PosDevice CreateInstance(DeviceInfo device)
         {
             if (device == null) throw new ArgumentNullException(nameof(device));
-            return new CashDrawer(device);
+            return new CashDrawer();
         }
     }
 
     public abstract class PosDevice
     {
-        protected PosDevice(DeviceInfo device) { }
     }
 
     public abstract class PosCommon : PosDevice
     {
-        protected PosCommon(DeviceInfo device) : base(device) { }
-
         public bool DeviceEnabled { get; set; }
 
         public void Open() { }
@@ -42,8 +38,6 @@ namespace Microsoft.PointOfService
 
     public class CashDrawer : PosCommon
     {
-        public CashDrawer(DeviceInfo device) : base(device) { }
-
         public void OpenDrawer() { }
     }
 }

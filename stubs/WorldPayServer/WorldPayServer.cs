@@ -2,9 +2,8 @@
 // WorldPayProcess posts to (setting WorldPayUrl in ObdeRo's App.config). A small HttpListener on
 // 127.0.0.1 that reads the <TStream> request and answers an <RStream> computed from it: a
 // Transaction with a positive Purchase amount is approved with a rising AuthCode, any other amount
-// (or none) is declined. The account is the
-// request's AcctNo when it carries digits, otherwise the card the PIN pad stand-in reads (a fixed
-// test card); the reply gives it masked.
+// (or none) is declined. The account is the request's AcctNo when it carries digits, otherwise the
+// card the PIN pad stand-in reads (a fixed test card); the reply gives it masked.
 // By hand: csharp -r:stubs/bin/Debug/Stubs.dll -e 'Stubs.WorldPayServer.Start(8087); System.Console.ReadLine();'
 using System;
 using System.Globalization;

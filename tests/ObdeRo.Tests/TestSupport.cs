@@ -233,25 +233,6 @@ namespace ObdeRo.Tests
         {
             return (DataTable)sources.Single(s => s.Name == name).Value;
         }
-
-        /// <summary>
-        /// Runs action in an AppDomain based in the test folder that reads App.config (for code that
-        /// finds its files beside the exe) and returns the data it left under result.
-        /// </summary>
-        internal static object InDomain(CrossAppDomainDelegate action, string result)
-        {
-            AppDomain domain = AppDomain.CreateDomain("Test", null, new AppDomainSetup
-            {
-                ApplicationBase = BinDir,
-                ConfigurationFile = typeof(TestEnv).Assembly.Location + ".config"
-            });
-            try
-            {
-                domain.DoCallBack(action);
-                return domain.GetData(result);
-            }
-            finally { AppDomain.Unload(domain); }
-        }
     }
 
     /// <summary>
