@@ -30,12 +30,30 @@ namespace ObdeRo.App_Code
             // The order open, claim, enable, act, disable, release, close follows the POS for .NET
             // device lifecycle; claim waits up to 1000 ms.
             myCashDrawer.Open();
-            myCashDrawer.Claim(1000);
-            myCashDrawer.DeviceEnabled = true;
-            myCashDrawer.OpenDrawer();
-            myCashDrawer.DeviceEnabled = false;
-            myCashDrawer.Release();
-            myCashDrawer.Close();
+            try
+            {
+                myCashDrawer.Claim(1000);
+                try
+                {
+                    myCashDrawer.DeviceEnabled = true;
+                    myCashDrawer.OpenDrawer();
+                }
+                finally
+                {
+                    try
+                    {
+                        myCashDrawer.DeviceEnabled = false;
+                    }
+                    finally
+                    {
+                        myCashDrawer.Release();
+                    }
+                }
+            }
+            finally
+            {
+                myCashDrawer.Close();
+            }
         }
    
 
