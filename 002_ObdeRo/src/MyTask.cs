@@ -40,7 +40,7 @@ namespace ObdeRo
             Tasks.Columns.Add("Status", typeof(string));
 
             string CurrDate = DateTime.Now.ToString("MM/dd/yyyy");
-            DataTable DTTask = InvDetails.GetCeTable("SELECT * FROM TaskMaster WHERE OrgID=@p0 AND @p1 BETWEEN StartDate AND EndDate", SessionVariables.OrgID, CurrDate);
+            DataTable DTTask = InvDetails.GetCeTable("SELECT * FROM TaskMaster WHERE OrgID=@p0 AND CONVERT(datetime, @p1, 101) BETWEEN CONVERT(datetime, StartDate, 101) AND CONVERT(datetime, EndDate, 101)", SessionVariables.OrgID, CurrDate);
             for (int i = 0; i < DTTask.Rows.Count; i++)
             {
                 DataTable DT = InvDetails.GetCeTable("SELECT * FROM TaskDetails WHERE TaskID=@p0 AND EmpID=@p1", DTTask.Rows[i]["ID"].ToString(), EmpID);

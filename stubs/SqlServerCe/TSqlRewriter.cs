@@ -10,6 +10,8 @@ namespace System.Data.SqlServerCe
     internal static class TSqlRewriter
     {
         static readonly Regex ConvertToday = new Regex(@"CONVERT\s*\(\s*n?varchar\s*\(\s*10\s*\)\s*,\s*GETDATE\s*\(\s*\)\s*,\s*101\s*\)", RegexOptions.IgnoreCase);
+        // CONVERT(datetime, x, 101) of an MM/dd/yyyy text: today, a column, a parameter or a literal.
+        static readonly Regex ConvertDate = new Regex(@"CONVERT\s*\(\s*datetime\s*,\s*(" + ConvertToday + @"|\[?\w+\]?|@\w+|\u0001\d+\u0002)\s*,\s*101\s*\)", RegexOptions.IgnoreCase);
         static readonly Regex GetDate = new Regex(@"\bGETDATE\s*\(\s*\)", RegexOptions.IgnoreCase);
         static readonly Regex Top = new Regex(@"^(\s*SELECT\s+(?:DISTINCT\s+)?)TOP\s*(?:\(\s*(\d+)\s*\)|(\d+)\b)\s*", RegexOptions.IgnoreCase);
         static readonly Regex AlterIdentity = new Regex(@"^\s*ALTER\s+TABLE\s+(\[[^\]]+\]|\S+)\s+ALTER\s+COLUMN\s+\S+\s+IDENTITY\s*\(\s*\d+\s*,\s*\d+\s*\)\s*;?\s*$", RegexOptions.IgnoreCase);
@@ -52,6 +54,9 @@ namespace System.Data.SqlServerCe
                 else code.Append(sql[i]);
             }
             string c = code.ToString();
+            // Style 101 read back into a date gives the yyyy-MM-dd text SQLite compares in date order.
+            c = ConvertDate.Replace(c, m => ConvertToday.IsMatch(m.Groups[1].Value) ? "date('now','localtime')"
+                : string.Format("(substr({0},7,4)||'-'||substr({0},1,2)||'-'||substr({0},4,2))", m.Groups[1].Value));
             // Style 101 is today's local date as MM/dd/yyyy. A bare GETDATE() is the local date and
             // time, in the MM/dd/yyyy text form the date columns hold, so it compares with them.
             c = ConvertToday.Replace(c, "strftime('%m/%d/%Y','now','localtime')");

@@ -160,7 +160,8 @@ namespace ObdeRo.Tests
         [Fact]
         public void OpenTaskShowsPopupsAndGatesClockOut()
         {
-            Sql("INSERT INTO TaskMaster (OrgID,TaskType,TaskName,TaskDetails,StartDate,EndDate,Status) VALUES (28,'Manual','Count fridge','Shelf 2',@p0,@p0,'False')", Today);
+            // The task runs into next year, so its dates only hold today when read as dates.
+            Sql("INSERT INTO TaskMaster (OrgID,TaskType,TaskName,TaskDetails,StartDate,EndDate,Status) VALUES (28,'Manual','Count fridge','Shelf 2',@p0,@p1,'False')", Today, DateTime.Today.AddYears(1).AddDays(-1).ToString("MM/dd/yyyy"));
             Sql("INSERT INTO TaskDetails (TaskID,Date,EmpID,Status) VALUES (1,@p0,2,'False')", Today);
             int taskPopups = 0;
             using (Dialogs d = new Dialogs().On<Emp.EmpTaskPopup>(f => { taskPopups++; f.Close(); }))

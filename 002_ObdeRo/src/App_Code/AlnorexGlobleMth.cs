@@ -777,10 +777,10 @@ namespace ObdeRo.App_Code
             // The result starts true, so no task in range, or no detail row for this employee,
             // counts as completed.
             bool Check = true;
-            // The date is built as MM/dd/yyyy text and compared as a string. The stored StartDate
+            // The date is built as MM/dd/yyyy text and compared as a date. The stored StartDate
             // and EndDate must use the same layout.
             string CurrDate = DateTime.Now.ToString("MM/dd/yyyy");
-            string SQL = "SELECT * FROM TaskMaster WHERE OrgID='" + SessionVariables.OrgID + "' AND '" + CurrDate + "' BETWEEN StartDate AND EndDate ";
+            string SQL = "SELECT * FROM TaskMaster WHERE OrgID='" + SessionVariables.OrgID + "' AND CONVERT(datetime, '" + CurrDate + "', 101) BETWEEN CONVERT(datetime, StartDate, 101) AND CONVERT(datetime, EndDate, 101) ";
             DataTable DTTask = SQLCEHelper.GetDTRecord(SQL);
             if (DTTask.Rows.Count > 0)
             {

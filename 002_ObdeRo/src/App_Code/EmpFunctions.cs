@@ -9,9 +9,9 @@ namespace ObdeRo.App_Code
             try
             {
                 bool isShow = false;
-                // Dates are compared as text in the 101 format (MM/dd/yyyy), so the range check
+                // Dates are read from the 101 format (MM/dd/yyyy) as datetime values before comparing, so the range check
                 // only holds if StartDate and EndDate are stored in that same form.
-                string CurDatePopup = "SELECT * FROM TaskMaster WHERE OrgID='" + SqlQuote(SessionVariables.OrgID) + "' AND CONVERT(nvarchar(10), GETDATE(), 101)>=[StartDate] AND CONVERT(nvarchar(10), GETDATE(), 101)<=[EndDate] ";
+                string CurDatePopup = "SELECT * FROM TaskMaster WHERE OrgID='" + SqlQuote(SessionVariables.OrgID) + "' AND CONVERT(datetime, CONVERT(nvarchar(10), GETDATE(), 101), 101)>=CONVERT(datetime, [StartDate], 101) AND CONVERT(datetime, CONVERT(nvarchar(10), GETDATE(), 101), 101)<=CONVERT(datetime, [EndDate], 101) ";
                 System.Data.DataTable dtPopup = App_Code.SQLCEHelper.GetDTRecord(CurDatePopup);
                 if (dtPopup.Rows.Count > 0)
                 {
