@@ -26,12 +26,12 @@ namespace ObdeRo.App_Code
         public static string sServerConnection = AlnorexGlobleMth.GetLiveConnString();
 
         /// <summary>
-        /// Deprovisions the server at a fixed address instead of the live connection string used by
+        /// Deprovisions the server reached by the live connection string, the same one used by
         /// SetServerProvision.
         /// </summary>
         public static void CreateServerDeProvision()
         {
-            SqlConnection serverConn = new SqlConnection("Data Source=203.0.113.10;Initial Catalog=Retail148204;Persist Security Info=True;User ID=<user>;Password=<password>");            
+            SqlConnection serverConn = new SqlConnection(AlnorexGlobleMth.GetLiveConnString());
             CreateServerDeProvision(serverConn);
         }
         /// <summary>
