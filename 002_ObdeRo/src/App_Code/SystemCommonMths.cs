@@ -228,7 +228,7 @@ namespace ObdeRo.App_Code
 
                 if (dt.Rows.Count > 0)
                 {
-                    string TaskDetails_Query = "Update TaskMaster SET ShiftID='" + SqlText(SessionVariables.WorkingShift) + "', EmpID='" + SqlText(SessionVariables.EmpID) +"' WHERE ID='"+SqlText(dt.Rows[0]["ID"])+"'";
+                    string TaskDetails_Query = "Update TaskMaster SET ShiftID='" + SqlText(ShiftID) + "', EmpID='" + SqlText(EmpID) +"' WHERE ID='"+SqlText(dt.Rows[0]["ID"])+"'";
                     int InsertItem = SQLCEHelper.UpdateRecord(TaskDetails_Query);
                 }
             }
