@@ -73,7 +73,7 @@ namespace ObdeRo
         /// <summary>
         /// Saves one count in three steps: an EmpCashInOut row, then the open shift's CashIn, then
         /// the clocked-in employee's CashIn. Each step after the first runs only if the step before
-        /// it found or wrote something. Any exception aborts the rest with no message, and rows
+        /// it found or wrote something. Any exception aborts the rest and shows its message, and rows
         /// already written stay in place.
         /// </summary>
         private void InsertCashIN()
@@ -89,7 +89,7 @@ namespace ObdeRo
                 decimal RegisterAmt = Convert.ToDecimal(txtEndOfDay.Text.Trim());
                 decimal dclShiftCashIn = 0, dclEmpCashIn = 0;
                 // An empty count box counts as 0. Any other non-numeric text throws and ends the
-                // save silently.
+                // save with an alert.
                 decimal TBHundred     = TBCount_100.Text == "" ? 0 : Convert.ToDecimal(TBCount_100.Text);
                 decimal TBFifty       = TBCount_50.Text == "" ? 0 : Convert.ToDecimal(TBCount_50.Text);
                 decimal TBTwenty      = TBCount_20.Text == "" ? 0 : Convert.ToDecimal(TBCount_20.Text);
@@ -167,7 +167,7 @@ namespace ObdeRo
             }
             catch(Exception ex)
             {
-
+                AlnorexGlobleMth.ShowAlertBox("Error", ex.Message);
             }
         }
         /// <summary>
