@@ -11,8 +11,8 @@ namespace ObdeRo
         /// <summary>
         /// Records one cash movement for the current InOutMode. The log row is inserted first, then
         /// the balance it belongs to is updated. Any exception, including an unparsable count in
-        /// the balance update, ends up in the empty catch, even after the insert has already been
-        /// saved.
+        /// the balance update, ends up in the catch, which shows a message, even after the insert
+        /// has already been saved.
         /// </summary>
         private void InsertEmpInOutDetails()
         {
@@ -148,6 +148,7 @@ namespace ObdeRo
             }
             catch (Exception ex)
             {
+                MessageBox.Show("Problem in Saving In-Out Record....." + Environment.NewLine + ex.Message);
             }
         }
         /// <summary>
@@ -550,12 +551,12 @@ namespace ObdeRo
                                 decimal CashOut = Convert.ToDecimal(dtt.Rows[0]["CashOut"].ToString());
 
                                 // Expected drawer cash. For example, opening 100 + billing 250.5 +
-                                // in 20 - out 40 = 330.5, shown as "330.5" because the format
-                                // keeps one decimal place.
+                                // in 20 - out 40 = 330.5, shown as "330.50" because the format
+                                // keeps two decimal places.
                                 decimal Drawer = Opening + Billing + CashIn - CashOut;
 
-                                TBPreAmt.Text = Drawer.ToString("0.0");
-                                TBUpdatedAmt.Text = Drawer.ToString("0.0");
+                                TBPreAmt.Text = Drawer.ToString("0.00");
+                                TBUpdatedAmt.Text = Drawer.ToString("0.00");
                             }
                             break;
                         }

@@ -39,6 +39,7 @@ namespace ObdeRo.Tests
         [Fact]
         public void Register_cash_in_and_out_from_the_sales_screen_moves_shift_and_employee_totals()
         {
+            Sql("UPDATE ShiftRegister SET Billing=50.25");
             using (var dialogs = new Dialogs { Answer = m => DialogResult.Yes }.On<CashInOut>(f =>
             {
                 Click(f, "BtnFromRegister_Click");
@@ -61,6 +62,8 @@ namespace ObdeRo.Tests
             Assert.Equal(1m, Dec(direct["CountIn20"]));
             Assert.Equal(1m, Dec(direct["CountOut5"]));
             Assert.Equal("Float top-up", direct["InOutReason"]);
+            // The drawer held 100.00 + 50.25; its cents stay in the final amount.
+            Assert.Equal(165.25m, Dec(direct["FinalAmt"]));
             DataRow shift = Rows("SELECT * FROM ShiftRegister").Rows[0];
             Assert.Equal(20m, Dec(shift["CashIn"]));
             Assert.Equal(5m, Dec(shift["CashOut"]));
