@@ -83,9 +83,8 @@ namespace ObdeRo
                 // An empty session EmpID is stored as employee 0 rather than stopping the save.
                 int empid = SessionVariables.EmpID.ToString() == "" ? 0 : Convert.ToInt32(SessionVariables.EmpID.ToString());
                 int ShiftID = 0, EmpOpenID = 0; 
-                // The amount added to the shift and employee totals is the displayed total, not
-                // the sum of the per-denomination counts. The two agree only while every change
-                // went through the count buttons.
+                // The amount is parsed from the display here and then recomputed below from the
+                // denomination counts, so a count still in typing mode is included.
                 decimal RegisterAmt = Convert.ToDecimal(txtEndOfDay.Text.Trim());
                 decimal dclShiftCashIn = 0, dclEmpCashIn = 0;
                 // An empty count box counts as 0. Any other non-numeric text throws and ends the
@@ -103,12 +102,13 @@ namespace ObdeRo
                 decimal TBDime        = TBCount_Dime.Text == "" ? 0 : Convert.ToDecimal(TBCount_Dime.Text);
                 decimal TBNickel      = TBCount_Nickle.Text == "" ? 0 : Convert.ToDecimal(TBCount_Nickle.Text);
                 decimal TBPenny       = TBCount_Penny.Text == "" ? 0 : Convert.ToDecimal(TBCount_Penny.Text);
+                RegisterAmt = TBHundred * 100 + TBFifty * 50 + TBTwenty * 20 + TBTen * 10 + TBFive * 5 + TBOne + (TBQuater * 25 + TBDime * 10 + TBNickel * 5 + TBPenny) / 100;
                 // The row is always CashType 'IN', from register 0 to register 1. Date and time
                 // are stored as separate text fields in MM/dd/yyyy and HH:mm:ss. The Total column
-                // gets the raw display text, not RegisterAmt.
+                // gets RegisterAmt, the sum of the stored counts at face value.
                 string cashInSeries = "INSERT INTO EmpCashInOut (Date,Time,EmpID,CashType,FromRegister,ToRegister,Hundred,Fifty,Twenty,Ten,Five,One,Half,Quater,Dime,Nickel,Penny,Total) " +
                                       "VALUES ('" + DateTime.Now.ToString("MM/dd/yyyy") + "','" + DateTime.Now.ToString("HH:mm:ss") + "','" + empid + "','IN','" + 0 + "','" + 1 + "','" +
-                                               TBHundred + "','" + TBFifty + "','" + TBTwenty + "','" + TBTen + "','" + TBFive + "','" + TBOne + "','" + TBHalf + "','" + TBQuater + "','" + TBDime + "','" + TBNickel + "','" + TBPenny + "','" + txtEndOfDay.Text + "')";
+                                               TBHundred + "','" + TBFifty + "','" + TBTwenty + "','" + TBTen + "','" + TBFive + "','" + TBOne + "','" + TBHalf + "','" + TBQuater + "','" + TBDime + "','" + TBNickel + "','" + TBPenny + "','" + RegisterAmt + "')";
                 int CashInResponse = SQLCEHelper.InsertRecord(cashInSeries);
                 // A non-positive result means the count row was not written; the totals are then
                 // left untouched and the form stays open.

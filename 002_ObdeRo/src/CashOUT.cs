@@ -84,17 +84,17 @@ namespace ObdeRo
 
         private void InsertCashOut()
         {
+            int CIResult = 0;
             try
             {
                 // An empty EmpID is stored as 0 instead of failing the conversion.
                 int EmpID = SessionVariables.EmpID.ToString() == "" ? 0 : Convert.ToInt32(SessionVariables.EmpID.ToString());
                 int ShiftID = 0, CashOutID = 0;
-                // CashOutAmout is parsed again from the text box, not taken from the value checked
-                // in btnStartOfDay_Click. The two agree only because nothing changes the box
-                // between the calls.
+                // CashOutAmout is parsed from the text box here and then recomputed below from the
+                // denomination counts, so a count still in typing mode is included.
                 decimal CashOutAmout = Convert.ToDecimal(txtEndOfDay.Text.Trim()), ShiftCashOut = 0, EmpCashOut = 0;
                 // An empty count box counts as zero. Any other non-numeric text throws, and the
-                // empty catch below swallows it, so nothing is saved and no message is shown.
+                // catch below shows its message, so nothing is saved.
                 decimal Hundred = TBCount_100.Text == "" ? 0 : Convert.ToDecimal(TBCount_100.Text);
                 decimal Fifty = TBCount_50.Text == "" ? 0 : Convert.ToDecimal(TBCount_50.Text);
                 decimal Twenty = TBCount_20.Text == "" ? 0 : Convert.ToDecimal(TBCount_20.Text);
@@ -107,12 +107,12 @@ namespace ObdeRo
                 decimal Dime = TBCount_Dime.Text == "" ? 0 : Convert.ToDecimal(TBCount_Dime.Text);
                 decimal Nickel = TBCount_Nickle.Text == "" ? 0 : Convert.ToDecimal(TBCount_Nickle.Text);
                 decimal Penny = TBCount_Penny.Text == "" ? 0 : Convert.ToDecimal(TBCount_Penny.Text);
+                CashOutAmout = Hundred * 100 + Fifty * 50 + Twenty * 20 + Ten * 10 + Five * 5 + One + (Quater * 25 + Dime * 10 + Nickel * 5 + Penny) / 100;
                 // One row is written per save, with CashType 'OUT', FromRegister 0 and ToRegister
                 // 1. Date and time are stored as separate strings in MM/dd/yyyy and HH:mm:ss form.
-                // Total is the raw text of txtEndOfDay rather than CashOutAmout, so it keeps
-                // whatever formatting the counter handlers gave it.
-                string CIQry = "INSERT INTO EmpCashInOut (Date,Time,EmpID,CashType,FromRegister,ToRegister,Hundred,Fifty,Twenty,Ten,Five,One,Half,Quater,Dime,Nickel,Penny,Total) VALUES ('" + DateTime.Now.ToString("MM/dd/yyyy") + "','" + DateTime.Now.ToString("HH:mm:ss") + "','" + EmpID + "','OUT','" + 0 + "','" + 1 + "','" + Hundred + "','" + Fifty + "','" + Twenty + "','" + Ten + "','" + Five + "','" + One + "','" + Half + "','" + Quater + "','" + Dime + "','" + Nickel + "','" + Penny + "','" + txtEndOfDay.Text + "')";
-                int CIResult = SQLCEHelper.InsertRecord(CIQry);
+                // Total is CashOutAmout, the sum of the stored counts at face value.
+                string CIQry = "INSERT INTO EmpCashInOut (Date,Time,EmpID,CashType,FromRegister,ToRegister,Hundred,Fifty,Twenty,Ten,Five,One,Half,Quater,Dime,Nickel,Penny,Total) VALUES ('" + DateTime.Now.ToString("MM/dd/yyyy") + "','" + DateTime.Now.ToString("HH:mm:ss") + "','" + EmpID + "','OUT','" + 0 + "','" + 1 + "','" + Hundred + "','" + Fifty + "','" + Twenty + "','" + Ten + "','" + Five + "','" + One + "','" + Half + "','" + Quater + "','" + Dime + "','" + Nickel + "','" + Penny + "','" + CashOutAmout + "')";
+                CIResult = SQLCEHelper.InsertRecord(CIQry);
                 // The shift and employee totals are touched only after the EmpCashInOut row is
                 // inserted. If the insert reports zero rows, nothing else is written and the form
                 // stays open.
@@ -168,6 +168,9 @@ namespace ObdeRo
             }
             catch (Exception ex)
             {
+                AlnorexGlobleMth.ShowAlertBox("Error", ex.Message);
+                if (CIResult > 0)
+                    this.Close();
             }
         }
 
