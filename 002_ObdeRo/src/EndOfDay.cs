@@ -930,14 +930,14 @@ namespace ObdeRo
         }
         private Stream CreateStream(string name, string fileNameExtension, Encoding encoding, string mimeType, bool willSeek)
         {
-            Stream stream = new FileStream ("Files\\"+ name + DateTime.Now.Millisecond + "." + fileNameExtension, FileMode.Create);
+            Stream stream = new FileStream ("Files\\"+ name + Guid.NewGuid().ToString("N") + "." + fileNameExtension, FileMode.Create);
             streams.Add(stream);
             return stream;
         }
         private void PrintPage(object sender, PrintPageEventArgs ev)
         {
-            Metafile pageImage = new Metafile(streams[pageIndex]);
-            ev.Graphics.DrawImage(pageImage, ev.PageBounds);
+            using (Metafile pageImage = new Metafile(streams[pageIndex]))
+                ev.Graphics.DrawImage(pageImage, ev.PageBounds);
             pageIndex++;
             ev.HasMorePages = pageIndex < streams.Count;
         }
@@ -949,6 +949,8 @@ namespace ObdeRo
             PrintDocument printDoc = new PrintDocument();
             printDoc.PrintPage += new PrintPageEventHandler(PrintPage);
             printDoc.Print();
+            foreach (Stream s in streams)
+                s.Close();
         }
         #endregion
         private void EndOfDay_Load(object sender, EventArgs e)

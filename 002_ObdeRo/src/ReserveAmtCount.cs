@@ -972,7 +972,7 @@ namespace ObdeRo
         private Stream CreateStream(string name, string fileNameExtension, Encoding encoding,
        string mimeType, bool willSeek)
         {
-            Stream stream = new FileStream("Files\\" + name + DateTime.Now.Millisecond + "." +
+            Stream stream = new FileStream("Files\\" + name + Guid.NewGuid().ToString("N") + "." +
                 fileNameExtension, FileMode.Create);
             streams.Add(stream);
             return stream;
@@ -985,8 +985,8 @@ namespace ObdeRo
         /// <param name="ev"></param>
         private void PrintPage(object sender, PrintPageEventArgs ev)
         {
-            Metafile pageImage = new Metafile(streams[pageIndex]);
-            ev.Graphics.DrawImage(pageImage, ev.PageBounds);
+            using (Metafile pageImage = new Metafile(streams[pageIndex]))
+                ev.Graphics.DrawImage(pageImage, ev.PageBounds);
 
             pageIndex++;
             ev.HasMorePages = (pageIndex < streams.Count);
@@ -1002,6 +1002,8 @@ namespace ObdeRo
             PrintDocument printDoc = new PrintDocument();
             printDoc.PrintPage += new PrintPageEventHandler(PrintPage);
             printDoc.Print();
+            foreach (Stream s in streams)
+                s.Close();
 
         }
 

@@ -1092,7 +1092,7 @@ namespace ObdeRo
 
         private Stream CreateStream(string name, string fileNameExtension, Encoding encoding, string mimeType, bool willSeek)
         {
-            Stream stream = new FileStream("Files\\" + name + DateTime.Now.Millisecond + "." + fileNameExtension, FileMode.Create);
+            Stream stream = new FileStream("Files\\" + name + Guid.NewGuid().ToString("N") + "." + fileNameExtension, FileMode.Create);
             streams.Add(stream);
             return stream;
         }
@@ -1101,8 +1101,8 @@ namespace ObdeRo
 
         private void PrintPage(object sender, PrintPageEventArgs ev)
         {
-            Metafile pageImage = new Metafile(streams[pageIndex]);
-            ev.Graphics.DrawImage(pageImage, ev.PageBounds);
+            using (Metafile pageImage = new Metafile(streams[pageIndex]))
+                ev.Graphics.DrawImage(pageImage, ev.PageBounds);
 
             pageIndex++;
             ev.HasMorePages = (pageIndex < streams.Count);
@@ -1116,6 +1116,8 @@ namespace ObdeRo
             PrintDocument printDoc = new PrintDocument();
             printDoc.PrintPage += new PrintPageEventHandler(PrintPage);
             printDoc.Print();
+            foreach (Stream s in streams)
+                s.Close();
         }
         int pageIndex = 0;
 

@@ -1005,10 +1005,10 @@ namespace ObdeRo
 
         private Stream CreateStream(string name, string fileNameExtension, Encoding encoding, string mimeType, bool willSeek)
         {
-            // Each page is written to a file under Files, named from the page name plus the
-            // current millisecond. FileMode.Create overwrites any file with the same name. The
-            // Files folder must already exist, relative to the working directory.
-            Stream stream = new FileStream("Files\\" + name + DateTime.Now.Millisecond + "." + fileNameExtension, FileMode.Create);
+            // Each page is written to a file under Files, named from the page name plus a new
+            // GUID, so each page gets its own file. The Files folder must already exist,
+            // relative to the working directory.
+            Stream stream = new FileStream("Files\\" + name + Guid.NewGuid().ToString("N") + "." + fileNameExtension, FileMode.Create);
             streams.Add(stream);
             return stream;
         }
@@ -1018,8 +1018,8 @@ namespace ObdeRo
         {
             // Each call draws one rendered page scaled to the full page bounds. Printing continues
             // while there are pages left.
-            Metafile pageImage = new Metafile(streams[pageIndex]);
-            ev.Graphics.DrawImage(pageImage, ev.PageBounds);
+            using (Metafile pageImage = new Metafile(streams[pageIndex]))
+                ev.Graphics.DrawImage(pageImage, ev.PageBounds);
             pageIndex++;
             ev.HasMorePages = (pageIndex < streams.Count);
         }
@@ -1035,6 +1035,8 @@ namespace ObdeRo
             printDoc.PrintPage += new PrintPageEventHandler(PrintPage);
 
             printDoc.Print();
+            foreach (Stream s in streams)
+                s.Close();
         }
 
         /// <summary>

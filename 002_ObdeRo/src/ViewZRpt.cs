@@ -885,12 +885,11 @@ namespace ObdeRo
 
         /// <summary>
         /// Writes each page to the Files folder under the working directory, which must already
-        /// exist. The millisecond suffix varies the name. FileMode.Create overwrites a same-named
-        /// file.
+        /// exist. The GUID suffix gives each page its own file.
         /// </summary>
         private Stream CreateStream(string name, string fileNameExtension, Encoding encoding, string mimeType, bool willSeek)
         {
-            Stream stream = new FileStream("Files\\" + name + DateTime.Now.Millisecond + "." + fileNameExtension, FileMode.Create);
+            Stream stream = new FileStream("Files\\" + name + Guid.NewGuid().ToString("N") + "." + fileNameExtension, FileMode.Create);
             streams.Add(stream);
             return stream;
         }

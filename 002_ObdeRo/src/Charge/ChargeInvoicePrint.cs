@@ -461,17 +461,19 @@ namespace ObdeRo.Charge
 
         private Stream CreateStream(string name, string fileNameExtension, Encoding encoding, string mimeType, bool willSeek)
         {
-            // The name joins the report's stream name with the current millisecond (0-999). A
-            // "Files" folder must already exist under the working directory.
-            Stream stream = new FileStream("Files\\"+name + DateTime.Now.Millisecond+"." + fileNameExtension, FileMode.Create);
+            // The name joins the report's stream name with a new GUID, so each stream gets its own
+            // file. A "Files" folder must already exist under the working directory.
+            Stream stream = new FileStream("Files\\"+name + Guid.NewGuid().ToString("N")+"." + fileNameExtension, FileMode.Create);
             streams.Add(stream);
             return stream;
         }
 
         private void PrintPage(object sender, PrintPageEventArgs ev)
         {
-            Metafile pageImage = new Metafile(streams[pageIndex]);
-            ev.Graphics.DrawImage(pageImage, ev.PageBounds);
+            using (Metafile pageImage = new Metafile(streams[pageIndex]))
+            {
+                ev.Graphics.DrawImage(pageImage, ev.PageBounds);
+            }
             pageIndex++;
             // Printing stops once every stream has been drawn. With 2 pages: after the first,
             // pageIndex is 1 and 1 < 2 asks for more; after the second, 2 < 2 ends the job.
@@ -486,9 +488,21 @@ namespace ObdeRo.Charge
                 return;
             }
 
-            PrintDocument printDocument = new PrintDocument();
-            printDocument.PrintPage += new PrintPageEventHandler(PrintPage);
-            printDocument.Print();
+            try
+            {
+                using (PrintDocument printDocument = new PrintDocument())
+                {
+                    printDocument.PrintPage += new PrintPageEventHandler(PrintPage);
+                    printDocument.Print();
+                }
+            }
+            finally
+            {
+                foreach (Stream stream in streams)
+                {
+                    stream.Dispose();
+                }
+            }
         }
         #endregion
     }

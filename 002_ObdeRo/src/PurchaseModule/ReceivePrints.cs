@@ -354,13 +354,13 @@ namespace ObdeRo.PurchaseModule
         }
 
         /// <summary>
-        /// File names combine the page name with the current millisecond (0 to 999) in a relative
-        /// Files folder, which must exist; FileMode.Create overwrites any file with the same name.
+        /// File names combine the page name with a new GUID in a relative Files folder, which must
+        /// exist, so each page gets its own file.
         /// </summary>
         private Stream CreateStream(string name, string fileNameExtension, Encoding encoding,
            string mimeType, bool willSeek)
         {
-            Stream stream = new FileStream("Files\\" + name + DateTime.Now.Millisecond + "." + fileNameExtension, FileMode.Create);
+            Stream stream = new FileStream("Files\\" + name + Guid.NewGuid().ToString("N") + "." + fileNameExtension, FileMode.Create);
             streams.Add(stream);
             return stream;
         }
@@ -371,11 +371,9 @@ namespace ObdeRo.PurchaseModule
         /// </summary>
         private void PrintPage(object sender, PrintPageEventArgs ev)
         {
-            Metafile pageImage = new
-               Metafile(streams[pageIndex]);
-
             // Draw the report content
-            ev.Graphics.DrawImage(pageImage, ev.PageBounds);
+            using (Metafile pageImage = new Metafile(streams[pageIndex]))
+                ev.Graphics.DrawImage(pageImage, ev.PageBounds);
 
             // Prepare for the next page. Make sure we haven't hit the end.
             pageIndex++;
@@ -393,6 +391,8 @@ namespace ObdeRo.PurchaseModule
             PrintDocument printDoc = new PrintDocument();
             printDoc.PrintPage += new PrintPageEventHandler(PrintPage);
             printDoc.Print();
+            foreach (Stream s in streams)
+                s.Close();
         }
         #endregion
 

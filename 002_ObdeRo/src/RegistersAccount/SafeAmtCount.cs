@@ -858,12 +858,12 @@ namespace ObdeRo.RegistersAccount
         IList<Stream> streams;
         /// <summary>
         /// Each page is written to a file in the Files folder relative to the working directory;
-        /// that folder must exist. The millisecond suffix keeps names from colliding between runs.
+        /// that folder must exist. The GUID suffix keeps names from colliding.
         /// </summary>
         Stream CreateStream(string name, string fileNameExtension, Encoding encoding,
             string mimeType, bool willSeek)
         {
-            Stream stream = new FileStream("Files\\" + name + DateTime.Now.Millisecond + "." + fileNameExtension, FileMode.Create);
+            Stream stream = new FileStream("Files\\" + name + Guid.NewGuid().ToString("N") + "." + fileNameExtension, FileMode.Create);
             streams.Add(stream);
             return stream;
         }
@@ -875,9 +875,8 @@ namespace ObdeRo.RegistersAccount
         /// </summary>
         private void PrintPage(object sender, PrintPageEventArgs ev)
         {
-            Metafile pageImage = new Metafile(streams[pageIndex]);
-
-            ev.Graphics.DrawImage(pageImage, ev.PageBounds);
+            using (Metafile pageImage = new Metafile(streams[pageIndex]))
+                ev.Graphics.DrawImage(pageImage, ev.PageBounds);
 
             pageIndex++;
             ev.HasMorePages = (pageIndex < streams.Count);
@@ -891,6 +890,8 @@ namespace ObdeRo.RegistersAccount
             PrintDocument printDoc = new PrintDocument();
             printDoc.PrintPage += new PrintPageEventHandler(PrintPage);
             printDoc.Print();
+            foreach (Stream s in streams)
+                s.Close();
         }
 
         /// <summary>
