@@ -97,7 +97,8 @@ namespace ObdeRo.Charge
         private void TBLeaveCash_TextChanged(object sender, EventArgs e)
         {
             // An empty box is skipped, so clearing the field keeps the last shown final change.
-            if (TBLeaveCash.Text != "" && TBLeaveCash.Text != null)
+            decimal ParsedLeave;
+            if (TBLeaveCash.Text != "" && TBLeaveCash.Text != null && decimal.TryParse(TBLeaveCash.Text.Trim(), out ParsedLeave))
             {
                 LBLFinalChange.Text = GetChange().ToString();
             }
@@ -114,14 +115,14 @@ namespace ObdeRo.Charge
             decimal FirstCash = Convert.ToDecimal(LBLChange.Text);
             decimal LaveCa = Convert.ToDecimal(TBLeaveCash.Text.Trim());
 
-            // Leaving exactly the whole change (equal amounts) also lands in the else branch.
-            if (FirstCash > LaveCa)
+            // Leaving exactly the whole change (equal amounts) gives a final change of zero.
+            if (FirstCash >= LaveCa)
                 CalcChange = FirstCash - LaveCa;
            else
             {
                 MessageBox.Show("Leave Cash Amount Grater then Change");
                 // Setting the text re-enters TextChanged; with 0 the recursion ends in the first
-                // branch unless the change itself is zero or less.
+                // branch unless the change itself is less than zero.
                 TBLeaveCash.Text = "0";
                 CalcChange = Convert.ToDecimal(LBLChange.Text);
             }
