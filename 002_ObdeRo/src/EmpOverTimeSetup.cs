@@ -110,16 +110,17 @@ namespace ObdeRo
                     string SelectedEmpId = DGVLoggedEmp.Rows[j].Cells[0].Value.ToString();
                     if (Convert.ToBoolean(cell.Value))
                     {
-                        // The in-memory OT flag is set before the database update, so it changes
-                        // even when the UPDATE touches no row.
-                        ObdeRo.App_Code.LoggedEmp.UpdateOTStatus(SelectedEmpId);
+                        // The in-memory OT flag is set only after the database update changes a row.
 
                         // true concatenates as "True", the same text the load filter excludes.
                         string UpdateQuery = "UPDATE EmployeeRegister set OT='" + true + "' WHERE ShiftID='" + SqlText(ShiftRegisterID) + "' AND EmpID='" + SqlText(SelectedEmpId) + "'";
                         int records2 = ObdeRo.App_Code.SQLCEHelper.UpdateRecord(UpdateQuery);
                         // records counts only rows the database actually changed, not rows ticked.
                         if (records2 > 0)
+                        {
                          records++;
+                         ObdeRo.App_Code.LoggedEmp.UpdateOTStatus(SelectedEmpId);
+                        }
                     }
                 }
                 MessageBox.Show(records + " Employee / Cashier Records Set For Overtime.");
@@ -128,7 +129,9 @@ namespace ObdeRo
                 this.Close();
             }
             catch (Exception ex)
-            { }
+            {
+                MessageBox.Show(ex.Message);
+            }
         }
 
         // doubles single quotes so a value stays inside its SQL string literal
