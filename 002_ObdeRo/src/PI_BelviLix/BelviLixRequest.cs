@@ -225,9 +225,9 @@ namespace ObdeRo.PI_BelviLix
             CKSS.LoadStandardSettings(Request);
             CKDS.LoadDeviceSettings(Request, "USB");
 
-            // The command here is "cc:balance" with the amount and card-entry mode set the same
+            // The command here is "ebtfs:balance" with the amount and card-entry mode set the same
             // way as the food-stamp calls.
-            Request.xCommand = "cc:balance";
+            Request.xCommand = "ebtfs:balance";
             Request.xAmount = Convert.ToDecimal(CKTD.Amount);
             Request.EnableDeviceInsertSwipeTap = true; //The device will always be set to Insert/Swipe/Tap Mode
 
