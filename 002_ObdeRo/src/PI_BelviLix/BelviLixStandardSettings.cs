@@ -81,9 +81,12 @@ namespace ObdeRo.PI_BelviLix
 
             if (dt.Rows.Count > 0)
             {
-                // Only these fields come from the row; the form size, timeout, exit, signature,
-                // keyed-entry and welcome-screen fields keep their default values of zero or false
-                // when a row exists.
+                // Only these fields come from the row; the form size and timeout take the fixed
+                // defaults, and the exit, signature, keyed-entry and welcome-screen fields keep
+                // their default values of false when a row exists.
+                FormHeight = 423;
+                FormWidth = 400;
+                FormTimeout = 1200;
                 xDBA = dt.Rows[0]["MerchantDBA"].ToString();
                 xKey = dt.Rows[0]["xKey"].ToString();
                 xVersion = dt.Rows[0]["xVersion"].ToString();
