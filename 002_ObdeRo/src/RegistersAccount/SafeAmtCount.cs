@@ -748,8 +748,8 @@ namespace ObdeRo.RegistersAccount
             }
         }
         /// <summary>
-        /// Reads the first SafeCount row stored under today's date in the same MM/dd/yyyy form used
-        /// by the insert. When several counts were saved today, row order decides which one is
+        /// Reads the latest SafeCount row stored under today's date in the same MM/dd/yyyy form used
+        /// by the insert. When several counts were saved today, the last one saved is
         /// printed.
         /// </summary>
         private RegisterReceiptDataSet GetSafeDetails()
@@ -758,7 +758,7 @@ namespace ObdeRo.RegistersAccount
             {
 
                 DataTable dtSafe = ds.Tables["DTREGISTER"];
-                string strSql = "SELECT * FROM SafeCount WHERE Date LIKE '" + DateTime.Now.ToString("MM/dd/yyyy") + "'";
+                string strSql = "SELECT * FROM SafeCount WHERE Date LIKE '" + DateTime.Now.ToString("MM/dd/yyyy") + "' ORDER BY ID DESC";
                 DataTable dt = SQLCEHelper.GetDTRecord(strSql);
                 if (dt.Rows.Count > 0)
                 {
