@@ -105,13 +105,13 @@ namespace ObdeRo
                     if (ReturnValueStartOfDayStatus > 0)
                     {
                         //Insert Into End Of Day
-                        string strInsert = "INSERT INTO EndOfDay (Date,DateTime,EmpID,Hundred,Fifty,Twenty,Ten,Five,One,Half,Quater,Dime,Nickel,Penny,Total,Deposit,Register,SODID) VALUES ('" + DateTime.Now.ToString("MM/dd/yyyy") + "','" + DateTime.Now.ToString("dddd, dd MMMM yyyy HH:mm:ss") + "','" + CurentLoggingEmp + "','" + Cash100Count + "','" + Cash50Count + "','" + Cash20Count + "','" + Cash10Count + "','" + Cash5Count + "','" + Cash1Count + "','" + CurrCashHalfCount + "','" + CashQuarterCount + "','" + CashDimeCount + "','" + CashNickleCount + "','" + CashPennyCount + "','" + txtEndOfDay.Text + "','" + TBDeposit.Text + "','" + TBRegister.Text + "','" + ID + "')";
+                        string strInsert = "INSERT INTO EndOfDay (Date,DateTime,EmpID,Hundred,Fifty,Twenty,Ten,Five,One,Half,Quater,Dime,Nickel,Penny,Total,Deposit,Register,SODID) VALUES ('" + DateTime.Now.ToString("MM/dd/yyyy") + "','" + DateTime.Now.ToString("dddd, dd MMMM yyyy HH:mm:ss") + "','" + CurentLoggingEmp + "','" + Cash100Count + "','" + Cash50Count + "','" + Cash20Count + "','" + Cash10Count + "','" + Cash5Count + "','" + Cash1Count + "','" + CurrCashHalfCount + "','" + CashQuarterCount + "','" + CashDimeCount + "','" + CashNickleCount + "','" + CashPennyCount + "','" + txtEndOfDay.Text.Replace("'", "''") + "','" + TBDeposit.Text.Replace("'", "''") + "','" + TBRegister.Text.Replace("'", "''") + "','" + ID + "')";
                         int ReturnValue = SQLCEHelper.InsertRecord(strInsert);
                         if (ReturnValue > 0)
                         {
                             //Insert Close Cash Details
                             int CloseCashDetailID = 0;
-                            string strInsertCashDetails = "INSERT INTO ShiftCashDetails (Type,Hundred,Fifty,Twenty,Ten,Five,One,Half,Quater,Dime,Nickel,Penny,Total) VALUES ('Close','" + Cash100Count + "','" + Cash50Count + "','" + Cash20Count + "','" + Cash10Count + "','" + Cash5Count + "','" + Cash1Count + "','" + CurrCashHalfCount + "','" + CashQuarterCount + "','" + CashDimeCount + "','" + CashNickleCount + "','" + CashPennyCount + "','" + txtEndOfDay.Text + "')";
+                            string strInsertCashDetails = "INSERT INTO ShiftCashDetails (Type,Hundred,Fifty,Twenty,Ten,Five,One,Half,Quater,Dime,Nickel,Penny,Total) VALUES ('Close','" + Cash100Count + "','" + Cash50Count + "','" + Cash20Count + "','" + Cash10Count + "','" + Cash5Count + "','" + Cash1Count + "','" + CurrCashHalfCount + "','" + CashQuarterCount + "','" + CashDimeCount + "','" + CashNickleCount + "','" + CashPennyCount + "','" + txtEndOfDay.Text.Replace("'", "''") + "')";
                             int ReturnValueCashDetails = SQLCEHelper.InsertRecord(strInsertCashDetails);
                             if (ReturnValueCashDetails > 0)
                             {

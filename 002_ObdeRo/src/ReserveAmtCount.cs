@@ -1078,7 +1078,7 @@ namespace ObdeRo
                 decimal Penny = (TBCount_Penny.Text == "" ? 0 : Convert.ToDecimal(TBCount_Penny.Text));
 
                 string qry = "INSERT INTO ReserveCount (Date,Time,EmpID,Hundred,Fifty,Twenty,Ten,Five,One,Half,Quater,Dime,Nickel,Penny,Total) " +
-                                          "VALUES ('" + DateTime.Now.ToString("MM/dd/yyyy") + "','" + DateTime.Now.ToString("HH:mm:ss") + "','" + EmpId + "','" + Hundred + "','" + Fifty + "','" + Twenty + "','" + Ten + "','" + Five + "','" + One + "','" + Half + "','" + Quater + "','" + Dime + "','" + Nickle + "','" + Penny + "','" + txtEndOfDay.Text + "')";
+                                          "VALUES ('" + DateTime.Now.ToString("MM/dd/yyyy") + "','" + DateTime.Now.ToString("HH:mm:ss") + "','" + EmpId + "','" + Hundred + "','" + Fifty + "','" + Twenty + "','" + Ten + "','" + Five + "','" + One + "','" + Half + "','" + Quater + "','" + Dime + "','" + Nickle + "','" + Penny + "','" + txtEndOfDay.Text.Replace("'", "''") + "')";
                 i = SQLCEHelper.InsertRecord(qry);
                 return i;
             }
