@@ -36,15 +36,15 @@ namespace ObdeRo
                         // An empty count box means a count of zero, so the press changes neither
                         // total nor the count.
                         CurrCounterOut = TBCountOut_100.Text == "" ? 0 : Convert.ToInt32(TBCountOut_100.Text);
-                        // Each total moves only when it is above zero and the count is above zero.
+                        // Both totals move only when the outgoing total is above zero and the count is above zero.
                         // With outgoing 100, updated 500 and count 2, one press gives 0, 600 and
                         // 1.
-                        if (TotalCashInHandOut > 0 && CurrCounterOut > 0) TotalCashInHandOut = TotalCashInHandOut - 100;
-                        // This check is separate from the one above, so once the outgoing total
-                        // has reached zero the updated total still rises while the count stays
-                        // positive, and the two no longer move together.
-                        if (TotalCashInHandFullOut > 0 && CurrCounterOut > 0)
+                        if (TotalCashInHandOut > 0 && CurrCounterOut > 0)
+                        {
+                            TotalCashInHandOut = TotalCashInHandOut - 100;
+                            // The updated total rises in the same step, so the two always move together.
                             TotalCashInHandFullOut = TotalCashInHandFullOut + 100;
+                        }
                         // The count never goes below zero; at zero the press only rewrites the
                         // three boxes with their parsed values.
                         if (CurrCounterOut > 0) CurrCounterOut--;
@@ -56,9 +56,11 @@ namespace ObdeRo
                         break;
                     case "BtnDecreaseOut_50":
                         CurrCounterOut = TBCountOut_50.Text == "" ? 0 : Convert.ToInt32(TBCountOut_50.Text);
-                        if (TotalCashInHandOut > 0 && CurrCounterOut > 0) TotalCashInHandOut = TotalCashInHandOut - 50;
-                        if (TotalCashInHandFullOut > 0 && CurrCounterOut > 0)
+                        if (TotalCashInHandOut > 0 && CurrCounterOut > 0)
+                        {
+                            TotalCashInHandOut = TotalCashInHandOut - 50;
                             TotalCashInHandFullOut = TotalCashInHandFullOut + 50;
+                        }
                         if (CurrCounterOut > 0) CurrCounterOut--;
                         TBCountOut_50.Text = CurrCounterOut.ToString();
                         TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -66,9 +68,11 @@ namespace ObdeRo
                         break;
                     case "BtnDecreaseOut_20":
                         CurrCounterOut = TBCountOut_20.Text == "" ? 0 : Convert.ToInt32(TBCountOut_20.Text);
-                        if (TotalCashInHandOut > 0 && CurrCounterOut > 0) TotalCashInHandOut = TotalCashInHandOut - 20;
-                        if (TotalCashInHandFullOut > 0 && CurrCounterOut > 0)
+                        if (TotalCashInHandOut > 0 && CurrCounterOut > 0)
+                        {
+                            TotalCashInHandOut = TotalCashInHandOut - 20;
                             TotalCashInHandFullOut = TotalCashInHandFullOut + 20;
+                        }
                         if (CurrCounterOut > 0) CurrCounterOut--;
                         TBCountOut_20.Text = CurrCounterOut.ToString();
                         TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -76,9 +80,11 @@ namespace ObdeRo
                         break;
                     case "BtnDecreaseOut_10":
                         CurrCounterOut = TBCountOut_10.Text == "" ? 0 : Convert.ToInt32(TBCountOut_10.Text);
-                        if (TotalCashInHandOut > 0 && CurrCounterOut > 0) TotalCashInHandOut = TotalCashInHandOut - 10;
-                        if (TotalCashInHandFullOut > 0 && CurrCounterOut > 0)
+                        if (TotalCashInHandOut > 0 && CurrCounterOut > 0)
+                        {
+                            TotalCashInHandOut = TotalCashInHandOut - 10;
                             TotalCashInHandFullOut = TotalCashInHandFullOut + 10;
+                        }
                         if (CurrCounterOut > 0) CurrCounterOut--;
                         TBCountOut_10.Text = CurrCounterOut.ToString();
                         TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -86,9 +92,11 @@ namespace ObdeRo
                         break;
                     case "BtnDecreaseOut_5":
                         CurrCounterOut = TBCountOut_5.Text == "" ? 0 : Convert.ToInt32(TBCountOut_5.Text);
-                        if (TotalCashInHandOut > 0 && CurrCounterOut > 0) TotalCashInHandOut = TotalCashInHandOut - 5;
-                        if (TotalCashInHandFullOut > 0 && CurrCounterOut > 0)
+                        if (TotalCashInHandOut > 0 && CurrCounterOut > 0)
+                        {
+                            TotalCashInHandOut = TotalCashInHandOut - 5;
                             TotalCashInHandFullOut = TotalCashInHandFullOut + 5;
+                        }
                         if (CurrCounterOut > 0) CurrCounterOut--;
                         TBCountOut_5.Text = CurrCounterOut.ToString();
                         TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -96,9 +104,11 @@ namespace ObdeRo
                         break;
                     case "BtnDecreaseOut_1":
                         CurrCounterOut = TBCountOut_1.Text == "" ? 0 : Convert.ToInt32(TBCountOut_1.Text);
-                        if (TotalCashInHandOut > 0 && CurrCounterOut > 0) TotalCashInHandOut = TotalCashInHandOut - 1;
-                        if (TotalCashInHandFullOut > 0 && CurrCounterOut > 0)
+                        if (TotalCashInHandOut > 0 && CurrCounterOut > 0)
+                        {
+                            TotalCashInHandOut = TotalCashInHandOut - 1;
                             TotalCashInHandFullOut = TotalCashInHandFullOut + 1;
+                        }
                         if (CurrCounterOut > 0) CurrCounterOut--;
                         TBCountOut_1.Text = CurrCounterOut.ToString();
                         TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -114,9 +124,10 @@ namespace ObdeRo
                         // subtracting 0.25 drives the outgoing total negative. The guard compares
                         // against zero, not against the coin's value.
                         if (TotalCashInHandOut > 0 && CurrCounterOut > 0)
+                        {
                             TotalCashInHandOut = TotalCashInHandOut - 0.25;
-                        if (TotalCashInHandFullOut > 0 && CurrCounterOut > 0)
                             TotalCashInHandFullOut = TotalCashInHandFullOut + 0.25;
+                        }
                         if (CurrCounterOut > 0) CurrCounterOut--;
                         TBCountOut_Quarter.Text = CurrCounterOut.ToString();
                         TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -124,9 +135,11 @@ namespace ObdeRo
                         break;
                     case "BtnDecreaseOut_Dime":
                         CurrCounterOut = TBCountOut_Dime.Text == "" ? 0 : Convert.ToInt32(TBCountOut_Dime.Text);
-                        if (TotalCashInHandOut > 0 && CurrCounterOut > 0) TotalCashInHandOut = TotalCashInHandOut - 0.1;
-                        if (TotalCashInHandFullOut > 0 && CurrCounterOut > 0)
+                        if (TotalCashInHandOut > 0 && CurrCounterOut > 0)
+                        {
+                            TotalCashInHandOut = TotalCashInHandOut - 0.1;
                             TotalCashInHandFullOut = TotalCashInHandFullOut + 0.1;
+                        }
                         if (CurrCounterOut > 0) CurrCounterOut--;
                         TBCountOut_Dime.Text = CurrCounterOut.ToString();
                         TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -135,9 +148,10 @@ namespace ObdeRo
                     case "BtnDecreaseOut_Nickel":
                         CurrCounterOut = TBCountOut_Nickel.Text == "" ? 0 : Convert.ToInt32(TBCountOut_Nickel.Text);
                         if (TotalCashInHandOut > 0 && CurrCounterOut > 0)
+                        {
                             TotalCashInHandOut = TotalCashInHandOut - 0.05;
-                        if (TotalCashInHandFullOut > 0 && CurrCounterOut > 0)
                             TotalCashInHandFullOut = TotalCashInHandFullOut + 0.05;
+                        }
                         if (CurrCounterOut > 0) CurrCounterOut--;
                         TBCountOut_Nickel.Text = CurrCounterOut.ToString();
                         TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -146,9 +160,10 @@ namespace ObdeRo
                     case "BtnDecreaseOut_Penny":
                         CurrCounterOut = TBCountOut_Penny.Text == "" ? 0 : Convert.ToInt32(TBCountOut_Penny.Text);
                         if (TotalCashInHandOut > 0 && CurrCounterOut > 0)
+                        {
                             TotalCashInHandOut = TotalCashInHandOut - 0.01;
-                        if (TotalCashInHandFullOut > 0 && CurrCounterOut > 0)
                             TotalCashInHandFullOut = TotalCashInHandFullOut + 0.01;
+                        }
                         if (CurrCounterOut > 0) CurrCounterOut--;
                         TBCountOut_Penny.Text = CurrCounterOut.ToString();
                         TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
