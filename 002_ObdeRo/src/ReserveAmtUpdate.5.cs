@@ -544,7 +544,14 @@ namespace ObdeRo
         {
             if (TBUpdationReason.Text.Trim() != "")
             {
-                InsertReserveUpdation();
+                try
+                {
+                    InsertReserveUpdation();
+                }
+                catch (Exception)
+                {
+                    return;
+                }
                 ResetInCounter();
                 ResetOutCounter();
                 ResetBasicDatas();
@@ -579,7 +586,11 @@ namespace ObdeRo
                 else
                     MessageBox.Show("Problem in Updating Reserve Amount.....");
             }
-            catch (Exception) { }
+            catch (Exception ex)
+            {
+                AlnorexGlobleMth.ShowAlertBox("Error", ex.Message);
+                throw;
+            }
         }
     }
 }
