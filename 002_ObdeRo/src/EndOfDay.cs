@@ -211,7 +211,7 @@ namespace ObdeRo
             }
             catch (Exception ex)
             {
-                
+                AlnorexGlobleMth.ShowAlertBox("Error", ex.Message);
             }
         }
         private void Counter_Increament(object sender, EventArgs e)

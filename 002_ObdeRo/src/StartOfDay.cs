@@ -112,8 +112,8 @@ namespace ObdeRo
                 // An empty EmpID string is stored as employee 0.
                 int EmpId = SessionVariables.EmpID.ToString() == "" ? 0 : Convert.ToInt32(SessionVariables.EmpID.ToString());
  
-                // An empty count box counts as 0. Any other non-numeric text throws, and the empty
-                // catch hides it, so nothing is written.
+                // An empty count box counts as 0. Any other non-numeric text throws, and the catch
+                // shows it as an alert, so nothing is written.
                 decimal H_100 = TBCount_100.Text == "" ? 0 : Convert.ToDecimal(TBCount_100.Text);
                 decimal H_50 = TBCount_50.Text == "" ? 0 : Convert.ToDecimal(TBCount_50.Text);
                 decimal H_20 = TBCount_20.Text == "" ? 0 : Convert.ToDecimal(TBCount_20.Text);
@@ -222,6 +222,7 @@ namespace ObdeRo
             }
             catch (Exception ex)
             {
+                AlnorexGlobleMth.ShowAlertBox("Error", ex.Message);
             }
         }
 
