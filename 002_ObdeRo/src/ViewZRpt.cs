@@ -874,6 +874,9 @@ namespace ObdeRo
         private void Export(LocalReport report)
         {
             string deviceInfo = "<DeviceInfo>" + "  <OutputFormat>EMF</OutputFormat>" + "  <PageWidth>3.5in</PageWidth>" + "  <PageHeight>11in</PageHeight>" + "  <MarginTop>0in</MarginTop>" + "  <MarginLeft>0in</MarginLeft>" + "  <MarginRight>0in</MarginRight>" + "  <MarginBottom>0in</MarginBottom>" + "</DeviceInfo>";
+            if (streams != null)
+                foreach (Stream s in streams)
+                    s.Close();
             streams = new List<Stream>();
             Warning[] warnings;
             report.Render("Image", deviceInfo, CreateStream, out warnings);
@@ -916,6 +919,9 @@ namespace ObdeRo
 
             printDoc.PrintPage += new PrintPageEventHandler(PrintPage);
             printDoc.Print();
+            foreach (Stream s in streams)
+                s.Close();
+            streams = null;
         }
 
         private void btnCancel_Click(object sender, EventArgs e)
