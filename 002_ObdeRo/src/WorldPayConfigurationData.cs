@@ -46,9 +46,9 @@ public class WorldPayConfigurationData
         if (dtPayment.Rows.Count > 0)
         {
             PinPadIpAddress = dtPayment.Rows[0]["PinPadIPAddress"].ToString();
-            // Convert.ToInt32 throws on an empty or non-numeric value, and a DBNull column becomes
-            // an empty string here, so a blank port aborts construction.
-            PinPadIpPort = Convert.ToInt32(dtPayment.Rows[0]["PinPadIPPort"].ToString());
+            // A DBNull column becomes an empty string here; an empty or non-numeric port leaves
+            // PinPadIpPort at 0.
+            int.TryParse(dtPayment.Rows[0]["PinPadIPPort"].ToString(), out PinPadIpPort);
             MACAddress = dtPayment.Rows[0]["MACAddress"].ToString();
             IPHostName = dtPayment.Rows[0]["IPHostName"].ToString();
             IpPort = dtPayment.Rows[0]["IPPort"].ToString();
