@@ -105,13 +105,13 @@ namespace ObdeRo
                     if (ReturnValueStartOfDayStatus > 0)
                     {
                         //Insert Into End Of Day
-                        string strInsert = "INSERT INTO EndOfDay (Date,DateTime,EmpID,Hundred,Fifty,Twenty,Ten,Five,One,Half,Quater,Dime,Nickel,Penny,Total,Deposit,Register,SODID) VALUES ('" + DateTime.Now.ToString("MM/dd/yyyy") + "','" + DateTime.Now.ToString("dddd, dd MMMM yyyy HH:mm:ss") + "','" + CurentLoggingEmp + "','" + Cash100Count + "','" + Cash50Count + "','" + Cash20Count + "','" + Cash10Count + "','" + Cash5Count + "','" + Cash1Count + "','" + CurrCashHalfCount + "','" + CashQuarterCount + "','" + CashDimeCount + "','" + CashNickleCount + "','" + CashPennyCount + "','" + txtEndOfDay.Text + "','" + TBDeposit.Text + "','" + TBRegister.Text + "','" + ID + "')";
+                        string strInsert = "INSERT INTO EndOfDay (Date,DateTime,EmpID,Hundred,Fifty,Twenty,Ten,Five,One,Half,Quater,Dime,Nickel,Penny,Total,Deposit,Register,SODID) VALUES ('" + DateTime.Now.ToString("MM/dd/yyyy") + "','" + DateTime.Now.ToString("dddd, dd MMMM yyyy HH:mm:ss") + "','" + CurentLoggingEmp + "','" + Cash100Count + "','" + Cash50Count + "','" + Cash20Count + "','" + Cash10Count + "','" + Cash5Count + "','" + Cash1Count + "','" + CurrCashHalfCount + "','" + CashQuarterCount + "','" + CashDimeCount + "','" + CashNickleCount + "','" + CashPennyCount + "','" + txtEndOfDay.Text.Replace("'", "''") + "','" + TBDeposit.Text.Replace("'", "''") + "','" + TBRegister.Text.Replace("'", "''") + "','" + ID + "')";
                         int ReturnValue = SQLCEHelper.InsertRecord(strInsert);
                         if (ReturnValue > 0)
                         {
                             //Insert Close Cash Details
                             int CloseCashDetailID = 0;
-                            string strInsertCashDetails = "INSERT INTO ShiftCashDetails (Type,Hundred,Fifty,Twenty,Ten,Five,One,Half,Quater,Dime,Nickel,Penny,Total) VALUES ('Close','" + Cash100Count + "','" + Cash50Count + "','" + Cash20Count + "','" + Cash10Count + "','" + Cash5Count + "','" + Cash1Count + "','" + CurrCashHalfCount + "','" + CashQuarterCount + "','" + CashDimeCount + "','" + CashNickleCount + "','" + CashPennyCount + "','" + txtEndOfDay.Text + "')";
+                            string strInsertCashDetails = "INSERT INTO ShiftCashDetails (Type,Hundred,Fifty,Twenty,Ten,Five,One,Half,Quater,Dime,Nickel,Penny,Total) VALUES ('Close','" + Cash100Count + "','" + Cash50Count + "','" + Cash20Count + "','" + Cash10Count + "','" + Cash5Count + "','" + Cash1Count + "','" + CurrCashHalfCount + "','" + CashQuarterCount + "','" + CashDimeCount + "','" + CashNickleCount + "','" + CashPennyCount + "','" + txtEndOfDay.Text.Replace("'", "''") + "')";
                             int ReturnValueCashDetails = SQLCEHelper.InsertRecord(strInsertCashDetails);
                             if (ReturnValueCashDetails > 0)
                             {
@@ -211,7 +211,7 @@ namespace ObdeRo
             }
             catch (Exception ex)
             {
-                
+                AlnorexGlobleMth.ShowAlertBox("Error", ex.Message);
             }
         }
         private void Counter_Increament(object sender, EventArgs e)
@@ -930,14 +930,14 @@ namespace ObdeRo
         }
         private Stream CreateStream(string name, string fileNameExtension, Encoding encoding, string mimeType, bool willSeek)
         {
-            Stream stream = new FileStream ("Files\\"+ name + DateTime.Now.Millisecond + "." + fileNameExtension, FileMode.Create);
+            Stream stream = new FileStream ("Files\\"+ name + Guid.NewGuid().ToString("N") + "." + fileNameExtension, FileMode.Create);
             streams.Add(stream);
             return stream;
         }
         private void PrintPage(object sender, PrintPageEventArgs ev)
         {
-            Metafile pageImage = new Metafile(streams[pageIndex]);
-            ev.Graphics.DrawImage(pageImage, ev.PageBounds);
+            using (Metafile pageImage = new Metafile(streams[pageIndex]))
+                ev.Graphics.DrawImage(pageImage, ev.PageBounds);
             pageIndex++;
             ev.HasMorePages = pageIndex < streams.Count;
         }
@@ -949,6 +949,8 @@ namespace ObdeRo
             PrintDocument printDoc = new PrintDocument();
             printDoc.PrintPage += new PrintPageEventHandler(PrintPage);
             printDoc.Print();
+            foreach (Stream s in streams)
+                s.Close();
         }
         #endregion
         private void EndOfDay_Load(object sender, EventArgs e)

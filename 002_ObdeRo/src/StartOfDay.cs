@@ -112,8 +112,8 @@ namespace ObdeRo
                 // An empty EmpID string is stored as employee 0.
                 int EmpId = SessionVariables.EmpID.ToString() == "" ? 0 : Convert.ToInt32(SessionVariables.EmpID.ToString());
  
-                // An empty count box counts as 0. Any other non-numeric text throws, and the empty
-                // catch hides it, so nothing is written.
+                // An empty count box counts as 0. Any other non-numeric text throws, and the catch
+                // shows it as an alert, so nothing is written.
                 decimal H_100 = TBCount_100.Text == "" ? 0 : Convert.ToDecimal(TBCount_100.Text);
                 decimal H_50 = TBCount_50.Text == "" ? 0 : Convert.ToDecimal(TBCount_50.Text);
                 decimal H_20 = TBCount_20.Text == "" ? 0 : Convert.ToDecimal(TBCount_20.Text);
@@ -222,6 +222,7 @@ namespace ObdeRo
             }
             catch (Exception ex)
             {
+                AlnorexGlobleMth.ShowAlertBox("Error", ex.Message);
             }
         }
 
@@ -1005,10 +1006,10 @@ namespace ObdeRo
 
         private Stream CreateStream(string name, string fileNameExtension, Encoding encoding, string mimeType, bool willSeek)
         {
-            // Each page is written to a file under Files, named from the page name plus the
-            // current millisecond. FileMode.Create overwrites any file with the same name. The
-            // Files folder must already exist, relative to the working directory.
-            Stream stream = new FileStream("Files\\" + name + DateTime.Now.Millisecond + "." + fileNameExtension, FileMode.Create);
+            // Each page is written to a file under Files, named from the page name plus a new
+            // GUID, so each page gets its own file. The Files folder must already exist,
+            // relative to the working directory.
+            Stream stream = new FileStream("Files\\" + name + Guid.NewGuid().ToString("N") + "." + fileNameExtension, FileMode.Create);
             streams.Add(stream);
             return stream;
         }
@@ -1018,8 +1019,8 @@ namespace ObdeRo
         {
             // Each call draws one rendered page scaled to the full page bounds. Printing continues
             // while there are pages left.
-            Metafile pageImage = new Metafile(streams[pageIndex]);
-            ev.Graphics.DrawImage(pageImage, ev.PageBounds);
+            using (Metafile pageImage = new Metafile(streams[pageIndex]))
+                ev.Graphics.DrawImage(pageImage, ev.PageBounds);
             pageIndex++;
             ev.HasMorePages = (pageIndex < streams.Count);
         }
@@ -1035,6 +1036,8 @@ namespace ObdeRo
             printDoc.PrintPage += new PrintPageEventHandler(PrintPage);
 
             printDoc.Print();
+            foreach (Stream s in streams)
+                s.Close();
         }
 
         /// <summary>

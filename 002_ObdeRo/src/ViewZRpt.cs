@@ -874,6 +874,9 @@ namespace ObdeRo
         private void Export(LocalReport report)
         {
             string deviceInfo = "<DeviceInfo>" + "  <OutputFormat>EMF</OutputFormat>" + "  <PageWidth>3.5in</PageWidth>" + "  <PageHeight>11in</PageHeight>" + "  <MarginTop>0in</MarginTop>" + "  <MarginLeft>0in</MarginLeft>" + "  <MarginRight>0in</MarginRight>" + "  <MarginBottom>0in</MarginBottom>" + "</DeviceInfo>";
+            if (streams != null)
+                foreach (Stream s in streams)
+                    s.Close();
             streams = new List<Stream>();
             Warning[] warnings;
             report.Render("Image", deviceInfo, CreateStream, out warnings);
@@ -885,12 +888,11 @@ namespace ObdeRo
 
         /// <summary>
         /// Writes each page to the Files folder under the working directory, which must already
-        /// exist. The millisecond suffix varies the name. FileMode.Create overwrites a same-named
-        /// file.
+        /// exist. The GUID suffix gives each page its own file.
         /// </summary>
         private Stream CreateStream(string name, string fileNameExtension, Encoding encoding, string mimeType, bool willSeek)
         {
-            Stream stream = new FileStream("Files\\" + name + DateTime.Now.Millisecond + "." + fileNameExtension, FileMode.Create);
+            Stream stream = new FileStream("Files\\" + name + Guid.NewGuid().ToString("N") + "." + fileNameExtension, FileMode.Create);
             streams.Add(stream);
             return stream;
         }
@@ -917,6 +919,9 @@ namespace ObdeRo
 
             printDoc.PrintPage += new PrintPageEventHandler(PrintPage);
             printDoc.Print();
+            foreach (Stream s in streams)
+                s.Close();
+            streams = null;
         }
 
         private void btnCancel_Click(object sender, EventArgs e)
