@@ -5,7 +5,7 @@ using Xunit;
 namespace ObdeRo.Tests
 {
     /// <summary>
-    /// The data layer (issue 7): task rows in the local database RMSWebCE.sdf, written and read
+    /// The data layer: task rows in the local database RMSWebCE.sdf, written and read
     /// through SQLCEHelper and the App_Code classes with the program's own SQL.
     /// </summary>
     public class DataTests : TestEnv

@@ -10,7 +10,7 @@ using Xunit;
 namespace ObdeRo.Tests
 {
     /// <summary>
-    /// End of day, X report and Z report (issue 9), run through the forms' own handlers on a fresh
+    /// End of day, X report and Z report, run through the forms' own handlers on a fresh
     /// RMSWebCE.sdf in a temp folder. Sales are written by InvMaster / InvDetails as the charge
     /// form does.
     /// </summary>

@@ -16,7 +16,7 @@ using Xunit;
 namespace ObdeRo.Tests
 {
     /// <summary>
-    /// Walk-in sale and payment (issue 6), run through the screens' own buttons on a fresh
+    /// Walk-in sale and payment, run through the screens' own buttons on a fresh
     /// RMSWebCE.sdf in a temp folder: the cart (ItemCartPage), the charge (NewChargeForm) with cash
     /// or a card processor, keeping and reopening a bill, the pay mode and processor settings.
     /// </summary>
