@@ -704,13 +704,13 @@ namespace ObdeRo
             {
                 DataTable dtRpt = DSRpt.Tables["XReport"];
                 decimal opBal = Convert.ToDecimal(0.00);
-                string SODdt = "";
-                string StartofDayN1 = "";
-                string spot = "";
+                string openDate = "";
+                string openEmp = "";
+                string openAmt = "";
                 string RN = " Register : 01";
                 string Shift = "Shift : 01";
                 // The full current date and time text travels in the last column of the row.
-                string img = DateTime.Now.ToString("dddd, dd MMMM yyyy HH:mm:ss");
+                string reportDate = DateTime.Now.ToString("dddd, dd MMMM yyyy HH:mm:ss");
                 string sql = "SELECT * FROM StartOfDay WHERE Date LIKE '" + DateTime.Now.ToString("MM/dd/yyyy") + "'";
                 DataTable DTSOD = SQLCEHelper.GetDTRecord(sql);
                 if (DTSOD.Rows.Count > 0)
@@ -722,9 +722,9 @@ namespace ObdeRo
                     {
                         DrN = DTDrD.Rows[0]["FirstName"].ToString() + " " + DTDrD.Rows[0]["LastName"].ToString();
                     }
-                    SODdt = DTSOD.Rows[0]["DateTime"].ToString();
-                    StartofDayN1 = DrN;
-                    spot = DTSOD.Rows[0]["Total"].ToString();
+                    openDate = DTSOD.Rows[0]["DateTime"].ToString();
+                    openEmp = DrN;
+                    openAmt = DTSOD.Rows[0]["Total"].ToString();
                 }
 
                 string inSql = "SELECT * FROM InvoiceMaster WHERE  InvDate LIKE '" + DateTime.Now.ToString("MM/dd/yyyy") + "' AND PayStatus = 'Success'";
@@ -771,21 +771,21 @@ namespace ObdeRo
                         }
                     }
 
-                    string Inno = DTInDr.Rows.Count.ToString();
-                    string dCash = tend.ToString("0.00");
-                    string dcheck = grandTotal.ToString("0.00");
-                    string dCoup = opBal.ToString("0.00");
-                    string dcash = opBal.ToString("0.00");
-                    string dch = opBal.ToString("0.00");
-                    string dcoup = opBal.ToString("0.00");
-                    string dtend = opBal.ToString("0.00");
-                    string Total = itmDis.ToString("0.00");
+                    string invCount = DTInDr.Rows.Count.ToString();
+                    string amountIn = tend.ToString("0.00");
+                    string salesTotal = grandTotal.ToString("0.00");
+                    string amountOut = opBal.ToString("0.00");
+                    string returnInvNo = opBal.ToString("0.00");
+                    string returnQty = opBal.ToString("0.00");
+                    string returnAmt = opBal.ToString("0.00");
+                    string net = opBal.ToString("0.00");
+                    string totalSalesValue = itmDis.ToString("0.00");
                     string Disc = dis.ToString("0.00");
-                    string Taxt = opBal.ToString("0.00");
-                    string Total1 = taxableAmt.ToString("0.00");
-                    string Grat = opBal.ToString("0.00");
-                    string tax1 = gratTot.ToString("0.00");
-                    string Payment = tax.ToString("0.00");
+                    string refund = opBal.ToString("0.00");
+                    string gross = taxableAmt.ToString("0.00");
+                    string adjustment = opBal.ToString("0.00");
+                    string gratuity = gratTot.ToString("0.00");
+                    string taxText = tax.ToString("0.00");
                     string gcoup = grandTotalcoupon.ToString("0.00");
                     string gcash = grandTotalcash.ToString("0.00");
                     string gcheck = grandTotalcheck.ToString("0.00");
@@ -793,16 +793,16 @@ namespace ObdeRo
                     string opbal = opBal.ToString("0.00");
                     // An empty or missing StartOfDay Total counts as 0 and does not stop the
                     // parse.
-                    decimal gtot = spot != "" && spot != null ? Convert.ToDecimal(spot) : 0;
+                    decimal gtot = openAmt != "" && openAmt != null ? Convert.ToDecimal(openAmt) : 0;
                     // Example: opening 100.00 + today's grand total 250.00 = 350.00.
                     string tot = (gtot + grandTotal).ToString("0.00");
-                    string dtot = opBal.ToString("0.00");
+                    string closeInvNo = opBal.ToString("0.00");
 
                     // Positional row. The values must follow the XReport column order, and opbal
                     // fills two adjacent columns.
                     dtRpt.Rows.Add(new object[] {
-                        RN,Shift,SODdt,StartofDayN1,spot,Inno,dCash,dcheck,dCoup,dcash,dch,dcoup,dtend,Total,Disc,Taxt,
-                        Total1,Grat,tax1,Payment,gcoup,gcash,gcheck,gcard,opbal,opbal,tot,dtot,img
+                        RN,Shift,openDate,openEmp,openAmt,invCount,amountIn,salesTotal,amountOut,returnInvNo,returnQty,returnAmt,net,totalSalesValue,Disc,refund,
+                        gross,adjustment,gratuity,taxText,gcoup,gcash,gcheck,gcard,opbal,opbal,tot,closeInvNo,reportDate
                     });
                 }
                 return DSRpt;
