@@ -623,7 +623,7 @@ namespace ObdeRo
                 EnableBtnOut(false);
                 EnableBtn(false);
                 int TotalAmount = CashDenomination.GetTotalCashDenomination();
-                LBLUpdateBy.Text = "Updated By : " + Status.EmpardUpdate;
+                LBLUpdateBy.Text = "Updated By : " + Status.EmpUpdate;
                 LBLUpdateOn.Text = "Updated On : " + Status.DateUpdate;
                 // Both boxes are set to the same text so that Submit sees them as equal until a
                 // count changes.
@@ -638,7 +638,7 @@ namespace ObdeRo
                 EnableBtnOut(false);
                 EnableBtn(false);
                 int TotalAmount = CashDenomination.GetTotalCashDenomination();
-                LBLUpdateBy.Text = "Updated By : " + Status.EmpardUpdate;
+                LBLUpdateBy.Text = "Updated By : " + Status.EmpUpdate;
                 LBLUpdateOn.Text = "Updated On : " + Status.DateUpdate;
                 TBPreAmt.Text = TBUpdationAmtIn.Text = Math.Round(((decimal)TotalAmount), 2).ToString();
             }

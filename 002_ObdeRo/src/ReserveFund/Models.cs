@@ -26,7 +26,7 @@ namespace ObdeRo.Core.Models
 
     /// <summary>
     /// State of the reserve fund: Value 1 means cash may be added (In), Value 0 means the cash
-    /// added must be withdrawn first (Out). EmpardUpdate and DateUpdate tell who changed it last
+    /// added must be withdrawn first (Out). EmpUpdate and DateUpdate tell who changed it last
     /// and when.
     /// </summary>
     public class InOutStatus
@@ -35,7 +35,7 @@ namespace ObdeRo.Core.Models
         public const string IsOut_Current = "OUT";
 
         public int Value { get; set; }
-        public string EmpardUpdate { get; set; }
+        public string EmpUpdate { get; set; }
         public string DateUpdate { get; set; }
     }
 }

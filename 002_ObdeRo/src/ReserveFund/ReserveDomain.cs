@@ -16,7 +16,7 @@ namespace ObdeRo.Core
         /// </summary>
         public InOutStatus VerifyReserve()
         {
-            InOutStatus status = new InOutStatus { Value = 1, EmpardUpdate = "", DateUpdate = "" };
+            InOutStatus status = new InOutStatus { Value = 1, EmpUpdate = "", DateUpdate = "" };
             DataTable dt = InvDetails.GetCeTable("SELECT TOP(1) * FROM ReserveAmtUpdate ORDER BY ID DESC");
             if (dt.Rows.Count > 0)
             {
@@ -24,7 +24,7 @@ namespace ObdeRo.Core
                 status.Value = Direction(row) == InOutStatus.IsIn_Current ? 0 : 1;
                 int empId;
                 int.TryParse(row["EmpID"].ToString(), out empId);
-                status.EmpardUpdate = AlnorexGlobleMth.GetCashierName(empId);
+                status.EmpUpdate = AlnorexGlobleMth.GetCashierName(empId);
                 status.DateUpdate = row["Date"] + " " + row["Time"];
             }
             return status;
