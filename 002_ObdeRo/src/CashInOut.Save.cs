@@ -88,8 +88,8 @@ namespace ObdeRo
                             InRes = SQLCEHelper.InsertRecord(qry);
                             if (InRes > 0)
                             {
-                                int aa = UpdateSafeAmount();
-                                if (aa > 0)
+                                int SafeUpdateRes = UpdateSafeAmount();
+                                if (SafeUpdateRes > 0)
                                 {
                                     MessageBox.Show("Updation Record Successfully Saved And Safe Amount Update Successfully.....");
                                 }

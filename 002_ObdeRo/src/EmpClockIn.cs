@@ -87,7 +87,7 @@ namespace ObdeRo
                 LoggedEmp.InsertDTTable(EmpRec);
 
 
-                string EOI = EmpRec[0];
+                string ClockInEmpID = EmpRec[0];
 
                 string ShiftRID = "";
                 string SearchShiftR = "SELECT * FROM [ShiftRegister] WHERE ShiftID='" + SessionVariables.WorkingShift + "' AND Date LIKE '" + DateTime.Now.ToString("MM/dd/yyyy") + "' AND CloseStatus='0' Order By ID DESC";
@@ -95,12 +95,12 @@ namespace ObdeRo
                 if (DTShiftR.Rows.Count > 0)
                     ShiftRID = DTShiftR.Rows[0]["ID"].ToString();
 
-                string InsertEmpReg = "INSERT INTO [EmployeeRegister] (ShiftID,EmpID,Date,ClockInTime,Billing,TotalBilling,VoidRtn,CashIn,CashOut,ClockOutTime,ClockOutStatus,Status,OT) VALUES ('" + ShiftRID + "','" + EOI + "','" + DateTime.Now.ToString("MM/dd/yyyy") + "','" + DateTime.Now.ToString("HH:mm:ss") + "','0.00','0.00','0.00','0.00','0.00','','" + false + "','" + true + "','" + false + "')";
+                string InsertEmpReg = "INSERT INTO [EmployeeRegister] (ShiftID,EmpID,Date,ClockInTime,Billing,TotalBilling,VoidRtn,CashIn,CashOut,ClockOutTime,ClockOutStatus,Status,OT) VALUES ('" + ShiftRID + "','" + ClockInEmpID + "','" + DateTime.Now.ToString("MM/dd/yyyy") + "','" + DateTime.Now.ToString("HH:mm:ss") + "','0.00','0.00','0.00','0.00','0.00','','" + false + "','" + true + "','" + false + "')";
                 int EmpInserted = SQLCEHelper.InsertRecord(InsertEmpReg);
 
-                LoggedEmp.UpdateActiveStatus(EOI);
+                LoggedEmp.UpdateActiveStatus(ClockInEmpID);
 
-                SessionVariables.EmpID = EOI;
+                SessionVariables.EmpID = ClockInEmpID;
 
                 UpdateEventArgs args = new UpdateEventArgs();
                 UpdateEvent(this, args);

@@ -113,11 +113,11 @@ namespace ObdeRo.Charge
             decimal CalcChange = 0;
 
             decimal FirstCash = Convert.ToDecimal(LBLChange.Text);
-            decimal LaveCa = Convert.ToDecimal(TBLeaveCash.Text.Trim());
+            decimal LeaveCash = Convert.ToDecimal(TBLeaveCash.Text.Trim());
 
             // Leaving exactly the whole change (equal amounts) gives a final change of zero.
-            if (FirstCash >= LaveCa)
-                CalcChange = FirstCash - LaveCa;
+            if (FirstCash >= LeaveCash)
+                CalcChange = FirstCash - LeaveCash;
            else
             {
                 MessageBox.Show("Leave Cash Amount Grater then Change");

@@ -917,16 +917,16 @@ namespace ObdeRo.RegistersAccount
                             PrintSafeReceipt();
                             // The box text is trimmed before conversion, so the designer's leading
                             // "\r\n" does not block parsing.
-                            decimal ef = (txtEndOfDay.Text != "\r\n" && txtEndOfDay.Text != null ? (Convert.ToDecimal(txtEndOfDay.Text.Trim())) : Convert.ToDecimal(0));
-                            SessionVariables.SafeAmtValue= ef;
+                            decimal SafeAmount = (txtEndOfDay.Text != "\r\n" && txtEndOfDay.Text != null ? (Convert.ToDecimal(txtEndOfDay.Text.Trim())) : Convert.ToDecimal(0));
+                            SessionVariables.SafeAmtValue= SafeAmount;
                             UpdateEventArgs uarg = new UpdateEventArgs();
                             UpdateEventHandler(this, uarg);
                             this.Close();
                         }
                         else
                         {
-                            decimal ef = (txtEndOfDay.Text != "\r\n" && txtEndOfDay.Text != null ? (Convert.ToDecimal(txtEndOfDay.Text.Trim())) : Convert.ToDecimal(0));
-                            SessionVariables.SafeAmtValue = ef;
+                            decimal SafeAmount = (txtEndOfDay.Text != "\r\n" && txtEndOfDay.Text != null ? (Convert.ToDecimal(txtEndOfDay.Text.Trim())) : Convert.ToDecimal(0));
+                            SessionVariables.SafeAmtValue = SafeAmount;
                             UpdateEventArgs uarg = new UpdateEventArgs();
                             UpdateEventHandler(this, uarg);
                             this.Close();                            
