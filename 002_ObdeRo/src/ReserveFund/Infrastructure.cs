@@ -27,8 +27,6 @@ namespace ObdeRo.Infrastructure
     /// </summary>
     public class CashDenominationReserveAmt
     {
-        static readonly decimal[] FaceValues = { 100m, 50m, 20m, 10m, 5m, 1m, 0.25m, 0.10m, 0.05m, 0.01m };
-
         readonly Dictionary<string, int> insideCounts = new Dictionary<string, int>();
 
         /// <summary>
@@ -38,11 +36,11 @@ namespace ObdeRo.Infrastructure
         public string AddAmountToTB(params TextBox[] boxes)
         {
             decimal total = 0;
-            for (int i = 0; i < boxes.Length && i < FaceValues.Length; i++)
+            for (int i = 0; i < boxes.Length && i < CashInHand.Values.Length; i++)
             {
                 int count;
                 int.TryParse(boxes[i].Text, out count);
-                total += count * FaceValues[i];
+                total += count * CashInHand.Values[i];
             }
             return total.ToString();
         }
