@@ -203,7 +203,7 @@ namespace ObdeRo
             // 
             this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
             this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
-            this.BackColor = System.Drawing.Color.FromArgb(((int)(((byte)(0)))), ((int)(((byte)(188)))), ((int)(((byte)(212)))));
+            this.BackColor = System.Drawing.Color.FromArgb(0, 188, 212);
             this.ClientSize = new System.Drawing.Size(370, 324);
             this.Controls.Add(panel1);
             this.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle;
