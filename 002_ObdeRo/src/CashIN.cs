@@ -1,6 +1,7 @@
 using ObdeRo.App_Code;
 using System;
 using System.Data;
+using System.Linq;
 using System.Windows.Forms;
 using System.Drawing;
 namespace ObdeRo
@@ -83,9 +84,6 @@ namespace ObdeRo
                 // An empty session EmpID is stored as employee 0 rather than stopping the save.
                 int empid = SessionVariables.EmpID.ToString() == "" ? 0 : Convert.ToInt32(SessionVariables.EmpID.ToString());
                 int ShiftID = 0, EmpOpenID = 0; 
-                // The amount is parsed from the display here and then recomputed below from the
-                // denomination counts, so a count still in typing mode is included.
-                decimal RegisterAmt = Convert.ToDecimal(txtEndOfDay.Text.Trim());
                 decimal dclShiftCashIn = 0, dclEmpCashIn = 0;
                 // An empty count box counts as 0. Any other non-numeric text throws and ends the
                 // save with an alert.
@@ -102,7 +100,9 @@ namespace ObdeRo
                 decimal TBDime        = TBCount_Dime.Text == "" ? 0 : Convert.ToDecimal(TBCount_Dime.Text);
                 decimal TBNickel      = TBCount_Nickle.Text == "" ? 0 : Convert.ToDecimal(TBCount_Nickle.Text);
                 decimal TBPenny       = TBCount_Penny.Text == "" ? 0 : Convert.ToDecimal(TBCount_Penny.Text);
-                RegisterAmt = TBHundred * 100 + TBFifty * 50 + TBTwenty * 20 + TBTen * 10 + TBFive * 5 + TBOne + (TBQuater * 25 + TBDime * 10 + TBNickel * 5 + TBPenny) / 100;
+                // The amount is the counts at face value, not the display, so a count still in
+                // typing mode is included.
+                decimal RegisterAmt = new[] { TBHundred, TBFifty, TBTwenty, TBTen, TBFive, TBOne, TBQuater, TBDime, TBNickel, TBPenny }.Select((count, i) => count * CashInHand.Values[i]).Sum();
                 // The row is always CashType 'IN', from register 0 to register 1. Date and time
                 // are stored as separate text fields in MM/dd/yyyy and HH:mm:ss. The Total column
                 // gets RegisterAmt, the sum of the stored counts at face value.

@@ -4,6 +4,7 @@ using System.Windows.Forms;
 using System.Data.SqlServerCe;
 using ObdeRo.App_Code;
 using System.Data;
+using System.Linq;
 using System.Data.Sql;
 using System.Data.SqlClient;
 
@@ -90,9 +91,7 @@ namespace ObdeRo
                 // An empty EmpID is stored as 0 instead of failing the conversion.
                 int EmpID = SessionVariables.EmpID.ToString() == "" ? 0 : Convert.ToInt32(SessionVariables.EmpID.ToString());
                 int ShiftID = 0, CashOutID = 0;
-                // CashOutAmout is parsed from the text box here and then recomputed below from the
-                // denomination counts, so a count still in typing mode is included.
-                decimal CashOutAmout = Convert.ToDecimal(txtEndOfDay.Text.Trim()), ShiftCashOut = 0, EmpCashOut = 0;
+                decimal ShiftCashOut = 0, EmpCashOut = 0;
                 // An empty count box counts as zero. Any other non-numeric text throws, and the
                 // catch below shows its message, so nothing is saved.
                 decimal Hundred = TBCount_100.Text == "" ? 0 : Convert.ToDecimal(TBCount_100.Text);
@@ -107,7 +106,9 @@ namespace ObdeRo
                 decimal Dime = TBCount_Dime.Text == "" ? 0 : Convert.ToDecimal(TBCount_Dime.Text);
                 decimal Nickel = TBCount_Nickle.Text == "" ? 0 : Convert.ToDecimal(TBCount_Nickle.Text);
                 decimal Penny = TBCount_Penny.Text == "" ? 0 : Convert.ToDecimal(TBCount_Penny.Text);
-                CashOutAmout = Hundred * 100 + Fifty * 50 + Twenty * 20 + Ten * 10 + Five * 5 + One + (Quater * 25 + Dime * 10 + Nickel * 5 + Penny) / 100;
+                // CashOutAmout is the counts at face value, not the text box, so a count still in
+                // typing mode is included.
+                decimal CashOutAmout = new[] { Hundred, Fifty, Twenty, Ten, Five, One, Quater, Dime, Nickel, Penny }.Select((count, i) => count * CashInHand.Values[i]).Sum();
                 // One row is written per save, with CashType 'OUT', FromRegister 0 and ToRegister
                 // 1. Date and time are stored as separate strings in MM/dd/yyyy and HH:mm:ss form.
                 // Total is CashOutAmout, the sum of the stored counts at face value.
