@@ -261,7 +261,7 @@ Partial Public Module solvodexCore
 #Region "Formatting"
 
     Public Function GetFirstLine(Text As String) As String
-        Return Regex.Match(Text, "^(.*?)[\r\n]").Value
+        Return Regex.Match(Text, "^[^\r\n]*").Value
     End Function
 
     Public Function NormalizeCrLf(Text As String) As String
@@ -303,7 +303,10 @@ Partial Public Module solvodexCore
                 While Reader.Read()
                     Select Case Reader.NodeType
                         Case XmlNodeType.Element
-                            Writer.WriteStartElement(Reader.Name)
+                            Dim IsEmpty As Boolean = Reader.IsEmptyElement
+                            Writer.WriteStartElement(Reader.Prefix, Reader.LocalName, Reader.NamespaceURI)
+                            Writer.WriteAttributes(Reader, True)
+                            If IsEmpty Then Writer.WriteEndElement()
                         Case XmlNodeType.Text
                             Writer.WriteString(Reader.Value)
                         Case XmlNodeType.XmlDeclaration, XmlNodeType.ProcessingInstruction
@@ -422,9 +425,10 @@ Partial Public Module solvodexCore
         Try
             Logger.Log("Enter")
             Dim Data As Byte() = Convert.FromBase64String(Base64)
-            Dim FileOut As New FileStream(FileName, If(Overwrite, FileMode.Create, FileMode.CreateNew))
-            FileOut.Write(Data, 0, Data.Length)
-            FileOut.Close()
+            Using FileOut As New FileStream(FileName, If(Overwrite, FileMode.Create, FileMode.CreateNew))
+                FileOut.Write(Data, 0, Data.Length)
+                FileOut.Close()
+            End Using
         Catch ex As Exception
             Throw Logger.LogException_LogOnly(ex, "")
         Finally
@@ -870,43 +874,45 @@ Partial Public Module solvodexCore
 
     Public Function PointsToBitmap(Points As String) As Bitmap
         Try
-            Dim DrawPen As New Pen(Color.Black, 2)
-            Dim MaxX As Integer = 100
-            Dim MaxY As Integer = 100
+            Using DrawPen As New Pen(Color.Black, 2)
+                Dim MaxX As Integer = 100
+                Dim MaxY As Integer = 100
 
-            For Each Entry As String In Points.Split("^"c)
-                If Entry <> "~" Then
-                    Dim XY As String() = Entry.Split(","c)
-                    If NzInt(XY(0), 0) > MaxX Then
-                        MaxX = NzInt(XY(0), 0)
-                    End If
-                    If NzInt(XY(1), 0) > MaxY AndAlso NzInt(XY(1), 0) < 65535 Then
-                        MaxY = NzInt(XY(1), 0)
-                    End If
-                End If
-            Next
-
-            Dim Signature As New Bitmap(MaxX + 1, MaxY + 1)
-            Dim G As Graphics = Graphics.FromImage(Signature)
-            G.Clear(Color.White)
-
-            Dim Line As New List(Of Point)
-            For Each Entry As String In Points.Split("^"c)
-                Dim XY As String() = Entry.Split(","c)
-                If Entry = "0,65535" OrElse Entry = "~" Then
-                    If Line.Count <> 0 Then
-                        If Line.Count = 1 Then
-                            Line.Add(New Point(Line(0).X + 1, Line(0).Y + 1))
+                For Each Entry As String In Points.Split("^"c)
+                    If Entry <> "~" Then
+                        Dim XY As String() = Entry.Split(","c)
+                        If NzInt(XY(0), 0) > MaxX Then
+                            MaxX = NzInt(XY(0), 0)
                         End If
-                        G.DrawLines(DrawPen, Line.ToArray())
-                        Line.Clear()
+                        If NzInt(XY(1), 0) > MaxY AndAlso NzInt(XY(1), 0) < 65535 Then
+                            MaxY = NzInt(XY(1), 0)
+                        End If
                     End If
-                Else
-                    Line.Add(New Point(NzInt(XY(0), 0), NzInt(XY(1), 0)))
-                End If
-            Next
+                Next
 
-            Return Signature
+                Dim Signature As New Bitmap(MaxX + 1, MaxY + 1)
+                Using G As Graphics = Graphics.FromImage(Signature)
+                    G.Clear(Color.White)
+
+                    Dim Line As New List(Of Point)
+                    For Each Entry As String In Points.Split("^"c)
+                        Dim XY As String() = Entry.Split(","c)
+                        If Entry = "0,65535" OrElse Entry = "~" Then
+                            If Line.Count <> 0 Then
+                                If Line.Count = 1 Then
+                                    Line.Add(New Point(Line(0).X + 1, Line(0).Y + 1))
+                                End If
+                                G.DrawLines(DrawPen, Line.ToArray())
+                                Line.Clear()
+                            End If
+                        Else
+                            Line.Add(New Point(NzInt(XY(0), 0), NzInt(XY(1), 0)))
+                        End If
+                    Next
+                End Using
+
+                Return Signature
+            End Using
         Catch ex As Exception
             Throw Logger.LogException_LogOnly(ex, "")
         End Try
@@ -1005,7 +1011,7 @@ Partial Public Module solvodexCore
                     If Amount < MinAmount Then
                         Throw New Exception(F("Invalid Amount (Minimum: {0})", MinAmount))
                     End If
-                    If Amount > MaxAmount Then
+                    If MaxAmount <> 0D AndAlso Amount > MaxAmount Then
                         Throw New Exception(F("Invalid Amount (Maximum: {0})", MaxAmount))
                     End If
                     Return Amount
@@ -1044,7 +1050,8 @@ Partial Public Module solvodexCore
 #Region "Unique ID"
 
     Public Function GetDailyUniqueID() As String
-        Dim Seconds As String = (NowLambda().Subtract(Today).TotalSeconds * 10).ToString("000000")
+        Dim Current As Date = NowLambda()
+        Dim Seconds As String = (Current.Subtract(Current.Date).TotalSeconds * 10).ToString("000000")
         Dim ThreadDigit As String = Thread.CurrentThread.ManagedThreadId.ToString().xRight(1)
         Return Seconds & ThreadDigit
     End Function

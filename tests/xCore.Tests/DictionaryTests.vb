@@ -1,6 +1,7 @@
 Imports System.IO
+Imports System.Xml.Linq
 
-''' <summary>The key/value dictionary, settings files and serial framing.</summary>
+''' <summary>The key/value dictionary, settings files, text helpers and serial framing.</summary>
 Public Class DictionaryTests
 
     <Fact>
@@ -50,6 +51,16 @@ Public Class DictionaryTests
         Finally
             File.Delete(FileName)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub TextHelpers_KeepFirstLineAndXmlShape()
+        Assert.Equal("one", xCore.solvodexCore.GetFirstLine("one" & vbCrLf & "two"))
+        Assert.Equal("one", xCore.solvodexCore.GetFirstLine("one"))
+
+        Dim XML As String = "<a><b /><c x=""1"">t</c></a>"
+        Dim Readable As String = xCore.solvodexCore.XMLToReadableString(XML)
+        Assert.True(XNode.DeepEquals(XElement.Parse(XML), XDocument.Parse(Readable).Root), Readable)
     End Sub
 
     <Fact>
