@@ -21,6 +21,10 @@ Public Class solvodexDictionary
         MyBase.New(StringComparer.CurrentCultureIgnoreCase)
     End Sub
 
+    Protected Sub New(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
+        MyBase.New(info, context)
+    End Sub
+
     Public Sub New(ByVal Key As String, ByVal Value As String)
         MyBase.New(StringComparer.CurrentCultureIgnoreCase)
         Add(Key, Value)
@@ -138,7 +142,7 @@ Public Class solvodexDictionary
     ''' </summary>
     Public Function ContainsValue(ByVal Item As String) As Boolean
         For Each KVP In Me
-            If KVP.Value.Trim.ToLower = Item.Trim.ToLower Then Return True
+            If If(KVP.Value, "").Trim.ToLower = Item.Trim.ToLower Then Return True
         Next
         Return False
     End Function
@@ -160,13 +164,13 @@ Public Class solvodexDictionary
     End Function
 
     ''' <summary>
-    ''' Format receives the key as {0} and the value as {1}. Both are passed as they stand.
+    ''' Format receives the key as {0} and the value as {1}. Both are HTML-encoded.
     ''' </summary>
     Public Function ToHTML(Optional ByVal Format As String = "<b>{0}: </b>{1}<br><br>") As String
         Try
             Dim Destination As String = ""
             For Each KVP In Me
-                Destination &= F(Format, KVP.Key, KVP.Value)
+                Destination &= F(Format, HttpUtility.HtmlEncode(KVP.Key), HttpUtility.HtmlEncode(KVP.Value))
             Next
             Return Destination
         Catch Ex As Exception
@@ -378,6 +382,8 @@ Public Class solvodexDictionary
                             Ref.SetValue(Destination, Nzbool(KVP.Value, False), Nothing)
                         ElseIf Ref.PropertyType Is GetType(Integer) Then
                             Ref.SetValue(Destination, Nzint(KVP.Value), Nothing)
+                        ElseIf Ref.PropertyType Is GetType(Int16) Then
+                            Ref.SetValue(Destination, NzShort(KVP.Value), Nothing)
                         ElseIf Ref.PropertyType Is GetType(Decimal) Then
                             Ref.SetValue(Destination, Nzdec(KVP.Value), Nothing)
                         ElseIf Ref.PropertyType Is GetType(Long) Then
@@ -393,6 +399,10 @@ Public Class solvodexDictionary
                                 End If
                             End If
                             Ref.SetValue(Destination, [Enum].Parse(Ref.PropertyType, Nz(KVP.Value, ""), True), Nothing)
+                        ElseIf GetType(ISerializable).IsAssignableFrom(Ref.PropertyType) Then
+                            Dim des As ISerializable = Activator.CreateInstance(Ref.PropertyType)
+                            des.Deserialize(KVP.Value)
+                            Ref.SetValue(Destination, des, Nothing)
                         Else
                             Ref.SetValue(Destination, Nz(KVP.Value, ""), Nothing)
                         End If
@@ -565,7 +575,9 @@ Public Class solvodexDictionary
                             Case GetType(Boolean), GetType(Integer), GetType(Decimal), GetType(Int16), GetType(String), GetType(Long), GetType(Object), GetType(DateTime)
                                 Add(KeyPrefix & i.Name, Nz(Value, ""))
                             Case GetType(solvodexDictionary)
-                                Add(DirectCast(Value, solvodexDictionary), KeyPrefix)
+                                If Not Value Is Nothing Then
+                                    Add(DirectCast(Value, solvodexDictionary), KeyPrefix)
+                                End If
                             Case Else
                                 Select Case i.FieldType.BaseType
                                     Case GetType(MulticastDelegate)
@@ -584,7 +596,7 @@ Public Class solvodexDictionary
                                             Dim iymw As IymwDictionary = DirectCast(Value, IymwDictionary)
                                             ' Nested keys take the member name and a dot. A member
                                             ' "Address" holding "City" gives "Address.City".
-                                            Add(iymw, iymw.ListType, i.Name & ".")
+                                            If Not iymw Is Nothing Then Add(iymw, iymw.ListType, KeyPrefix & i.Name & ".")
                                         ElseIf GetType(ISerializable).IsAssignableFrom(i.FieldType) Then
                                             Dim iymw As ISerializable = DirectCast(Value, ISerializable)
                                             Add(KeyPrefix & i.Name, If(iymw Is Nothing, "", iymw.Serialize))
@@ -600,7 +612,7 @@ Public Class solvodexDictionary
                         If prop.IsNonSerialized Then Continue For
                         Dim Value As Object = prop.GetValue(Source, Nothing)
                         Select Case prop.PropertyType
-                            Case GetType(Boolean), GetType(Integer), GetType(Decimal), GetType(String), GetType(Long), GetType(Object), GetType(DateTime)
+                            Case GetType(Boolean), GetType(Integer), GetType(Decimal), GetType(Int16), GetType(String), GetType(Long), GetType(Object), GetType(DateTime)
                                 Add(KeyPrefix & prop.Name, Nz(Value, ""))
                             Case GetType(solvodexDictionary)
                                 If Not Value Is Nothing Then
@@ -619,7 +631,7 @@ Public Class solvodexDictionary
                                     Case Else
                                         If GetType(IymwDictionary).IsAssignableFrom(prop.PropertyType) Then
                                             Dim iymw As IymwDictionary = DirectCast(Value, IymwDictionary)
-                                            Add(iymw, iymw.ListType, prop.Name & ".")
+                                            If Not iymw Is Nothing Then Add(iymw, iymw.ListType, KeyPrefix & prop.Name & ".")
                                         ElseIf prop.PropertyType.FullName.StartsWith("System.Collections.Generic") Then
                                             'do nothing
                                         ElseIf prop.PropertyType.FullName.StartsWith("System.Data.DataRelationCollection") Then

@@ -33,6 +33,23 @@ Public Class DictionaryTests
         Assert.Equal(1, D.Count)
     End Sub
 
+    Public Class Holder
+        Public Property Count As Short = 3
+        Public Property Settings As xCore.solvodexCore.SettingsBase
+    End Class
+
+    <Fact>
+    Public Sub ObjectMembers_ShortAndNested_AreReadAndFilled()
+        Dim D As New xCore.solvodexDictionary(New Holder, xCore.solvodexDictionary.EnumListTypes.Properties)
+        Assert.Equal("3", D("Count"))
+
+        D.Add(New Holder With {.Settings = New xCore.solvodexCore.SettingsBase With {.Merchant_DBA = "Diner"}}, xCore.solvodexDictionary.EnumListTypes.Properties, "Outer.")
+        Assert.Equal("Diner", D("Outer.Settings.Merchant_DBA"))
+
+        Dim Filled As Holder = New xCore.solvodexDictionary("Count=7").ToClass(Of Holder)(Nothing, xCore.solvodexDictionary.EnumListTypes.Properties)
+        Assert.Equal(7S, Filled.Count)
+    End Sub
+
     <Fact>
     Public Sub Settings_SaveThenLoad_KeepsValues()
         Dim FileName As String = Path.Combine(Path.GetTempPath(), "xCore-settings-" & Guid.NewGuid().ToString("N") & ".csv")
