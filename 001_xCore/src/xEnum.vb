@@ -44,7 +44,6 @@ Public Module xEnum
                 Logger.Log("Enter")
                 For Each OptionValue As T In [Enum].GetValues(GetType(T))
                     Dim Description As String = GetDescription(OptionValue)
-                    If Not CaseSensitive Then Description = Description.ToLower()
 
                     EnumToString(OptionValue) = Description
                     StringToEnum(Description) = OptionValue
@@ -102,6 +101,9 @@ Public Module xEnum
                 Dim S As String = value
                 If Not CaseSensitive Then
                     S = S.ToLower()
+                    For Each Pair As KeyValuePair(Of String, T) In StringToEnum
+                        If Pair.Key.ToLower() = S Then Return Pair.Value
+                    Next
                 End If
                 If Not S.IsNullOrEmpty AndAlso StringToEnum.ContainsKey(S) Then
                     Return StringToEnum(S)

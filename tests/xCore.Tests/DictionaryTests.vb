@@ -1,3 +1,4 @@
+Imports System.ComponentModel
 Imports System.IO
 Imports System.Xml.Linq
 
@@ -91,6 +92,18 @@ Public Class DictionaryTests
         Framed(2) = &H44
         Assert.False(xCore.solvodexCore.IsSTX_ETX_LRC(Framed))
         Assert.Equal("Invalid Data Framing", Assert.Throws(Of Exception)(Function() xCore.solvodexCore.RemoveSTX_ETX_LRC(Framed)).Message)
+    End Sub
+
+    <TypeConverter(GetType(xCore.xEnum.EnumStringTypeConverter(Of Tender)))>
+    Public Enum Tender
+        <Description("Credit Card")> Credit
+        Cash
+    End Enum
+
+    <Fact>
+    Public Sub EnumDescriptions_KeepTheirCase()
+        Assert.Equal("Credit Card", xCore.xEnum.ConvertToString(Tender.Credit))
+        Assert.Equal(Tender.Credit, xCore.xEnum.ConvertFrom(Of Tender)("credit card"))
     End Sub
 
     <Theory>
