@@ -58,6 +58,8 @@ Namespace xGateway.Report
                 ' tagged software version.
                 D("xSoftwareVersion") = F("{0} (IS: {1})", D("xSoftwareVersion"), "2.17.2008.2708")
 
+                Dim BeginDate As String = D("xBeginDate")
+
                 Dim Response As Response
 
                 Dim Count As Integer = 0
@@ -75,6 +77,9 @@ Namespace xGateway.Report
                     Count += 1
 
                     Logger.Log("Start Report " & Count)
+
+                    ' Each attempt starts again from the caller's begin date.
+                    D("xBeginDate") = BeginDate
 
                     ' Only a TimeoutException leads to another attempt; any other exception is
                     ' rethrown and ends in the outer Catch.
