@@ -89,6 +89,18 @@ Public Class GatewayTests
     End Sub
 
     <Fact>
+    Public Sub Signature_SavesToABareFileName()
+        Dim FileName As String = "signature-" & Guid.NewGuid().ToString("N") & ".png"
+        Dim Reply As New Response(New xCore.solvodexDictionary("xResult=A&xSignature=" & Web.HttpUtility.UrlEncode(Convert.ToBase64String(New Byte() {1, 2, 3}))))
+        Try
+            Reply.xSignature_Save(FileName)
+            Assert.Equal(New Byte() {1, 2, 3}, IO.File.ReadAllBytes(FileName))
+        Finally
+            IO.File.Delete(FileName)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ReportData_ConvertsToCsvAndXml()
         Dim Reply As New Report.Response(New xCore.solvodexDictionary("xResult=A&xStatus=Approved&xReportData=" & Web.HttpUtility.UrlEncode("[{""a"":1,""b"":""x,y""}]")))
 
