@@ -191,6 +191,7 @@ Public Module xWeb
                 Catch ex As Exception
                     If AlternateIP = "" Then Throw
                     If UseAlternateIP Then Throw 'second time through
+                    If Client IsNot Nothing Then Throw 'a provided client cannot carry the Host header
                     If Not ex.Message.ToLower.StartsWith("the remote name could not be resolved:") Then Throw
                     Logger.Log("DNS Error: " & ex.Message)
                     Logger.Log("DNS Fallback to IP: " & AlternateIP)
