@@ -1,6 +1,8 @@
+Imports System.ComponentModel
 Imports System.IO
+Imports System.Xml.Linq
 
-''' <summary>The key/value dictionary, settings files and serial framing.</summary>
+''' <summary>The key/value dictionary, settings files, text helpers and serial framing.</summary>
 Public Class DictionaryTests
 
     <Fact>
@@ -32,6 +34,23 @@ Public Class DictionaryTests
         Assert.Equal(1, D.Count)
     End Sub
 
+    Public Class Holder
+        Public Property Count As Short = 3
+        Public Property Settings As xCore.solvodexCore.SettingsBase
+    End Class
+
+    <Fact>
+    Public Sub ObjectMembers_ShortAndNested_AreReadAndFilled()
+        Dim D As New xCore.solvodexDictionary(New Holder, xCore.solvodexDictionary.EnumListTypes.Properties)
+        Assert.Equal("3", D("Count"))
+
+        D.Add(New Holder With {.Settings = New xCore.solvodexCore.SettingsBase With {.Merchant_DBA = "Diner"}}, xCore.solvodexDictionary.EnumListTypes.Properties, "Outer.")
+        Assert.Equal("Diner", D("Outer.Settings.Merchant_DBA"))
+
+        Dim Filled As Holder = New xCore.solvodexDictionary("Count=7").ToClass(Of Holder)(Nothing, xCore.solvodexDictionary.EnumListTypes.Properties)
+        Assert.Equal(7S, Filled.Count)
+    End Sub
+
     <Fact>
     Public Sub Settings_SaveThenLoad_KeepsValues()
         Dim FileName As String = Path.Combine(Path.GetTempPath(), "xCore-settings-" & Guid.NewGuid().ToString("N") & ".csv")
@@ -53,6 +72,16 @@ Public Class DictionaryTests
     End Sub
 
     <Fact>
+    Public Sub TextHelpers_KeepFirstLineAndXmlShape()
+        Assert.Equal("one", xCore.solvodexCore.GetFirstLine("one" & vbCrLf & "two"))
+        Assert.Equal("one", xCore.solvodexCore.GetFirstLine("one"))
+
+        Dim XML As String = "<a><b /><c x=""1"">t</c></a>"
+        Dim Readable As String = xCore.solvodexCore.XMLToReadableString(XML)
+        Assert.True(XNode.DeepEquals(XElement.Parse(XML), XDocument.Parse(Readable).Root), Readable)
+    End Sub
+
+    <Fact>
     Public Sub Framing_AddsAndChecksStxEtxLrc()
         Dim Framed As Byte() = xCore.solvodexCore.STX_ETX_LRC(New Byte() {&H41, &H42, &H43})
 
@@ -63,6 +92,18 @@ Public Class DictionaryTests
         Framed(2) = &H44
         Assert.False(xCore.solvodexCore.IsSTX_ETX_LRC(Framed))
         Assert.Equal("Invalid Data Framing", Assert.Throws(Of Exception)(Function() xCore.solvodexCore.RemoveSTX_ETX_LRC(Framed)).Message)
+    End Sub
+
+    <TypeConverter(GetType(xCore.xEnum.EnumStringTypeConverter(Of Tender)))>
+    Public Enum Tender
+        <Description("Credit Card")> Credit
+        Cash
+    End Enum
+
+    <Fact>
+    Public Sub EnumDescriptions_KeepTheirCase()
+        Assert.Equal("Credit Card", xCore.xEnum.ConvertToString(Tender.Credit))
+        Assert.Equal(Tender.Credit, xCore.xEnum.ConvertFrom(Of Tender)("credit card"))
     End Sub
 
     <Theory>
