@@ -598,8 +598,8 @@ Public Class solvodexDictionary
                                             ' "Address" holding "City" gives "Address.City".
                                             If Not iymw Is Nothing Then Add(iymw, iymw.ListType, KeyPrefix & i.Name & ".")
                                         ElseIf GetType(ISerializable).IsAssignableFrom(i.FieldType) Then
-                                            Dim iymw As ISerializable = DirectCast(Value, ISerializable)
-                                            Add(KeyPrefix & i.Name, If(iymw Is Nothing, "", iymw.Serialize))
+                                            Dim SerializableMember As ISerializable = DirectCast(Value, ISerializable)
+                                            Add(KeyPrefix & i.Name, If(SerializableMember Is Nothing, "", SerializableMember.Serialize))
                                         Else
                                             Throw New Exception(F("Unknown Field: {0}{CR}Type: {1} (Dictionary)", i.Name, i.FieldType.Name.ToString))
                                         End If

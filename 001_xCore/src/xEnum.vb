@@ -61,10 +61,10 @@ Public Module xEnum
                 Logger.Log("Enter")
 
                 Dim OptionName As String = OptionValue.ToString()
-                Dim Attribute As FieldInfo = OptionValue.GetType().GetField(OptionName)
-                If System.Attribute.IsDefined(Attribute, GetType(DescriptionAttribute)) Then
+                Dim Field As FieldInfo = OptionValue.GetType().GetField(OptionName)
+                If System.Attribute.IsDefined(Field, GetType(DescriptionAttribute)) Then
 
-                    Return DirectCast(System.Attribute.GetCustomAttribute(Attribute, GetType(DescriptionAttribute)), DescriptionAttribute).Description
+                    Return DirectCast(System.Attribute.GetCustomAttribute(Field, GetType(DescriptionAttribute)), DescriptionAttribute).Description
                 Else
                     Return OptionName
                 End If
