@@ -104,8 +104,7 @@ Public Module xEnum
                     For Each Pair As KeyValuePair(Of String, T) In StringToEnum
                         If Pair.Key.ToLower() = S Then Return Pair.Value
                     Next
-                End If
-                If Not S.IsNullOrEmpty AndAlso StringToEnum.ContainsKey(S) Then
+                ElseIf Not S.IsNullOrEmpty AndAlso StringToEnum.ContainsKey(S) Then
                     Return StringToEnum(S)
                 End If
                 Return MyBase.ConvertFrom(context, culture, value)
