@@ -285,7 +285,8 @@ Public Class Response
             If xSignature.Length < 3 Then Throw New Exception("Invalid Signature")
             ' The target folder is created first so writing the file cannot fail for a missing
             ' directory.
-            If IO.Path.GetDirectoryName(Location) <> "" AndAlso IO.Directory.Exists(IO.Path.GetDirectoryName(Location)) = False Then IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(Location))
+            Dim Folder As String = IO.Path.GetDirectoryName(Location)
+            If Folder <> "" AndAlso IO.Directory.Exists(Folder) = False Then IO.Directory.CreateDirectory(Folder)
             Base64ToFile(xSignature, Location, True)
         Catch ex As Exception
             modLogger.Logger.Log("Error xSignature: " & xSignature)
