@@ -427,7 +427,6 @@ Partial Public Module solvodexCore
             Dim Data As Byte() = Convert.FromBase64String(Base64)
             Using FileOut As New FileStream(FileName, If(Overwrite, FileMode.Create, FileMode.CreateNew))
                 FileOut.Write(Data, 0, Data.Length)
-                FileOut.Close()
             End Using
         Catch ex As Exception
             Throw Logger.LogException_LogOnly(ex, "")
