@@ -88,7 +88,7 @@ namespace ObdeRo
         {
             try
             {
-                if (!string.IsNullOrEmpty(TBAccessCode.Text) && TBAccessCode.Text=="7282020")
+                if (!string.IsNullOrEmpty(TBAccessCode.Text) && TBAccessCode.Text == System.Configuration.ConfigurationManager.AppSettings["ManagerAccessCode"])
                 {
                     if (TBReason.Text.Trim() == "")
                     {
@@ -110,7 +110,7 @@ namespace ObdeRo
                         newMail.Body = message;
                         newMail.BodyEncoding = System.Text.Encoding.UTF8;
                         SmtpClient smtpClient = new SmtpClient(System.Configuration.ConfigurationManager.AppSettings["MailServer"], Convert.ToInt32(System.Configuration.ConfigurationManager.AppSettings["MailPort"]));
-                        NetworkCredential loginInfo = new NetworkCredential("alerts@store.example", "<SMTP_PASSWORD>");
+                        NetworkCredential loginInfo = new NetworkCredential(System.Configuration.ConfigurationManager.AppSettings["MailUser"], System.Configuration.ConfigurationManager.AppSettings["MailPassword"]);
                         smtpClient.EnableSsl = Convert.ToBoolean(System.Configuration.ConfigurationManager.AppSettings["MailEnableSsl"]);
                         smtpClient.UseDefaultCredentials = false;
                         smtpClient.Credentials = loginInfo;

@@ -242,6 +242,7 @@ namespace ObdeRo.Tests
             ClockInCarl();
             int port = FreePort();
             Setting("MailPort", port.ToString());
+            Setting("ManagerAccessCode", "5150");
             string mailDir = Path.Combine(Dir, "mail");
             using (new Stubs.Smtp.SmtpSink(port, mailDir))
             {
@@ -250,7 +251,7 @@ namespace ObdeRo.Tests
                     Field<TextBox>(f, "TBAccessCode").Text = "1111";
                     Field<TextBox>(f, "TBReason").Text = "Refund for table 4";
                     Click(f, "BtnSubmit_Click");
-                    Field<TextBox>(f, "TBAccessCode").Text = "7282020";
+                    Field<TextBox>(f, "TBAccessCode").Text = "5150";
                     Click(f, "BtnSubmit_Click");
                 });
                 using (d)
