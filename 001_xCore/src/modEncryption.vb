@@ -26,6 +26,8 @@ Public Module modEncryption
 
             Dim bytes = UTF8Encoding.GetBytes(Text)
             Dim result = Hash_TDES.CreateEncryptor().TransformFinalBlock(bytes, 0, bytes.Length)
+            ' Outside ECB the random IV goes in front of the data, where Decrypt reads it back.
+            If CipherMode <> CipherMode.ECB Then result = Hash_TDES.IV.Concat(result).ToArray()
 
             Hash_TDES.Clear()
             Hash_MD5.Clear()
@@ -49,6 +51,10 @@ Public Module modEncryption
             }
 
             Dim bytes = Convert.FromBase64String(Text)
+            If CipherMode <> CipherMode.ECB Then
+                Hash_TDES.IV = bytes.Take(8).ToArray()
+                bytes = bytes.Skip(8).ToArray()
+            End If
             Dim result = Hash_TDES.CreateDecryptor().TransformFinalBlock(bytes, 0, bytes.Length)
 
             Hash_TDES.Clear()

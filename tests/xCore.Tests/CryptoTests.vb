@@ -5,11 +5,13 @@ Imports xCore.Ifields.SingleUseToken
 Public Class CryptoTests
     Private Const Text As String = "héllo wörld € ✓"
 
-    <Fact>
-    Public Sub TripleDes_RoundTrip()
-        Dim Encrypted As String = xCore.modEncryption.Encrypt(Text, "secret", CipherMode.ECB)
+    <Theory>
+    <InlineData(CipherMode.ECB)>
+    <InlineData(CipherMode.CBC)>
+    Public Sub TripleDes_RoundTrip(Mode As CipherMode)
+        Dim Encrypted As String = xCore.modEncryption.Encrypt(Text, "secret", Mode)
         Assert.NotEqual(Text, Encrypted)
-        Assert.Equal(Text, xCore.modEncryption.Decrypt(Encrypted, "secret", CipherMode.ECB))
+        Assert.Equal(Text, xCore.modEncryption.Decrypt(Encrypted, "secret", Mode))
     End Sub
 
     <Fact>
