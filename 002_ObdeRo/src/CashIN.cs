@@ -9,7 +9,7 @@ namespace ObdeRo
     public partial class CashIN : Form
     {
         ObdeRoFrontPage ObjObdeRoFront = new ObdeRoFrontPage();
-        public double TotalCashInHand = 0;
+        public decimal TotalCashInHand = 0;
         public int CurrCounter = 0;
         public CashIN()
         {
@@ -179,10 +179,10 @@ namespace ObdeRo
             try
             {
                 // The running total is re-read from the display on every press, so the display,
-                // not the field, holds the true value. Arithmetic here is in double, so cent
-                // values can pick up binary rounding in the text. For example, ten dime presses
-                // from 0 may not show exactly "1".
-                TotalCashInHand = txtEndOfDay.Text == "\r\n" ? 0 : Convert.ToDouble(txtEndOfDay.Text);
+                // not the field, holds the true value. Arithmetic here is in decimal, so cent
+                // values stay exact in the text. For example, ten dime presses from 0 show
+                // "1.0".
+                TotalCashInHand = txtEndOfDay.Text == "\r\n" ? 0 : Convert.ToDecimal(txtEndOfDay.Text);
 
                 // Any control wired here must be a Button, or the cast throws and the alert shows
                 // the message.
@@ -235,28 +235,28 @@ namespace ObdeRo
                         break;
                     case "BtnIncrease_Quarter":
                         CurrCounter = TBCount_Quarter.Text == "" ? 0 : Convert.ToInt32(TBCount_Quarter.Text);
-                        TotalCashInHand = TotalCashInHand + 0.25;
+                        TotalCashInHand = TotalCashInHand + 0.25m;
                         CurrCounter = CurrCounter + 1;
                         TBCount_Quarter.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
                         break;
                     case "BtnIncrease_Dime":
                         CurrCounter = TBCount_Dime.Text == "" ? 0 : Convert.ToInt32(TBCount_Dime.Text);
-                        TotalCashInHand = TotalCashInHand + 0.1;
+                        TotalCashInHand = TotalCashInHand + 0.1m;
                         CurrCounter = CurrCounter + 1;
                         TBCount_Dime.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
                         break;
                     case "BtnIncrease_Nickle":
                         CurrCounter = TBCount_Nickle.Text == "" ? 0 : Convert.ToInt32(TBCount_Nickle.Text);
-                        TotalCashInHand = TotalCashInHand + 0.05;
+                        TotalCashInHand = TotalCashInHand + 0.05m;
                         CurrCounter = CurrCounter + 1;
                         TBCount_Nickle.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
                         break;
                     case "BtnIncrease_Penny":
                         CurrCounter = TBCount_Penny.Text == "" ? 0 : Convert.ToInt32(TBCount_Penny.Text);
-                        TotalCashInHand = TotalCashInHand + 0.01;
+                        TotalCashInHand = TotalCashInHand + 0.01m;
                         CurrCounter = CurrCounter + 1;
                         TBCount_Penny.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
@@ -279,7 +279,7 @@ namespace ObdeRo
         {
             try
             {
-                TotalCashInHand = txtEndOfDay.Text == "\r\n" ? 0 : Convert.ToDouble(txtEndOfDay.Text);
+                TotalCashInHand = txtEndOfDay.Text == "\r\n" ? 0 : Convert.ToDecimal(txtEndOfDay.Text);
 
                 Button btn = (Button)sender;
                 switch (btn.Name)
@@ -343,7 +343,7 @@ namespace ObdeRo
                     case "BtnDecrease_Quarter":
                         CurrCounter = TBCount_Quarter.Text == "" ? 0 : Convert.ToInt32(TBCount_Quarter.Text);
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand = TotalCashInHand - 0.25;
+                            TotalCashInHand = TotalCashInHand - 0.25m;
                         if (CurrCounter > 0)
                             CurrCounter = CurrCounter - 1;
                         TBCount_Quarter.Text = CurrCounter.ToString();
@@ -352,7 +352,7 @@ namespace ObdeRo
                     case "BtnDecrease_Dime":
                         CurrCounter = TBCount_Dime.Text == "" ? 0 : Convert.ToInt32(TBCount_Dime.Text);
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand = TotalCashInHand - 0.1;
+                            TotalCashInHand = TotalCashInHand - 0.1m;
                         if (CurrCounter > 0)
                             CurrCounter = CurrCounter - 1;
                         TBCount_Dime.Text = CurrCounter.ToString();
@@ -361,7 +361,7 @@ namespace ObdeRo
                     case "BtnDecrease_Nickle":
                         CurrCounter = TBCount_Nickle.Text == "" ? 0 : Convert.ToInt32(TBCount_Nickle.Text);
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand = TotalCashInHand - 0.05;
+                            TotalCashInHand = TotalCashInHand - 0.05m;
                         if (CurrCounter > 0)
                             CurrCounter = CurrCounter - 1;
                         TBCount_Nickle.Text = CurrCounter.ToString();
@@ -370,7 +370,7 @@ namespace ObdeRo
                     case "BtnDecrease_Penny":
                         CurrCounter = TBCount_Penny.Text == "" ? 0 : Convert.ToInt32(TBCount_Penny.Text);
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand = TotalCashInHand - 0.01;
+                            TotalCashInHand = TotalCashInHand - 0.01m;
                         if (CurrCounter > 0)
                             CurrCounter = CurrCounter - 1;
                         TBCount_Penny.Text = CurrCounter.ToString();

@@ -17,11 +17,11 @@ namespace ObdeRo
         {
             try
             {
-                TotalCashInHandOut = ((TBUpdationAmtOut.Text == "\r\n" ? 0.0 : Convert.ToDouble(TBUpdationAmtOut.Text)));
+                TotalCashInHandOut = ((TBUpdationAmtOut.Text == "\r\n" ? 0 : Convert.ToDecimal(TBUpdationAmtOut.Text)));
                 // This box holds the total still left in the till, safe or reserve; each plus tap
                 // lowers it by the face value, so it can go negative because nothing here checks
                 // it against zero.
-                TotalCashInHandFullOut = ((TBUpdatedAmt.Text == "\r\n" ? 0.0 : Convert.ToDouble(TBUpdatedAmt.Text)));
+                TotalCashInHandFullOut = ((TBUpdatedAmt.Text == "\r\n" ? 0 : Convert.ToDecimal(TBUpdatedAmt.Text)));
                 // The cast assumes the handler is only wired to Button controls; any other sender
                 // throws InvalidCastException, which the catch turns into an alert.
                 Button button = (Button)sender;
@@ -46,13 +46,13 @@ namespace ObdeRo
                             // The amount removed and the amount remaining move by the same face
                             // value in opposite directions, so their sum stays the same across
                             // taps: with 500 removed and 1200 left, a 100 tap gives 600 and 1100.
-                            TotalCashInHandOut += 100.0;
-                            TotalCashInHandFullOut -= 100.0;
+                            TotalCashInHandOut += 100.0m;
+                            TotalCashInHandFullOut -= 100.0m;
                             CurrCounterOut++;
                             // The count box is rewritten from the incremented value, so any hand
                             // edit to the box is taken as the starting count on the next tap.
                             TBCountOut_100.Text = CurrCounterOut.ToString();
-                            // Totals are written back with the default double ToString, so they
+                            // Totals are written back with the default decimal ToString, so they
                             // show in the current culture's format and are parsed again from that
                             // text on the next tap.
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -60,8 +60,8 @@ namespace ObdeRo
                         }
                         else if (InOutMode == "Register" || InOutMode == "SelfRegister")
                         {
-                            TotalCashInHandOut += 100.0;
-                            TotalCashInHandFullOut -= 100.0;
+                            TotalCashInHandOut += 100.0m;
+                            TotalCashInHandFullOut -= 100.0m;
                             CurrCounterOut++;
                             TBCountOut_100.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -79,8 +79,8 @@ namespace ObdeRo
                         }
                         if (InOutMode == "Reserve" || InOutMode == "Safe")
                         {
-                            TotalCashInHandOut += 50.0;
-                            TotalCashInHandFullOut -= 50.0;
+                            TotalCashInHandOut += 50.0m;
+                            TotalCashInHandFullOut -= 50.0m;
                             CurrCounterOut++;
                             TBCountOut_50.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -88,8 +88,8 @@ namespace ObdeRo
                         }
                         else if (InOutMode == "Register" || InOutMode == "SelfRegister")
                         {
-                            TotalCashInHandOut += 50.0;
-                            TotalCashInHandFullOut -= 50.0;
+                            TotalCashInHandOut += 50.0m;
+                            TotalCashInHandFullOut -= 50.0m;
                             CurrCounterOut++;
                             TBCountOut_50.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -108,8 +108,8 @@ namespace ObdeRo
                         }
                         if (InOutMode == "Reserve" || InOutMode == "Safe")
                         {
-                            TotalCashInHandOut += 20.0;
-                            TotalCashInHandFullOut -= 20.0;
+                            TotalCashInHandOut += 20.0m;
+                            TotalCashInHandFullOut -= 20.0m;
                             CurrCounterOut++;
                             TBCountOut_20.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -117,8 +117,8 @@ namespace ObdeRo
                         }
                         else if (InOutMode == "Register" || InOutMode == "SelfRegister")
                         {
-                            TotalCashInHandOut += 20.0;
-                            TotalCashInHandFullOut -= 20.0;
+                            TotalCashInHandOut += 20.0m;
+                            TotalCashInHandFullOut -= 20.0m;
                             CurrCounterOut++;
                             TBCountOut_20.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -137,8 +137,8 @@ namespace ObdeRo
                         }
                         if (InOutMode == "Reserve" || InOutMode == "Safe")
                         {
-                            TotalCashInHandOut += 10.0;
-                            TotalCashInHandFullOut -= 10.0;
+                            TotalCashInHandOut += 10.0m;
+                            TotalCashInHandFullOut -= 10.0m;
                             CurrCounterOut++;
                             TBCountOut_10.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -146,8 +146,8 @@ namespace ObdeRo
                         }
                         else if (InOutMode == "Register" || InOutMode == "SelfRegister")
                         {
-                            TotalCashInHandOut += 10.0;
-                            TotalCashInHandFullOut -= 10.0;
+                            TotalCashInHandOut += 10.0m;
+                            TotalCashInHandFullOut -= 10.0m;
                             CurrCounterOut++;
                             TBCountOut_10.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -166,8 +166,8 @@ namespace ObdeRo
                         }
                         if (InOutMode == "Reserve" || InOutMode == "Safe")
                         {
-                            TotalCashInHandOut += 5.0;
-                            TotalCashInHandFullOut -= 5.0;
+                            TotalCashInHandOut += 5.0m;
+                            TotalCashInHandFullOut -= 5.0m;
                             CurrCounterOut++;
                             TBCountOut_5.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -175,8 +175,8 @@ namespace ObdeRo
                         }
                         else if (InOutMode == "Register" || InOutMode == "SelfRegister")
                         {
-                            TotalCashInHandOut += 5.0;
-                            TotalCashInHandFullOut -= 5.0;
+                            TotalCashInHandOut += 5.0m;
+                            TotalCashInHandFullOut -= 5.0m;
                             CurrCounterOut++;
                             TBCountOut_5.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -195,8 +195,8 @@ namespace ObdeRo
                         }
                         if (InOutMode == "Reserve" || InOutMode == "Safe")
                         {
-                            TotalCashInHandOut += 1.0;
-                            TotalCashInHandFullOut -= 1.0;
+                            TotalCashInHandOut += 1.0m;
+                            TotalCashInHandFullOut -= 1.0m;
                             CurrCounterOut++;
                             TBCountOut_1.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -204,8 +204,8 @@ namespace ObdeRo
                         }
                         else if (InOutMode == "Register" || InOutMode == "SelfRegister")
                         {
-                            TotalCashInHandOut += 1.0;
-                            TotalCashInHandFullOut -= 1.0;
+                            TotalCashInHandOut += 1.0m;
+                            TotalCashInHandFullOut -= 1.0m;
                             CurrCounterOut++;
                             TBCountOut_1.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -213,9 +213,8 @@ namespace ObdeRo
                         }
                         break;
 
-                    // The coin cases add fractional amounts as doubles, so repeated taps can build
-                    // up binary rounding: ten 0.1 dime taps onto 0 give 0.9999999999999999, not 1,
-                    // and that text is what the box then shows.
+                    // The coin cases add fractional amounts as decimals, so repeated taps stay exact:
+                    // ten 0.1 dime taps onto 0 give 1.0, and that text is what the box then shows.
                     case "BtnIncreaseOut_Quarter":
                         if (TBCountOut_Quarter.Text != "")
                         {
@@ -228,10 +227,9 @@ namespace ObdeRo
                         if (InOutMode == "Reserve" || InOutMode == "Safe")
                         {
                             // A quarter adds 0.25 to the removed amount and takes 0.25 from the
-                            // remaining total; four taps from 0 give exactly 1 because 0.25 is
-                            // exact in binary.
-                            TotalCashInHandOut += 0.25;
-                            TotalCashInHandFullOut -= 0.25;
+                            // remaining total; four taps from 0 give exactly 1.00.
+                            TotalCashInHandOut += 0.25m;
+                            TotalCashInHandFullOut -= 0.25m;
                             CurrCounterOut++;
                             TBCountOut_Quarter.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -239,8 +237,8 @@ namespace ObdeRo
                         }
                         else if (InOutMode == "Register" || InOutMode == "SelfRegister")
                         {
-                            TotalCashInHandOut += 0.25;
-                            TotalCashInHandFullOut -= 0.25;
+                            TotalCashInHandOut += 0.25m;
+                            TotalCashInHandFullOut -= 0.25m;
                             CurrCounterOut++;
                             TBCountOut_Quarter.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -259,10 +257,10 @@ namespace ObdeRo
                         }
                         if (InOutMode == "Reserve" || InOutMode == "Safe")
                         {
-                            // A dime is 0.1, which has no exact double form, so the shown totals
-                            // can pick up long trailing digits after a few taps.
-                            TotalCashInHandOut += 0.1;
-                            TotalCashInHandFullOut -= 0.1;
+                            // A dime is 0.1, held exactly as a decimal, so the shown totals keep
+                            // their cents after any number of taps.
+                            TotalCashInHandOut += 0.1m;
+                            TotalCashInHandFullOut -= 0.1m;
                             CurrCounterOut++;
                             TBCountOut_Dime.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -270,8 +268,8 @@ namespace ObdeRo
                         }
                         else if (InOutMode == "Register" || InOutMode == "SelfRegister")
                         {
-                            TotalCashInHandOut += 0.1;
-                            TotalCashInHandFullOut -= 0.1;
+                            TotalCashInHandOut += 0.1m;
+                            TotalCashInHandFullOut -= 0.1m;
                             CurrCounterOut++;
                             TBCountOut_Dime.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -290,10 +288,9 @@ namespace ObdeRo
                         }
                         if (InOutMode == "Reserve" || InOutMode == "Safe")
                         {
-                            // A nickel is 0.05 and, like the dime, can leave long trailing digits
-                            // in the totals.
-                            TotalCashInHandOut += 0.05;
-                            TotalCashInHandFullOut -= 0.05;
+                            // A nickel is 0.05 and, like the dime, is held exactly.
+                            TotalCashInHandOut += 0.05m;
+                            TotalCashInHandFullOut -= 0.05m;
                             CurrCounterOut++;
                             TBCountOut_Nickel.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -301,8 +298,8 @@ namespace ObdeRo
                         }
                         else if (InOutMode == "Register" || InOutMode == "SelfRegister")
                         {
-                            TotalCashInHandOut += 0.05;
-                            TotalCashInHandFullOut -= 0.05;
+                            TotalCashInHandOut += 0.05m;
+                            TotalCashInHandFullOut -= 0.05m;
                             CurrCounterOut++;
                             TBCountOut_Nickel.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -323,8 +320,8 @@ namespace ObdeRo
                         {
                             // A penny is 0.01, the smallest step; after many taps the totals may
                             // read slightly off, such as 0.30000000000000004 instead of 0.3.
-                            TotalCashInHandOut += 0.01;
-                            TotalCashInHandFullOut -= 0.01;
+                            TotalCashInHandOut += 0.01m;
+                            TotalCashInHandFullOut -= 0.01m;
                             CurrCounterOut++;
                             TBCountOut_Penny.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -332,8 +329,8 @@ namespace ObdeRo
                         }
                         else if (InOutMode == "Register" || InOutMode == "SelfRegister")
                         {
-                            TotalCashInHandOut += 0.01;
-                            TotalCashInHandFullOut -= 0.01;
+                            TotalCashInHandOut += 0.01m;
+                            TotalCashInHandFullOut -= 0.01m;
                             CurrCounterOut++;
                             TBCountOut_Penny.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -361,8 +358,8 @@ namespace ObdeRo
             {
                 // Same reading of the two total boxes as on the plus side: only exactly "\r\n"
                 // counts as zero, and other text that is not a number raises the alert.
-                TotalCashInHandOut = ((TBUpdationAmtOut.Text == "\r\n" ? 0.0 : Convert.ToDouble(TBUpdationAmtOut.Text)));
-                TotalCashInHandFullOut = ((TBUpdatedAmt.Text == "\r\n" ? 0.0 : Convert.ToDouble(TBUpdatedAmt.Text)));
+                TotalCashInHandOut = ((TBUpdationAmtOut.Text == "\r\n" ? 0 : Convert.ToDecimal(TBUpdationAmtOut.Text)));
+                TotalCashInHandFullOut = ((TBUpdatedAmt.Text == "\r\n" ? 0 : Convert.ToDecimal(TBUpdatedAmt.Text)));
                 Button button = (Button)sender;
                 string name = button.Name;
                 switch (name)
@@ -380,15 +377,15 @@ namespace ObdeRo
                         // The removed amount only drops while it is still above zero and the count
                         // is above zero, so a minus tap on an empty denomination leaves both
                         // totals untouched.
-                        if (TotalCashInHandOut > 0.0 && CurrCounterOut > 0)
+                        if (TotalCashInHandOut > 0.0m && CurrCounterOut > 0)
                         {
-                            TotalCashInHandOut -= 100.0;
+                            TotalCashInHandOut -= 100.0m;
                         }
                         // The remaining total gets the face value back with every count taken back,
                         // even when an over-count has left it at zero or below.
                         if (CurrCounterOut > 0)
                         {
-                            TotalCashInHandFullOut += 100.0;
+                            TotalCashInHandFullOut += 100.0m;
                         }
                         // The count never goes below zero; with an empty or "0" count box the tap
                         // only rewrites the three boxes with their current values.
@@ -412,13 +409,13 @@ namespace ObdeRo
                         {
                             CurrCounterOut = 0;
                         }
-                        if (TotalCashInHandOut > 0.0 && CurrCounterOut > 0)
+                        if (TotalCashInHandOut > 0.0m && CurrCounterOut > 0)
                         {
-                            TotalCashInHandOut -= 50.0;
+                            TotalCashInHandOut -= 50.0m;
                         }
                         if (CurrCounterOut > 0)
                         {
-                            TotalCashInHandFullOut += 50.0;
+                            TotalCashInHandFullOut += 50.0m;
                         }
                         if (CurrCounterOut > 0)
                         {
@@ -438,13 +435,13 @@ namespace ObdeRo
                         {
                             CurrCounterOut = 0;
                         }
-                        if (TotalCashInHandOut > 0.0 && CurrCounterOut > 0)
+                        if (TotalCashInHandOut > 0.0m && CurrCounterOut > 0)
                         {
-                            TotalCashInHandOut -= 20.0;
+                            TotalCashInHandOut -= 20.0m;
                         }
                         if (CurrCounterOut > 0)
                         {
-                            TotalCashInHandFullOut += 20.0;
+                            TotalCashInHandFullOut += 20.0m;
                         }
                         if (CurrCounterOut > 0)
                         {
@@ -464,13 +461,13 @@ namespace ObdeRo
                         {
                             CurrCounterOut = 0;
                         }
-                        if (TotalCashInHandOut > 0.0 && CurrCounterOut > 0)
+                        if (TotalCashInHandOut > 0.0m && CurrCounterOut > 0)
                         {
-                            TotalCashInHandOut -= 10.0;
+                            TotalCashInHandOut -= 10.0m;
                         }
                         if (CurrCounterOut > 0)
                         {
-                            TotalCashInHandFullOut += 10.0;
+                            TotalCashInHandFullOut += 10.0m;
                         }
                         if (CurrCounterOut > 0)
                         {
@@ -490,13 +487,13 @@ namespace ObdeRo
                         {
                             CurrCounterOut = 0;
                         }
-                        if (TotalCashInHandOut > 0.0 && CurrCounterOut > 0)
+                        if (TotalCashInHandOut > 0.0m && CurrCounterOut > 0)
                         {
-                            TotalCashInHandOut -= 5.0;
+                            TotalCashInHandOut -= 5.0m;
                         }
                         if (CurrCounterOut > 0)
                         {
-                            TotalCashInHandFullOut += 5.0;
+                            TotalCashInHandFullOut += 5.0m;
                         }
                         if (CurrCounterOut > 0)
                         {
@@ -517,13 +514,13 @@ namespace ObdeRo
                         {
                             CurrCounterOut = 0;
                         }
-                        if (TotalCashInHandOut > 0.0 && CurrCounterOut > 0)
+                        if (TotalCashInHandOut > 0.0m && CurrCounterOut > 0)
                         {
-                            TotalCashInHandOut -= 1.0;
+                            TotalCashInHandOut -= 1.0m;
                         }
                         if (CurrCounterOut > 0)
                         {
-                            TotalCashInHandFullOut += 1.0;
+                            TotalCashInHandFullOut += 1.0m;
                         }
                         if (CurrCounterOut > 0)
                         {
@@ -546,13 +543,13 @@ namespace ObdeRo
                         // For a quarter, once the removed amount has fallen to zero or below,
                         // further minus taps still lower the count but leave the removed amount
                         // where it is.
-                        if (TotalCashInHandOut > 0.0 && CurrCounterOut > 0)
+                        if (TotalCashInHandOut > 0.0m && CurrCounterOut > 0)
                         {
-                            TotalCashInHandOut -= 0.25;
+                            TotalCashInHandOut -= 0.25m;
                         }
                         if (CurrCounterOut > 0)
                         {
-                            TotalCashInHandFullOut += 0.25;
+                            TotalCashInHandFullOut += 0.25m;
                         }
                         if (CurrCounterOut > 0)
                         {
@@ -572,16 +569,16 @@ namespace ObdeRo
                         {
                             CurrCounterOut = 0;
                         }
-                        if (TotalCashInHandOut > 0.0 && CurrCounterOut > 0)
+                        if (TotalCashInHandOut > 0.0m && CurrCounterOut > 0)
                         {
                             // Subtracting 0.1 can leave a tiny leftover such as
                             // 1.3877787807814457E-17 rather than 0; that value still counts as
                             // above zero in the guard on the next tap.
-                            TotalCashInHandOut -= 0.1;
+                            TotalCashInHandOut -= 0.1m;
                         }
                         if (CurrCounterOut > 0)
                         {
-                            TotalCashInHandFullOut += 0.1;
+                            TotalCashInHandFullOut += 0.1m;
                         }
                         if (CurrCounterOut > 0)
                         {
@@ -601,13 +598,13 @@ namespace ObdeRo
                         {
                             CurrCounterOut = 0;
                         }
-                        if (TotalCashInHandOut > 0.0 && CurrCounterOut > 0)
+                        if (TotalCashInHandOut > 0.0m && CurrCounterOut > 0)
                         {
-                            TotalCashInHandOut -= 0.05;
+                            TotalCashInHandOut -= 0.05m;
                         }
                         if (CurrCounterOut > 0)
                         {
-                            TotalCashInHandFullOut += 0.05;
+                            TotalCashInHandFullOut += 0.05m;
                         }
                         if (CurrCounterOut > 0)
                         {
@@ -627,15 +624,15 @@ namespace ObdeRo
                         {
                             CurrCounterOut = 0;
                         }
-                        if (TotalCashInHandOut > 0.0 && CurrCounterOut > 0)
+                        if (TotalCashInHandOut > 0.0m && CurrCounterOut > 0)
                         {
-                            // Taking pennies back one at a time can leave a tiny positive or
-                            // negative leftover in place of zero, because of double rounding.
-                            TotalCashInHandOut -= 0.01;
+                            // Taking pennies back one at a time ends at exactly zero, as the totals
+                            // are decimals.
+                            TotalCashInHandOut -= 0.01m;
                         }
                         if (CurrCounterOut > 0)
                         {
-                            TotalCashInHandFullOut += 0.01;
+                            TotalCashInHandFullOut += 0.01m;
                         }
                         if (CurrCounterOut > 0)
                         {

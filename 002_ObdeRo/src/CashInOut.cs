@@ -17,16 +17,16 @@ namespace ObdeRo
         /// These fields hold the working values for the "in" side. They are reloaded from the text
         /// boxes on every tap, so the boxes, not these fields, keep the state between taps.
         /// </summary>
-        public double TotalCashInHand = 0;
-        public double TotalCashInHandIn = 0;
+        public decimal TotalCashInHand = 0;
+        public decimal TotalCashInHandIn = 0;
         public int CurrCounter = 0;
 
         /// <summary>
         /// These are the matching fields for the "out" side. They are reset on load by
         /// ResetOutCounter.
         /// </summary>
-        public double TotalCashInHandOut = 0;
-        public double TotalCashInHandFullOut = 0;
+        public decimal TotalCashInHandOut = 0;
+        public decimal TotalCashInHandFullOut = 0;
         public int CurrCounterOut = 0;
 
         public CashInOut()
@@ -59,10 +59,10 @@ namespace ObdeRo
                 // This reads the shared amount boxes before the switch, so every value button adds
                 // to the same totals. Text equal to "\r\n" is taken as zero; other text that won't
                 // parse jumps to the catch, which shows an alert and leaves all boxes unchanged.
-                TotalCashInHand = TBUpdationAmtIn.Text == "\r\n" ? 0 : Convert.ToDouble(TBUpdationAmtIn.Text);
+                TotalCashInHand = TBUpdationAmtIn.Text == "\r\n" ? 0 : Convert.ToDecimal(TBUpdationAmtIn.Text);
                 // TBUpdatedAmt moves in step with TBUpdationAmtIn. Each tap adds or removes the
                 // same value in both, so their difference stays fixed.
-                TotalCashInHandIn = TBUpdatedAmt.Text == "\r\n" ? 0 : Convert.ToDouble(TBUpdatedAmt.Text);
+                TotalCashInHandIn = TBUpdatedAmt.Text == "\r\n" ? 0 : Convert.ToDecimal(TBUpdatedAmt.Text);
                 // The cast throws if a control other than a Button is wired to this handler; that
                 // case ends in the catch.
                 Button ba = (Button)sender;
@@ -134,10 +134,10 @@ namespace ObdeRo
                         break;
                     case "BtnIncrease_Quarter":
                         CurrCounter = TBCount_Quarter.Text == "" ? 0 : Convert.ToInt32(TBCount_Quarter.Text);
-                        // Coin values are added as doubles. For example, two quarter taps from 0
-                        // give 0.25 and then 0.5, shown through ToString.
-                        TotalCashInHand += .25;
-                        TotalCashInHandIn += .25;
+                        // Coin values are added as decimals. For example, two quarter taps from 0
+                        // give 0.25 and then 0.50, shown through ToString.
+                        TotalCashInHand += .25m;
+                        TotalCashInHandIn += .25m;
                         CurrCounter += 1;
                         TBCount_Quarter.Text = CurrCounter.ToString();
                         TBUpdationAmtIn.Text = TotalCashInHand.ToString();
@@ -145,8 +145,8 @@ namespace ObdeRo
                         break;
                     case "BtnIncrease_Dime":
                         CurrCounter = TBCount_Dime.Text == "" ? 0 : Convert.ToInt32(TBCount_Dime.Text);
-                        TotalCashInHand += .10;
-                        TotalCashInHandIn += .10;
+                        TotalCashInHand += .10m;
+                        TotalCashInHandIn += .10m;
                         CurrCounter += 1;
                         TBCount_Dime.Text = CurrCounter.ToString();
                         TBUpdationAmtIn.Text = TotalCashInHand.ToString();
@@ -154,8 +154,8 @@ namespace ObdeRo
                         break;
                     case "BtnIncrease_Nickle":
                         CurrCounter = TBCount_Nickle.Text == "" ? 0 : Convert.ToInt32(TBCount_Nickle.Text);
-                        TotalCashInHand += .05;
-                        TotalCashInHandIn += .05;
+                        TotalCashInHand += .05m;
+                        TotalCashInHandIn += .05m;
                         CurrCounter += 1;
                         TBCount_Nickle.Text = CurrCounter.ToString();
                         TBUpdationAmtIn.Text = TotalCashInHand.ToString();
@@ -163,8 +163,8 @@ namespace ObdeRo
                         break;
                     case "BtnIncrease_Penny":
                         CurrCounter = TBCount_Penny.Text == "" ? 0 : Convert.ToInt32(TBCount_Penny.Text);
-                        TotalCashInHand += .01;
-                        TotalCashInHandIn += .01;
+                        TotalCashInHand += .01m;
+                        TotalCashInHandIn += .01m;
                         CurrCounter += 1;
                         TBCount_Penny.Text = CurrCounter.ToString();
                         TBUpdationAmtIn.Text = TotalCashInHand.ToString();
@@ -184,8 +184,8 @@ namespace ObdeRo
         {
             try
             {
-                TotalCashInHand = TBUpdationAmtIn.Text == "\r\n" ? 0 : Convert.ToDouble(TBUpdationAmtIn.Text);
-                TotalCashInHandIn = TBUpdatedAmt.Text == "\r\n" ? 0 : Convert.ToDouble(TBUpdatedAmt.Text);
+                TotalCashInHand = TBUpdationAmtIn.Text == "\r\n" ? 0 : Convert.ToDecimal(TBUpdationAmtIn.Text);
+                TotalCashInHandIn = TBUpdatedAmt.Text == "\r\n" ? 0 : Convert.ToDecimal(TBUpdatedAmt.Text);
                 Button ba = (Button)sender;
                 // This mirrors the increase handler, with each case taking away the same value
                 // that the matching increase adds.
@@ -272,9 +272,9 @@ namespace ObdeRo
                     case "BtnDecrease_Quarter":
                         CurrCounter = TBCount_Quarter.Text == "" ? 0 : Convert.ToInt32(TBCount_Quarter.Text);
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand -= .25;
+                            TotalCashInHand -= .25m;
                         if (TotalCashInHandIn > 0 && CurrCounter > 0)
-                            TotalCashInHandIn -= .25;
+                            TotalCashInHandIn -= .25m;
                         if (CurrCounter > 0)
                             CurrCounter -= 1;
                         TBCount_Quarter.Text = CurrCounter.ToString();
@@ -284,9 +284,9 @@ namespace ObdeRo
                     case "BtnDecrease_Dime":
                         CurrCounter = TBCount_Dime.Text == "" ? 0 : Convert.ToInt32(TBCount_Dime.Text);
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand -= .1;
+                            TotalCashInHand -= .1m;
                         if (TotalCashInHandIn > 0 && CurrCounter > 0)
-                            TotalCashInHandIn -= .1;
+                            TotalCashInHandIn -= .1m;
                         if (CurrCounter > 0)
                             CurrCounter -= 1;
                         TBCount_Dime.Text = CurrCounter.ToString();
@@ -296,9 +296,9 @@ namespace ObdeRo
                     case "BtnDecrease_Nickle":
                         CurrCounter = TBCount_Nickle.Text == "" ? 0 : Convert.ToInt32(TBCount_Nickle.Text);
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand -= .05;
+                            TotalCashInHand -= .05m;
                         if (TotalCashInHandIn > 0 && CurrCounter > 0)
-                            TotalCashInHandIn -= .05;
+                            TotalCashInHandIn -= .05m;
                         if (CurrCounter > 0)
                             CurrCounter -= 1;
                         TBCount_Nickle.Text = CurrCounter.ToString();
@@ -308,9 +308,9 @@ namespace ObdeRo
                     case "BtnDecrease_Penny":
                         CurrCounter = TBCount_Penny.Text == "" ? 0 : Convert.ToInt32(TBCount_Penny.Text);
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand -= .01;
+                            TotalCashInHand -= .01m;
                         if (TotalCashInHandIn > 0 && CurrCounter > 0)
-                            TotalCashInHandIn -= .01;
+                            TotalCashInHandIn -= .01m;
                         if (CurrCounter > 0)
                             CurrCounter -= 1;
                         TBCount_Penny.Text = CurrCounter.ToString();

@@ -20,7 +20,7 @@ namespace ObdeRo
         /// TotalCashInHand is scratch space for the +/- handlers. Its value is replaced from
         /// txtEndOfDay at the start of each click.
         /// </summary>
-        public double TotalCashInHand = 0;
+        public decimal TotalCashInHand = 0;
         /// <summary>
         /// CurrCounter is shared scratch for whichever denomination was clicked last. It holds no
         /// meaning between clicks.
@@ -187,15 +187,14 @@ namespace ObdeRo
                 // The text box, not the field, holds the running total. The total is re-read on
                 // every click, so anything that changes txtEndOfDay also changes the base for the
                 // next step.
-                TotalCashInHand = txtEndOfDay.Text == "\r\n" ? 0 : Convert.ToDouble(txtEndOfDay.Text);
+                TotalCashInHand = txtEndOfDay.Text == "\r\n" ? 0 : Convert.ToDecimal(txtEndOfDay.Text);
                 Button b = (Button)sender;
                 switch (b.Name)
                 {
                     case "BtnIncrease_100":
                         CurrCounter = TBCount_100.Text == "" ? 0 : Convert.ToInt32(TBCount_100.Text);
-                        // The running total is kept as a double, while Counter_Enable works in
-                        // decimal. For example, four quarters add 0.25 four times to make 1. Coin
-                        // steps such as 0.1 have no exact binary form.
+                        // The running total is kept as a decimal, as in Counter_Enable. For
+                        // example, four quarters add 0.25 four times to make 1.00.
                         TotalCashInHand = TotalCashInHand + 100;
                         CurrCounter++;
                         TBCount_100.Text = CurrCounter.ToString();
@@ -241,28 +240,28 @@ namespace ObdeRo
                         break;
                     case "BtnIncrease_Quarter":
                         CurrCounter = TBCount_Quarter.Text == "" ? 0 : Convert.ToInt32(TBCount_Quarter.Text);
-                        TotalCashInHand = TotalCashInHand + 0.25;
+                        TotalCashInHand = TotalCashInHand + 0.25m;
                         CurrCounter++;
                         TBCount_Quarter.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
                         break;
                     case "BtnIncrease_Dime":
                         CurrCounter = TBCount_Dime.Text == "" ? 0 : Convert.ToInt32(TBCount_Dime.Text);
-                        TotalCashInHand = TotalCashInHand + 0.1;
+                        TotalCashInHand = TotalCashInHand + 0.1m;
                         CurrCounter++;
                         TBCount_Dime.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
                         break;
                     case "BtnIncrease_Nickle":
                         CurrCounter = TBCount_Nickle.Text == "" ? 0 : Convert.ToInt32(TBCount_Nickle.Text);
-                        TotalCashInHand = TotalCashInHand + 0.05;
+                        TotalCashInHand = TotalCashInHand + 0.05m;
                         CurrCounter++;
                         TBCount_Nickle.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
                         break;
                     case "BtnIncrease_Penny":
                         CurrCounter = TBCount_Penny.Text == "" ? 0 : Convert.ToInt32(TBCount_Penny.Text);
-                        TotalCashInHand = TotalCashInHand + 0.01;
+                        TotalCashInHand = TotalCashInHand + 0.01m;
                         CurrCounter++;
                         TBCount_Penny.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
@@ -286,7 +285,7 @@ namespace ObdeRo
             try
             {
 
-                TotalCashInHand = txtEndOfDay.Text == "\r\n" ? 0 : Convert.ToDouble(txtEndOfDay.Text);
+                TotalCashInHand = txtEndOfDay.Text == "\r\n" ? 0 : Convert.ToDecimal(txtEndOfDay.Text);
                 Button b = (Button)sender;
                 switch (b.Name)
                 {
@@ -353,7 +352,7 @@ namespace ObdeRo
                     case "BtnDecrease_Quarter":
                         CurrCounter = TBCount_Quarter.Text == "" ? 0 : Convert.ToInt32(TBCount_Quarter.Text);
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand = TotalCashInHand - 0.25;
+                            TotalCashInHand = TotalCashInHand - 0.25m;
                         if (CurrCounter > 0)
                             CurrCounter--;
                         TBCount_Quarter.Text = CurrCounter.ToString();
@@ -362,7 +361,7 @@ namespace ObdeRo
                     case "BtnDecrease_Dime":
                         CurrCounter = TBCount_Dime.Text == "" ? 0 : Convert.ToInt32(TBCount_Dime.Text);
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand = TotalCashInHand - 0.1;
+                            TotalCashInHand = TotalCashInHand - 0.1m;
                         if (CurrCounter > 0)
                             CurrCounter--;
                         TBCount_Dime.Text = CurrCounter.ToString();
@@ -371,7 +370,7 @@ namespace ObdeRo
                     case "BtnDecrease_Nickle":
                         CurrCounter = TBCount_Nickle.Text == "" ? 0 : Convert.ToInt32(TBCount_Nickle.Text);
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand = TotalCashInHand - 0.05;
+                            TotalCashInHand = TotalCashInHand - 0.05m;
                         if (CurrCounter > 0)
                             CurrCounter--;
                         TBCount_Nickle.Text = CurrCounter.ToString();
@@ -380,7 +379,7 @@ namespace ObdeRo
                     case "BtnDecrease_Penny":
                         CurrCounter = TBCount_Penny.Text == "" ? 0 : Convert.ToInt32(TBCount_Penny.Text);
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand = TotalCashInHand - 0.01;
+                            TotalCashInHand = TotalCashInHand - 0.01m;
                         if (CurrCounter > 0)
                             CurrCounter--;
                         TBCount_Penny.Text = CurrCounter.ToString();

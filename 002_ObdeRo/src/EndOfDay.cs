@@ -16,7 +16,7 @@ namespace ObdeRo
     {
         #region DECLARATION
         ObdeRoFrontPage ObjObdeRoFront = new ObdeRoFrontPage();
-        public double TotalCashInHand = 0.0;
+        public decimal TotalCashInHand = 0;
         public int CurrCounter = 0;
 
         private IList<Stream> streams = null;
@@ -218,7 +218,7 @@ namespace ObdeRo
         {
             try
             {
-                TotalCashInHand = txtEndOfDay.Text == "\r\n" ? 0 : Convert.ToDouble(txtEndOfDay.Text);
+                TotalCashInHand = txtEndOfDay.Text == "\r\n" ? 0 : Convert.ToDecimal(txtEndOfDay.Text);
 
                 Button btn = (Button)sender;
                 
@@ -275,7 +275,7 @@ namespace ObdeRo
                     case "BtnIncrease_Quarter":
                         CurrCounter = (TBCount_Quarter.Text == "") ? 0 : Convert.ToInt32(TBCount_Quarter.Text) ;
 
-                        TotalCashInHand += 0.25;
+                        TotalCashInHand += 0.25m;
                         CurrCounter++;
                         TBCount_Quarter.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
@@ -283,7 +283,7 @@ namespace ObdeRo
                     case "BtnIncrease_Dime":
                         CurrCounter = (TBCount_Dime.Text == "") ? 0 : Convert.ToInt32(TBCount_Dime.Text) ;
 
-                        TotalCashInHand += 0.1;
+                        TotalCashInHand += 0.1m;
                         CurrCounter++;
                         TBCount_Dime.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
@@ -291,7 +291,7 @@ namespace ObdeRo
                     case "BtnIncrease_Nickle":
                         CurrCounter = (TBCount_Nickle.Text == "") ? 0 : Convert.ToInt32(TBCount_Nickle.Text) ;
 
-                        TotalCashInHand += 0.05;
+                        TotalCashInHand += 0.05m;
                         CurrCounter++;
                         TBCount_Nickle.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
@@ -299,7 +299,7 @@ namespace ObdeRo
                     case "BtnIncrease_Penny":
                         CurrCounter = (TBCount_Penny.Text == "") ? 0 : Convert.ToInt32(TBCount_Penny.Text) ;
 
-                        TotalCashInHand += 0.01;
+                        TotalCashInHand += 0.01m;
                         CurrCounter++;
                         TBCount_Penny.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
@@ -317,7 +317,7 @@ namespace ObdeRo
         {
             try
             {
-                TotalCashInHand = txtEndOfDay.Text == "\r\n" ? 0 : Convert.ToDouble(txtEndOfDay.Text);
+                TotalCashInHand = txtEndOfDay.Text == "\r\n" ? 0 : Convert.ToDecimal(txtEndOfDay.Text);
 
                 Button btn = (Button)sender;
 
@@ -387,7 +387,7 @@ namespace ObdeRo
                         CurrCounter = (TBCount_Quarter.Text == "") ? 0 : Convert.ToInt32(TBCount_Quarter.Text);
                        
                           if (TotalCashInHand > 0 && CurrCounter > 0)
-                              TotalCashInHand -= 0.25;
+                              TotalCashInHand -= 0.25m;
                           if (CurrCounter > 0)
                               CurrCounter -= 1;
                         TBCount_Quarter.Text = CurrCounter.ToString();
@@ -397,7 +397,7 @@ namespace ObdeRo
                         CurrCounter = (TBCount_Dime.Text == "") ? 0 : Convert.ToInt32(TBCount_Dime.Text);
                         
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand -= 0.1;
+                            TotalCashInHand -= 0.1m;
                         if (CurrCounter > 0)
                             CurrCounter -= 1;
                         TBCount_Dime.Text = CurrCounter.ToString();
@@ -407,7 +407,7 @@ namespace ObdeRo
                         CurrCounter = (TBCount_Nickle.Text == "") ? 0 : Convert.ToInt32(TBCount_Nickle.Text);
                        
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand -= 0.05;
+                            TotalCashInHand -= 0.05m;
                         if (CurrCounter > 0)
                             CurrCounter -= 1;
                         TBCount_Nickle.Text = CurrCounter.ToString();
@@ -417,7 +417,7 @@ namespace ObdeRo
                         CurrCounter = (TBCount_Penny.Text == "") ? 0 : Convert.ToInt32(TBCount_Penny.Text);
                        
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand -= 0.01;
+                            TotalCashInHand -= 0.01m;
                         if (CurrCounter > 0)
                             CurrCounter -=  1;
                         TBCount_Penny.Text = CurrCounter.ToString();

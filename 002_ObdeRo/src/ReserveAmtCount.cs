@@ -22,7 +22,7 @@ namespace ObdeRo
         updatedelegate updateHandler;
         IList<Stream> streams;
 
-        public double TotalCashInHand = 0;
+        public decimal TotalCashInHand = 0;
         public int CurrCounter = 0;
         private int pageIndex = 0;
         #endregion
@@ -159,7 +159,7 @@ namespace ObdeRo
                 }
                 else
                 {
-                    TotalCashInHand = Convert.ToDouble(txtEndOfDay.Text);
+                    TotalCashInHand = Convert.ToDecimal(txtEndOfDay.Text);
                 }
                 Button btnCommand = (Button)sender;
 
@@ -216,7 +216,7 @@ namespace ObdeRo
                     case "BtnIncrease_Quarter":
 
                         CurrCounter = TBCount_Quarter.Text == "" ? 0 : Convert.ToInt32(TBCount_Quarter.Text);
-                        TotalCashInHand = TotalCashInHand + 0.25;
+                        TotalCashInHand = TotalCashInHand + 0.25m;
                         CurrCounter++;
                         TBCount_Quarter.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
@@ -224,7 +224,7 @@ namespace ObdeRo
                     case "BtnIncrease_Dime":
 
                         CurrCounter = TBCount_Dime.Text == "" ? 0 : Convert.ToInt32(TBCount_Dime.Text);
-                        TotalCashInHand = TotalCashInHand + 0.10;
+                        TotalCashInHand = TotalCashInHand + 0.10m;
                         CurrCounter++;
                         TBCount_Dime.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
@@ -232,7 +232,7 @@ namespace ObdeRo
                     case "BtnIncrease_Nickle":
 
                         CurrCounter = TBCount_Nickle.Text == "" ? 0 : Convert.ToInt32(TBCount_Nickle.Text);
-                        TotalCashInHand = TotalCashInHand + 0.05;
+                        TotalCashInHand = TotalCashInHand + 0.05m;
                         CurrCounter++;
                         TBCount_Nickle.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
@@ -240,7 +240,7 @@ namespace ObdeRo
                     case "BtnIncrease_Penny":
 
                         CurrCounter = TBCount_Penny.Text == "" ? 0 : Convert.ToInt32(TBCount_Penny.Text);
-                        TotalCashInHand = TotalCashInHand + 0.01;
+                        TotalCashInHand = TotalCashInHand + 0.01m;
                         CurrCounter++;
                         TBCount_Penny.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
@@ -268,7 +268,7 @@ namespace ObdeRo
                 }
                 else
                 {
-                    TotalCashInHand = Convert.ToDouble(txtEndOfDay.Text);
+                    TotalCashInHand = Convert.ToDecimal(txtEndOfDay.Text);
                 }
 
                 Button btnCommand = (Button)sender;
@@ -354,7 +354,7 @@ namespace ObdeRo
                         CurrCounter = TBCount_Quarter.Text == "" ? 0 : Convert.ToInt32(TBCount_Quarter.Text);
                         if (TotalCashInHand > 0)
                             if (CurrCounter > 0)
-                                TotalCashInHand = TotalCashInHand - 0.25;
+                                TotalCashInHand = TotalCashInHand - 0.25m;
 
                         if (CurrCounter > 0)
                             CurrCounter--;
@@ -366,7 +366,7 @@ namespace ObdeRo
                         CurrCounter = TBCount_Dime.Text == "" ? 0 : Convert.ToInt32(TBCount_Dime.Text);
                         if (TotalCashInHand > 0)
                             if (CurrCounter > 0)
-                                TotalCashInHand = TotalCashInHand - 0.10;
+                                TotalCashInHand = TotalCashInHand - 0.10m;
 
                         if (CurrCounter > 0)
                             CurrCounter--;
@@ -378,7 +378,7 @@ namespace ObdeRo
                         CurrCounter = TBCount_Nickle.Text == "" ? 0 : Convert.ToInt32(TBCount_Nickle.Text);
                         if (TotalCashInHand > 0)
                             if (CurrCounter > 0)
-                                TotalCashInHand = TotalCashInHand - 0.05;
+                                TotalCashInHand = TotalCashInHand - 0.05m;
 
                         if (CurrCounter > 0)
                             CurrCounter--;
@@ -390,7 +390,7 @@ namespace ObdeRo
                         CurrCounter = TBCount_Penny.Text == "" ? 0 : Convert.ToInt32(TBCount_Penny.Text);
                         if (TotalCashInHand > 0)
                             if (CurrCounter > 0)
-                                TotalCashInHand = TotalCashInHand - 0.01;
+                                TotalCashInHand = TotalCashInHand - 0.01m;
 
                         if (CurrCounter > 0)
                             CurrCounter--;

@@ -49,12 +49,12 @@ namespace ObdeRo
         /// These fields mirror the boxes only during a click; each handler overwrites them from the
         /// text before using them.
         /// </summary>
-        public double TotalCashInHand = 0;
-        public double TotalCashInHandIn = 0;
+        public decimal TotalCashInHand = 0;
+        public decimal TotalCashInHandIn = 0;
         public int CurrCounter = 0;
 
-        public double TotalCashInHandOut = 0;
-        public double TotalCashInHandFullOut = 0;
+        public decimal TotalCashInHandOut = 0;
+        public decimal TotalCashInHandFullOut = 0;
         public int CurrCounterOut = 0;
 
         public ReserveAmtUpdate()
@@ -79,8 +79,8 @@ namespace ObdeRo
                 // these fields, hold the running state. Text of exactly "\r\n" counts as zero. Any
                 // other text that is not a number in the current culture throws and ends in the
                 // alert below.
-                TotalCashInHand = (TBUpdationAmtIn.Text == "\r\n") ? 0 : Convert.ToDouble(TBUpdationAmtIn.Text);
-                TotalCashInHandIn = (TBUpdatedAmt.Text == "\r\n") ? 0 : Convert.ToDouble(TBUpdatedAmt.Text);
+                TotalCashInHand = (TBUpdationAmtIn.Text == "\r\n") ? 0 : Convert.ToDecimal(TBUpdationAmtIn.Text);
+                TotalCashInHandIn = (TBUpdatedAmt.Text == "\r\n") ? 0 : Convert.ToDecimal(TBUpdatedAmt.Text);
 
                 // One handler serves every increase button and picks the denomination by the
                 // button's Name, so a renamed button matches no case and changes nothing. A sender
@@ -149,12 +149,11 @@ namespace ObdeRo
                         break;
                     case "BtnIncrease_Quarter":
                         CurrCounter = (TBCount_Quarter.Text == "") ? 0 : Convert.ToInt32(TBCount_Quarter.Text);
-                        // In .NET Framework, double.ToString() keeps at most 15 significant
-                        // digits, and the next click parses that text back. Rounding from the coin
-                        // amounts therefore starts afresh each click: 0.1 + 0.2 shows as 0.3, and
-                        // 0.3 is what the next click reads.
-                        TotalCashInHand += .25;
-                        TotalCashInHandIn += .25;
+                        // The coin amounts are added as decimals, so the sums are exact, and the
+                        // next click parses the shown text back: 0.1 + 0.2 shows as 0.3, and 0.3
+                        // is what the next click reads.
+                        TotalCashInHand += .25m;
+                        TotalCashInHandIn += .25m;
                         CurrCounter++;
                         TBCount_Quarter.Text = CurrCounter.ToString();
                         TBUpdationAmtIn.Text = TotalCashInHand.ToString();
@@ -162,8 +161,8 @@ namespace ObdeRo
                         break;
                     case "BtnIncrease_Dime":
                         CurrCounter = (TBCount_Dime.Text == "") ? 0 : Convert.ToInt32(TBCount_Dime.Text);
-                        TotalCashInHand += .10;
-                        TotalCashInHandIn += .10;
+                        TotalCashInHand += .10m;
+                        TotalCashInHandIn += .10m;
                         CurrCounter++;
                         TBCount_Dime.Text = CurrCounter.ToString();
                         TBUpdationAmtIn.Text = TotalCashInHand.ToString();
@@ -171,8 +170,8 @@ namespace ObdeRo
                         break;
                     case "BtnIncrease_Nickle":
                         CurrCounter = (TBCount_Nickle.Text == "") ? 0 : Convert.ToInt32(TBCount_Nickle.Text);
-                        TotalCashInHand += .05;
-                        TotalCashInHandIn += .05;
+                        TotalCashInHand += .05m;
+                        TotalCashInHandIn += .05m;
                         CurrCounter++;
                         TBCount_Nickle.Text = CurrCounter.ToString();
                         TBUpdationAmtIn.Text = TotalCashInHand.ToString();
@@ -180,8 +179,8 @@ namespace ObdeRo
                         break;
                     case "BtnIncrease_Penny":
                         CurrCounter = (TBCount_Penny.Text == "") ? 0 : Convert.ToInt32(TBCount_Penny.Text);
-                        TotalCashInHand += .01;
-                        TotalCashInHandIn += .01;
+                        TotalCashInHand += .01m;
+                        TotalCashInHandIn += .01m;
                         CurrCounter++;
                         TBCount_Penny.Text = CurrCounter.ToString();
                         TBUpdationAmtIn.Text = TotalCashInHand.ToString();
@@ -201,8 +200,8 @@ namespace ObdeRo
         {
             try
             {
-                TotalCashInHand = (TBUpdationAmtIn.Text == "\r\n") ? 0 : Convert.ToDouble(TBUpdationAmtIn.Text);
-                TotalCashInHandIn = (TBUpdatedAmt.Text == "\r\n") ? 0 : Convert.ToDouble(TBUpdatedAmt.Text);
+                TotalCashInHand = (TBUpdationAmtIn.Text == "\r\n") ? 0 : Convert.ToDecimal(TBUpdationAmtIn.Text);
+                TotalCashInHandIn = (TBUpdatedAmt.Text == "\r\n") ? 0 : Convert.ToDecimal(TBUpdatedAmt.Text);
 
                 // The denomination is picked by the button's Name, as in the increase handler; a
                 // name with no case leaves every box as it was.
@@ -290,9 +289,9 @@ namespace ObdeRo
                     case "BtnDecrease_Quarter":
                         CurrCounter = (TBCount_Quarter.Text == "") ? 0 : Convert.ToInt32(TBCount_Quarter.Text);
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand -= .25;
+                            TotalCashInHand -= .25m;
                         if (TotalCashInHandIn > 0 && CurrCounter > 0)
-                            TotalCashInHandIn -= .25;
+                            TotalCashInHandIn -= .25m;
                         if (CurrCounter > 0)
                             CurrCounter--;
                         TBCount_Quarter.Text = CurrCounter.ToString();
@@ -302,9 +301,9 @@ namespace ObdeRo
                     case "BtnDecrease_Dime":
                         CurrCounter = (TBCount_Dime.Text == "") ? 0 : Convert.ToInt32(TBCount_Dime.Text);
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand -= .10;
+                            TotalCashInHand -= .10m;
                         if (TotalCashInHandIn > 0 && CurrCounter > 0)
-                            TotalCashInHandIn -= .10;
+                            TotalCashInHandIn -= .10m;
                         if (CurrCounter > 0)
                             CurrCounter--;
                         TBCount_Dime.Text = CurrCounter.ToString();
@@ -314,9 +313,9 @@ namespace ObdeRo
                     case "BtnDecrease_Nickle":
                         CurrCounter = (TBCount_Nickle.Text == "") ? 0 : Convert.ToInt32(TBCount_Nickle.Text);
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand -= .05;
+                            TotalCashInHand -= .05m;
                         if (TotalCashInHandIn > 0 && CurrCounter > 0)
-                            TotalCashInHandIn -= .05;
+                            TotalCashInHandIn -= .05m;
                         if (CurrCounter > 0)
                             CurrCounter--;
                         TBCount_Nickle.Text = CurrCounter.ToString();
@@ -326,9 +325,9 @@ namespace ObdeRo
                     case "BtnDecrease_Penny":
                         CurrCounter = (TBCount_Penny.Text == "") ? 0 : Convert.ToInt32(TBCount_Penny.Text);
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand -= .01;
+                            TotalCashInHand -= .01m;
                         if (TotalCashInHandIn > 0 && CurrCounter > 0)
-                            TotalCashInHandIn -= .01;
+                            TotalCashInHandIn -= .01m;
                         if (CurrCounter > 0)
                             CurrCounter--;
                         TBCount_Penny.Text = CurrCounter.ToString();

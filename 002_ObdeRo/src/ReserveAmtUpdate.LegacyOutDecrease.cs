@@ -21,10 +21,10 @@ namespace ObdeRo
             {
                 TotalCashInHandOut = TBUpdationAmtOut.Text == "\r\n"
                     ? 0
-                    : Convert.ToDouble(TBUpdationAmtOut.Text);
+                    : Convert.ToDecimal(TBUpdationAmtOut.Text);
                 // The updated total follows the same rule: only "\r\n" counts as zero, anything
-                // else must parse as a double.
-                TotalCashInHandFullOut = TBUpdatedAmt.Text == "\r\n" ? 0 : Convert.ToDouble(TBUpdatedAmt.Text);
+                // else must parse as a decimal.
+                TotalCashInHandFullOut = TBUpdatedAmt.Text == "\r\n" ? 0 : Convert.ToDecimal(TBUpdatedAmt.Text);
 
                 // The pressed button's Name picks the denomination, so each name in the switch
                 // must match the designer name exactly; an unknown name matches no case and leaves
@@ -115,18 +115,16 @@ namespace ObdeRo
                         TBUpdatedAmt.Text = TotalCashInHandFullOut.ToString();
                         break;
                     case "BtnDecreaseOut_Quarter":
-                        // Coin values are fractional doubles, so repeated steps can leave binary
-                        // rounding residue. For example, a total of 0.3 minus 0.1 gives
-                        // 0.19999999999999998 rather than 0.2, and ToString shows whatever the
-                        // double holds.
+                        // Coin values are fractional decimals, so repeated steps leave no rounding
+                        // residue. For example, a total of 0.3 minus 0.1 gives exactly 0.2.
                         CurrCounterOut = TBCountOut_Quarter.Text == "" ? 0 : Convert.ToInt32(TBCountOut_Quarter.Text);
                         // With a total of 0.1 the "greater than zero" test still passes, and
                         // subtracting 0.25 drives the outgoing total negative. The guard compares
                         // against zero, not against the coin's value.
                         if (TotalCashInHandOut > 0 && CurrCounterOut > 0)
                         {
-                            TotalCashInHandOut = TotalCashInHandOut - 0.25;
-                            TotalCashInHandFullOut = TotalCashInHandFullOut + 0.25;
+                            TotalCashInHandOut = TotalCashInHandOut - 0.25m;
+                            TotalCashInHandFullOut = TotalCashInHandFullOut + 0.25m;
                         }
                         if (CurrCounterOut > 0) CurrCounterOut--;
                         TBCountOut_Quarter.Text = CurrCounterOut.ToString();
@@ -137,8 +135,8 @@ namespace ObdeRo
                         CurrCounterOut = TBCountOut_Dime.Text == "" ? 0 : Convert.ToInt32(TBCountOut_Dime.Text);
                         if (TotalCashInHandOut > 0 && CurrCounterOut > 0)
                         {
-                            TotalCashInHandOut = TotalCashInHandOut - 0.1;
-                            TotalCashInHandFullOut = TotalCashInHandFullOut + 0.1;
+                            TotalCashInHandOut = TotalCashInHandOut - 0.1m;
+                            TotalCashInHandFullOut = TotalCashInHandFullOut + 0.1m;
                         }
                         if (CurrCounterOut > 0) CurrCounterOut--;
                         TBCountOut_Dime.Text = CurrCounterOut.ToString();
@@ -149,8 +147,8 @@ namespace ObdeRo
                         CurrCounterOut = TBCountOut_Nickel.Text == "" ? 0 : Convert.ToInt32(TBCountOut_Nickel.Text);
                         if (TotalCashInHandOut > 0 && CurrCounterOut > 0)
                         {
-                            TotalCashInHandOut = TotalCashInHandOut - 0.05;
-                            TotalCashInHandFullOut = TotalCashInHandFullOut + 0.05;
+                            TotalCashInHandOut = TotalCashInHandOut - 0.05m;
+                            TotalCashInHandFullOut = TotalCashInHandFullOut + 0.05m;
                         }
                         if (CurrCounterOut > 0) CurrCounterOut--;
                         TBCountOut_Nickel.Text = CurrCounterOut.ToString();
@@ -161,8 +159,8 @@ namespace ObdeRo
                         CurrCounterOut = TBCountOut_Penny.Text == "" ? 0 : Convert.ToInt32(TBCountOut_Penny.Text);
                         if (TotalCashInHandOut > 0 && CurrCounterOut > 0)
                         {
-                            TotalCashInHandOut = TotalCashInHandOut - 0.01;
-                            TotalCashInHandFullOut = TotalCashInHandFullOut + 0.01;
+                            TotalCashInHandOut = TotalCashInHandOut - 0.01m;
+                            TotalCashInHandFullOut = TotalCashInHandFullOut + 0.01m;
                         }
                         if (CurrCounterOut > 0) CurrCounterOut--;
                         TBCountOut_Penny.Text = CurrCounterOut.ToString();

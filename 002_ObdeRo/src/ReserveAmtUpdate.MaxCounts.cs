@@ -562,11 +562,10 @@ namespace ObdeRo
                 // Both totals are read again from their text boxes on every click, so the text
                 // boxes hold the running state. A value of exactly "\r\n" counts as 0. Any other
                 // non-numeric text throws, and the catch below reports it.
-                TotalCashInHandOut = (TBUpdationAmtOut.Text == "\r\n") ? 0 : Convert.ToDouble(TBUpdationAmtOut.Text);
-                // These totals are doubles, unlike the decimals in Counter_Enable. Repeated coin
-                // steps such as 0.1 can therefore show tiny binary rounding digits when converted
-                // back to text.
-                TotalCashInHandFullOut = (TBUpdatedAmt.Text == "\r\n") ? 0 : Convert.ToDouble(TBUpdatedAmt.Text);
+                TotalCashInHandOut = (TBUpdationAmtOut.Text == "\r\n") ? 0 : Convert.ToDecimal(TBUpdationAmtOut.Text);
+                // These totals are decimals, like those in Counter_Enable, so repeated coin steps
+                // such as 0.1 stay exact when converted back to text.
+                TotalCashInHandFullOut = (TBUpdatedAmt.Text == "\r\n") ? 0 : Convert.ToDecimal(TBUpdatedAmt.Text);
 
                 Button BtnCounter = (Button)sender;
                 switch (BtnCounter.Name)
@@ -696,7 +695,7 @@ namespace ObdeRo
                             MessageBox.Show("You Can Not Select More then  " + MaxCount1 + "  Because it is Max Quantity which can not be exceeed....");
                         break;
 
-                    // Coin removals step by fractional doubles. For example, 4 quarters add 1.0 to
+                    // Coin removals step by fractional decimals. For example, 4 quarters add 1.0 to
                     // the removed total and take 1.0 off the updated total.
                     case "BtnIncreaseOut_Quarter":
 
@@ -704,8 +703,8 @@ namespace ObdeRo
 
                         if (CurrCounterOut < MaxCountQuarter)
                         {
-                            TotalCashInHandOut += 0.25;
-                            TotalCashInHandFullOut -= 0.25;
+                            TotalCashInHandOut += 0.25m;
+                            TotalCashInHandFullOut -= 0.25m;
                             CurrCounterOut++;
                             TBCountOut_Quarter.Text = CurrCounterOut.ToString();
 
@@ -722,10 +721,10 @@ namespace ObdeRo
 
                         if (CurrCounterOut < MaxCountDime)
                         {
-                            // 0.1 has no exact double form, so after many clicks the displayed
-                            // total can carry trailing digits such as .30000000000000004.
-                            TotalCashInHandOut += 0.1;
-                            TotalCashInHandFullOut -= 0.1;
+                            // 0.1 is exact as a decimal, so after many clicks the displayed total
+                            // still shows whole cents, such as 0.30.
+                            TotalCashInHandOut += 0.1m;
+                            TotalCashInHandFullOut -= 0.1m;
                             CurrCounterOut++;
                             TBCountOut_Dime.Text = CurrCounterOut.ToString();
 
@@ -744,10 +743,9 @@ namespace ObdeRo
 
                         if (CurrCounterOut < MaxCountNickel)
                         {
-                            // Each nickel moves 0.05. For example, 3 clicks move 0.15, subject to
-                            // double rounding in the displayed text.
-                            TotalCashInHandOut += 0.05;
-                            TotalCashInHandFullOut -= 0.05;
+                            // Each nickel moves 0.05. For example, 3 clicks move exactly 0.15.
+                            TotalCashInHandOut += 0.05m;
+                            TotalCashInHandFullOut -= 0.05m;
                             CurrCounterOut++;
                             TBCountOut_Nickel.Text = CurrCounterOut.ToString();
 
@@ -766,8 +764,8 @@ namespace ObdeRo
                         // removal.
                         if (CurrCounterOut < MaxCountPenny)
                         {
-                            TotalCashInHandOut += 0.01;
-                            TotalCashInHandFullOut -= 0.01;
+                            TotalCashInHandOut += 0.01m;
+                            TotalCashInHandFullOut -= 0.01m;
                             CurrCounterOut++;
                             TBCountOut_Penny.Text = CurrCounterOut.ToString();
 

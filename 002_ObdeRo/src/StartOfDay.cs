@@ -30,7 +30,7 @@ namespace ObdeRo
         /// This is a working copy of the total in txtEndOfDay. It is reloaded from the text box on
         /// every + or - press.
         /// </summary>
-        public double TotalCashInHand = 0;
+        public decimal TotalCashInHand = 0;
         public int CurrCounter = 0;
 
         public StartOfDay()
@@ -228,7 +228,7 @@ namespace ObdeRo
 
         /// <summary>
         /// Pressing + adds one unit of the denomination to its count and adds the denomination's
-        /// value to the total in double arithmetic. The total box is rewritten on every press, so a
+        /// value to the total in decimal arithmetic. The total box is rewritten on every press, so a
         /// hand-typed total is used as the base of the next step.
         /// </summary>
         private void Counter_Increament(object sender, EventArgs e)
@@ -239,7 +239,7 @@ namespace ObdeRo
                 // matches. That text still converts to 0, because numeric parsing allows leading
                 // white space. An empty box throws here, and the catch shows the message as an
                 // alert.
-                TotalCashInHand = txtEndOfDay.Text == "\r\n" ? 0 : Convert.ToDouble(txtEndOfDay.Text);
+                TotalCashInHand = txtEndOfDay.Text == "\r\n" ? 0 : Convert.ToDecimal(txtEndOfDay.Text);
                 Button btn = (Button)sender;
                 switch (btn.Name)
                 {
@@ -289,28 +289,28 @@ namespace ObdeRo
                         break;
                     case "BtnIncrease_Quarter":
                         CurrCounter = TBCount_Quarter.Text == "" ? 0 : Convert.ToInt32(TBCount_Quarter.Text);
-                        TotalCashInHand += .25;
+                        TotalCashInHand += .25m;
                         ++CurrCounter;
                         TBCount_Quarter.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
                         break;
                     case "BtnIncrease_Dime":
                         CurrCounter = TBCount_Dime.Text == "" ? 0 : Convert.ToInt32(TBCount_Dime.Text);
-                        TotalCashInHand += .10;
+                        TotalCashInHand += .10m;
                         ++CurrCounter;
                         TBCount_Dime.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
                         break;
                     case "BtnIncrease_Nickle":
                         CurrCounter = TBCount_Nickle.Text == "" ? 0 : Convert.ToInt32(TBCount_Nickle.Text);
-                        TotalCashInHand += .05;
+                        TotalCashInHand += .05m;
                         ++CurrCounter;
                         TBCount_Nickle.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
                         break;
                     case "BtnIncrease_Penny":
                         CurrCounter = TBCount_Penny.Text == "" ? 0 : Convert.ToInt32(TBCount_Penny.Text);
-                        TotalCashInHand += .01;
+                        TotalCashInHand += .01m;
                         ++CurrCounter;
                         TBCount_Penny.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
@@ -329,7 +329,7 @@ namespace ObdeRo
             {
                 // This reads the running total the same way as Counter_Increament, so both
                 // handlers always work from the value currently shown, not from a cached one.
-                TotalCashInHand = txtEndOfDay.Text == "\r\n" ? 0 : Convert.ToDouble(txtEndOfDay.Text);
+                TotalCashInHand = txtEndOfDay.Text == "\r\n" ? 0 : Convert.ToDecimal(txtEndOfDay.Text);
                 Button btn = (Button)sender;
                       
                 switch (btn.Name)
@@ -395,7 +395,7 @@ namespace ObdeRo
                     case "BtnDecrease_Quarter":
                         CurrCounter = TBCount_Quarter.Text == "" ? 0 : Convert.ToInt32(TBCount_Quarter.Text);
                         if ((TotalCashInHand > 0) && (CurrCounter > 0))
-                            TotalCashInHand -= .25;
+                            TotalCashInHand -= .25m;
                         if (CurrCounter > 0)
                             --CurrCounter;
                         TBCount_Quarter.Text = CurrCounter.ToString();
@@ -404,7 +404,7 @@ namespace ObdeRo
                     case "BtnDecrease_Dime":
                         CurrCounter = TBCount_Dime.Text == "" ? 0 : Convert.ToInt32(TBCount_Dime.Text);
                         if ((TotalCashInHand > 0) && (CurrCounter > 0))
-                            TotalCashInHand -= .10;
+                            TotalCashInHand -= .10m;
                         if (CurrCounter > 0)
                             --CurrCounter;
                         TBCount_Dime.Text = CurrCounter.ToString();
@@ -413,7 +413,7 @@ namespace ObdeRo
                     case "BtnDecrease_Nickle":
                         CurrCounter = TBCount_Nickle.Text == "" ? 0 : Convert.ToInt32(TBCount_Nickle.Text);
                         if ((TotalCashInHand > 0) && (CurrCounter > 0))
-                            TotalCashInHand -= .05;
+                            TotalCashInHand -= .05m;
                         if (CurrCounter > 0)
                             --CurrCounter;
                         TBCount_Nickle.Text = CurrCounter.ToString();
@@ -422,7 +422,7 @@ namespace ObdeRo
                     case "BtnDecrease_Penny":
                         CurrCounter = TBCount_Penny.Text == "" ? 0 : Convert.ToInt32(TBCount_Penny.Text);
                         if ((TotalCashInHand > 0) && (CurrCounter > 0))
-                            TotalCashInHand -= .01;
+                            TotalCashInHand -= .01m;
                         if (CurrCounter > 0)
                             --CurrCounter;
                         TBCount_Penny.Text = CurrCounter.ToString();

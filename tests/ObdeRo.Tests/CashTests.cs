@@ -73,6 +73,31 @@ namespace ObdeRo.Tests
         }
 
         [Fact]
+        public void Coins_left_after_a_note_is_taken_back_show_exact_cents()
+        {
+            string shownIn = null, shownOut = null;
+            using (new Dialogs { Answer = m => DialogResult.Yes }.On<CashInOut>(f =>
+            {
+                Click(f, "BtnFromRegister_Click");
+                Tap(f, "Counter_Increament", "BtnIncrease_100");
+                Tap(f, "Counter_Increament", "BtnIncrease_Quarter", 2);
+                Tap(f, "Counter_Increament", "BtnIncrease_Nickle");
+                Tap(f, "Counter_Decreament", "BtnDecrease_100");
+                shownIn = Field<TextBox>(f, "TBUpdationAmtIn").Text;
+                Click(f, "BtnOutCount_Click");
+                Tap(f, "CounterOut_Increament", "BtnIncreaseOut_100");
+                Tap(f, "CounterOut_Increament", "BtnIncreaseOut_Nickel");
+                Tap(f, "CounterOut_Decreament", "BtnDecreaseOut_100");
+                shownOut = Field<TextBox>(f, "TBUpdationAmtOut").Text;
+                f.Close();
+            }))
+                Click(new SaleFrontPage(), "LBCashOut_Click");
+
+            Assert.Equal("0.55", shownIn);
+            Assert.Equal("0.05", shownOut);
+        }
+
+        [Fact]
         public void Safe_out_lowers_the_safe_amount_and_its_note_counts()
         {
             CashInOut form = new CashInOut();

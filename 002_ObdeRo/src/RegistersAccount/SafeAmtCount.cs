@@ -21,7 +21,7 @@ namespace ObdeRo.RegistersAccount
     {
         ObdeRoFrontPage ObjObdeRoFront = new ObdeRoFrontPage();
         public event updatedelegate UpdateEventHandler;
-        public double TotalCashInHand = 0;
+        public decimal TotalCashInHand = 0;
         public int CurrCounter = 0;
         public class UpdateEventArgs : EventArgs
         {
@@ -100,7 +100,7 @@ namespace ObdeRo.RegistersAccount
                 // The designer starts this box as "\r\n0", so a plain "\r\n" check never matches
                 // it; the running total is re-read from the box on every press rather than trusted
                 // from the field, so typed or toggled changes are picked up.
-                TotalCashInHand = (txtEndOfDay.Text == "\r\n" ? 0 : Convert.ToDouble(txtEndOfDay.Text));
+                TotalCashInHand = (txtEndOfDay.Text == "\r\n" ? 0 : Convert.ToDecimal(txtEndOfDay.Text));
                 Button obj = (Button)sender;
                 switch (obj.Name)
                 {
@@ -149,28 +149,28 @@ namespace ObdeRo.RegistersAccount
                         break;
                     case "BtnIncrease_Quarter":
                         CurrCounter = (TBCount_Quarter.Text == "" ? 0 : (Convert.ToInt32(TBCount_Quarter.Text)));
-                        TotalCashInHand += 0.25;
+                        TotalCashInHand += 0.25m;
                         CurrCounter++;
                         TBCount_Quarter.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
                         break;
                     case "BtnIncrease_Dime":
                         CurrCounter = (TBCount_Dime.Text == "" ? 0 : (Convert.ToInt32(TBCount_Dime.Text)));
-                        TotalCashInHand += 0.10;
+                        TotalCashInHand += 0.10m;
                         CurrCounter++;
                         TBCount_Dime.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
                         break;
                     case "BtnIncrease_Nickle":
                         CurrCounter = (TBCount_Nickle.Text == "" ? 0 : (Convert.ToInt32(TBCount_Nickle.Text)));
-                        TotalCashInHand += 0.05;
+                        TotalCashInHand += 0.05m;
                         CurrCounter++;
                         TBCount_Nickle.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
                         break;
                     case "BtnIncrease_Penny":
                         CurrCounter = (TBCount_Penny.Text == "" ? 0 : (Convert.ToInt32(TBCount_Penny.Text)));
-                        TotalCashInHand += 0.01;
+                        TotalCashInHand += 0.01m;
                         CurrCounter++;
                         TBCount_Penny.Text = CurrCounter.ToString();
                         txtEndOfDay.Text = TotalCashInHand.ToString();
@@ -190,7 +190,7 @@ namespace ObdeRo.RegistersAccount
             {
                 // Same re-read as the increase handler; the total field is only a scratch copy of
                 // the box and is overwritten here before each step.
-                TotalCashInHand = (txtEndOfDay.Text == "\r\n" ? 0 : Convert.ToDouble(txtEndOfDay.Text));
+                TotalCashInHand = (txtEndOfDay.Text == "\r\n" ? 0 : Convert.ToDecimal(txtEndOfDay.Text));
                 Button obj = (Button)sender;
                 switch (obj.Name)
                 {
@@ -256,7 +256,7 @@ namespace ObdeRo.RegistersAccount
                     case "BtnDecrease_Quarter":
                         CurrCounter = (TBCount_Quarter.Text == "" ? 0 : (Convert.ToInt32(TBCount_Quarter.Text)));
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand -= 0.25;
+                            TotalCashInHand -= 0.25m;
                         if (CurrCounter > 0)
                             CurrCounter--;
                         TBCount_Quarter.Text = CurrCounter.ToString();
@@ -265,7 +265,7 @@ namespace ObdeRo.RegistersAccount
                     case "BtnDecrease_Dime":
                         CurrCounter = (TBCount_Dime.Text == "" ? 0 : (Convert.ToInt32(TBCount_Dime.Text)));
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand -= 0.1;
+                            TotalCashInHand -= 0.1m;
                         if (CurrCounter > 0)
                             CurrCounter--;
                         TBCount_Dime.Text = CurrCounter.ToString();
@@ -274,7 +274,7 @@ namespace ObdeRo.RegistersAccount
                     case "BtnDecrease_Nickle":
                         CurrCounter = (TBCount_Nickle.Text == "" ? 0 : (Convert.ToInt32(TBCount_Nickle.Text)));
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand -= 0.05;
+                            TotalCashInHand -= 0.05m;
                         if (CurrCounter > 0)
                             CurrCounter--;
                         TBCount_Nickle.Text = CurrCounter.ToString();
@@ -283,7 +283,7 @@ namespace ObdeRo.RegistersAccount
                     case "BtnDecrease_Penny":
                         CurrCounter = (TBCount_Penny.Text == "" ? 0 : (Convert.ToInt32(TBCount_Penny.Text)));
                         if (TotalCashInHand > 0 && CurrCounter > 0)
-                            TotalCashInHand -= 0.01;
+                            TotalCashInHand -= 0.01m;
                         if (CurrCounter > 0)
                             CurrCounter--;
                         TBCount_Penny.Text = CurrCounter.ToString();
@@ -531,9 +531,8 @@ namespace ObdeRo.RegistersAccount
 
                            int counter = Convert.ToInt32(TBCount_Quarter.Text);
                            decimal TotalAmount = Convert.ToDecimal(txtEndOfDay.Text);
-                           // Decimal arithmetic here avoids the binary rounding that the
-                           // double-based plus and minus handlers can accumulate; for example, 3
-                           // quarters on 0 gives 0.75 exactly.
+                           // Decimal arithmetic here, as in the plus and minus handlers; for
+                           // example, 3 quarters on 0 gives 0.75 exactly.
                            decimal Quarter = Convert.ToDecimal(0.25);
                            for (int i = 0; i < counter; i++)
                            {
