@@ -344,8 +344,12 @@ namespace ObdeRo.Tests
             Console.SetOut(log);
             try { action(); }
             finally { Console.SetOut(saved); }
+            SyncLog = log.ToString();
             return log.ToString().Split('\n').Count(l => l.Trim() == typeof(Microsoft.Synchronization.SyncOrchestrator).FullName);
         }
+
+        /// <summary>What the program wrote to the console during the last SyncsRun.</summary>
+        static string SyncLog;
 
         static string[] Queued()
         {
@@ -371,6 +375,8 @@ namespace ObdeRo.Tests
                     SaleFrontPage sale = new SaleFrontPage();
                     Assert.Equal(69, SyncsRun(() => Click(sale, "LBMSync_Click")));
                     Assert.Empty(Queued());
+                    // The replayed scope's table is reseeded like the others.
+                    Assert.Contains("ReseedIdentity: BusinessLocation", SyncLog);
                     Assert.Equal("Main Store", Live("SELECT BusinessLocationName FROM BusinessLocation WHERE ID=20"));
                     Assert.Equal("000000001:2:1", Live("SELECT InvNo || ':' || (SELECT COUNT(*) FROM InvoiceDetails WHERE InvID=1) || ':' || (SELECT COUNT(*) FROM InvPayment WHERE InvID=1) FROM InvoiceMaster WHERE ID=1"));
 

@@ -205,9 +205,11 @@ namespace ObdeRo.App_Code
                     AlnorexGlobleMth.CreateLaterSyncTable();//Call function CreateLaterSyncTable in which we truncte the later sync  table 
                     for (int iDTCount = 0; iDTCount <= dtRecord.Rows.Count - 1; iDTCount++)//perform a loop on all rows that are in datatable,
                     {
-                        // Only Sync is called here, not ReseedIdentity, so local identity counters
-                        // are not corrected for the scopes replayed from the queue.
-                        Sync(dtRecord.Rows[iDTCount]["Name"].ToString());
+                        // As in BackgroundSync, each replayed scope is followed by a reseed of its
+                        // table, named by the scope without its "Scope" suffix.
+                        string sScope = dtRecord.Rows[iDTCount]["Name"].ToString();
+                        Sync(sScope);
+                        ReseedIdentity(sScope.Substring(0, sScope.Length - "Scope".Length));
                     }
                     // The call repeats while a pass leaves fewer scopes queued than it took. A
                     // pass that queues them all again (offline) ends the replay.
