@@ -239,9 +239,9 @@ public class WorldPayRequest
         };
         if (configData.CollectName)
         {
-            // Sends the cardholder name value from transData as CollectData. The Sale and ZeroAuth
-            // builders send the literal "CardholderName" here instead.
-            elements.Add("CollectData", transData.CardholderName);
+            // As in the Sale and ZeroAuth builders, CollectData asks the device to collect the
+            // cardholder name.
+            elements.Add("CollectData", "CardholderName");
         }
         elements.Add("SecureDevice", configData.SecureDevice);
         // The accounts dictionary is filled and attached only when manual entry is prompted.

@@ -173,6 +173,33 @@ namespace ObdeRo.Tests
             Assert.Equal(8m, Stock(it[1]));
         }
 
+        [Fact]
+        public void BelviLixFoodStampSaleAndCreditHandBackTheReply()
+        {
+            PI_BelviLix.BelviLixTransactionData declined = new PI_BelviLix.BelviLixTransactionData { Amount = "0" };
+            Assert.Equal("D", PI_BelviLix.BelviLixRequest.Tran_Sale_Ebtfs(new PI_BelviLix.BelviLixStandardSettings(), new PI_BelviLix.BelviLixDeviceSettings(), declined).xResult);
+            PI_BelviLix.BelviLixTransactionData credit = new PI_BelviLix.BelviLixTransactionData { Amount = "4.00" };
+            Assert.Equal("A", PI_BelviLix.BelviLixRequest.Tran_credit_Ebtfs(new PI_BelviLix.BelviLixStandardSettings(), new PI_BelviLix.BelviLixDeviceSettings(), credit).xResult);
+        }
+
+        [Fact]
+        public void PendingLoyaltyRedemptionOfANewCustomerIsDeductedOnce()
+        {
+            int[] it = SampleItems();
+            SessionVariables.CustID = 7;
+            LoyaltyManager.ApplyLoyaltyIncentive = true;
+            LoyaltyManager.LoyaltyIncentivePoints = 10;
+            for (int sale = 0; sale < 2; sale++)
+            {
+                ItemCartPage page = Page();
+                Pick(page, it[1]);
+                Charge(page, "4.00", "btnCash");
+            }
+
+            Assert.Equal(2, Rows("SELECT * FROM InvoiceMaster").Rows.Count);
+            Assert.Equal(-10m, Convert.ToDecimal(Rows("SELECT BonusPoints FROM CustomerLoyaltyLink WHERE CustID='7'").Rows[0][0]));
+        }
+
         [Theory]
         [InlineData("BelviLix")]          // declined: the amount is 0.00
         [InlineData("WorldPay ActiveX")]  // the ActiveX processing gives no reply
@@ -362,6 +389,11 @@ namespace ObdeRo.Tests
                 new WorldPayActiveXTransactionData { InvoiceNo = "9", RefNo = "9", Amount = "1.00", AuthCode = "123456" })).Element("Transaction").Element("AuthCode"));
 
             Assert.Equal("00AA11BB22CC", (string)XElement.Parse(WorldPayRequest.GetVoidReturnByRecordNoRequest(config, trans)).Element("Transaction").Element("PinPadMACAddress"));
+
+            config.CollectName = true;
+            Assert.Equal("CardholderName", (string)XElement.Parse(WorldPayRequest.GetPreAuthRequest(config, trans)).Element("Transaction").Element("CollectData"));
+            Assert.Equal("CardholderName", (string)XElement.Parse(POS.WorldPayActiveX.WorldPayActiveXRequest.GetPreAuthRequest(new WorldPayActiveXConfigurationData { CollectName = true },
+                new WorldPayActiveXTransactionData { InvoiceNo = "9", RefNo = "9", Amount = "1.00" })).Element("Transaction").Element("CollectData"));
         }
     }
 }

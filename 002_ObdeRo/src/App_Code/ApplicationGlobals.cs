@@ -259,7 +259,7 @@ namespace ObdeRo.App_Code
                     DataTable InvoiceDT = SQLCEHelper.GetDTRecord(InvoiceQry);
                     if (InvoiceDT.Rows.Count > 0)
                     {
-                        CurrentLoyaltyPoints = Convert.ToInt32(InvoiceDT.Rows[0]["BonusPoints"].ToString());
+                        CurrentLoyaltyPoints = Convert.ToInt32(Convert.ToDecimal(InvoiceDT.Rows[0]["BonusPoints"].ToString()));
                         // No floor is applied, so the balance can go negative. The redeemed points
                         // are rounded to an integer first.
                         PostLoyaltyPoints = CurrentLoyaltyPoints - Convert.ToInt32(LoyaltyIncentivePoints);
@@ -269,14 +269,11 @@ namespace ObdeRo.App_Code
                         {
                             string CLUpdateHistory = "UPDATE InvoiceLoyaltyPointsHistory SET PointsRedeem= '" + Convert.ToInt32(LoyaltyIncentivePoints) + "' WHERE InvID='" + InvoiceID + "' AND CustID='" + SessionVariables.CustID + "'";
                             int LoyaltyHistoryStatus = SQLCEHelper.UpdateRecord(CLUpdateHistory);
-                            if (LoyaltyHistoryStatus > 0)
-                            {
-                                // The pending redemption is cleared only when both the balance
-                                // update and the history update affected a row. Otherwise it stays
-                                // set for the next call.
-                                ApplyLoyaltyIncentive = false;
-                                LoyaltyIncentivePoints = 0;
-                            }
+                            // The pending redemption is cleared once the balance update affected a
+                            // row, even when no history row of this invoice was there to update,
+                            // so the same points are never deducted twice.
+                            ApplyLoyaltyIncentive = false;
+                            LoyaltyIncentivePoints = 0;
                         }
                     }
                     SyncTasks.AutoSync_CustomerLoyaltyLink();

@@ -187,7 +187,7 @@ namespace ObdeRo.PI_BelviLix
         }
 
 
-        public static void Tran_Sale_Ebtfs(BelviLixStandardSettings CKSS, BelviLixDeviceSettings CKDS, BelviLixTransactionData CKTD)
+        public static PaymentEngine.xTransaction.Response Tran_Sale_Ebtfs(BelviLixStandardSettings CKSS, BelviLixDeviceSettings CKDS, BelviLixTransactionData CKTD)
         {
             PaymentEngine.xTransaction.Request Request = new PaymentEngine.xTransaction.Request();
             CKSS.LoadStandardSettings(Request);
@@ -197,15 +197,16 @@ namespace ObdeRo.PI_BelviLix
             Request.xAmount = Convert.ToDecimal(CKTD.Amount);
             Request.EnableDeviceInsertSwipeTap = true; //The device will always be set to Insert/Swipe/Tap Mode
             
-            // Unlike the builders that return a request, this sends it immediately and does not
-            // hand back the response.
+            // Unlike the builders that return a request, this sends it immediately and hands
+            // back the response.
             PaymentEngine.xTransaction.Response Response = Request.ProcessOutOfScope();
+            return Response;
 
 
             
         }
 
-        public static void Tran_credit_Ebtfs(BelviLixStandardSettings CKSS, BelviLixDeviceSettings CKDS, BelviLixTransactionData CKTD)
+        public static PaymentEngine.xTransaction.Response Tran_credit_Ebtfs(BelviLixStandardSettings CKSS, BelviLixDeviceSettings CKDS, BelviLixTransactionData CKTD)
         {
             PaymentEngine.xTransaction.Request Request = new PaymentEngine.xTransaction.Request();
             CKSS.LoadStandardSettings(Request);
@@ -216,10 +217,11 @@ namespace ObdeRo.PI_BelviLix
             Request.EnableDeviceInsertSwipeTap = true; //The device will always be set to Insert/Swipe/Tap Mode
 
             PaymentEngine.xTransaction.Response Response = Request.ProcessOutOfScope();
+            return Response;
 
         }
 
-        public static void Tran_Balance_Ebtfs(BelviLixStandardSettings CKSS, BelviLixDeviceSettings CKDS, BelviLixTransactionData CKTD)
+        public static PaymentEngine.xTransaction.Response Tran_Balance_Ebtfs(BelviLixStandardSettings CKSS, BelviLixDeviceSettings CKDS, BelviLixTransactionData CKTD)
         {
             PaymentEngine.xTransaction.Request Request = new PaymentEngine.xTransaction.Request();
             CKSS.LoadStandardSettings(Request);
@@ -232,6 +234,7 @@ namespace ObdeRo.PI_BelviLix
             Request.EnableDeviceInsertSwipeTap = true; //The device will always be set to Insert/Swipe/Tap Mode
 
             PaymentEngine.xTransaction.Response Response = Request.ProcessOutOfScope();
+            return Response;
 
         }
 

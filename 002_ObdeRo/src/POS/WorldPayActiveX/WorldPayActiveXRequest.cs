@@ -199,9 +199,9 @@ namespace POS.WorldPayActiveX
 
             if (configData.CollectName)
             {
-                // Here CollectData carries transData.CardholderName. The sale and zero-auth
-                // requests send the literal "CardholderName" instead.
-                dictReq.Add("CollectData", transData.CardholderName);
+                // As in the sale and zero-auth requests, CollectData asks the device to
+                // collect the cardholder name.
+                dictReq.Add("CollectData", "CardholderName");
             }
             dictReq.Add("SecureDevice", configData.SecureDevice);
             // The two PromptForManualEntry checks together add Account only when it holds
