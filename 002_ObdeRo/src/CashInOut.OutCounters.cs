@@ -46,8 +46,8 @@ namespace ObdeRo
                             // The amount removed and the amount remaining move by the same face
                             // value in opposite directions, so their sum stays the same across
                             // taps: with 500 removed and 1200 left, a 100 tap gives 600 and 1100.
-                            TotalCashInHandOut += 100.0m;
-                            TotalCashInHandFullOut -= 100.0m;
+                            TotalCashInHandOut += 100m;
+                            TotalCashInHandFullOut -= 100m;
                             CurrCounterOut++;
                             // The count box is rewritten from the incremented value, so any hand
                             // edit to the box is taken as the starting count on the next tap.
@@ -60,8 +60,8 @@ namespace ObdeRo
                         }
                         else if (InOutMode == "Register" || InOutMode == "SelfRegister")
                         {
-                            TotalCashInHandOut += 100.0m;
-                            TotalCashInHandFullOut -= 100.0m;
+                            TotalCashInHandOut += 100m;
+                            TotalCashInHandFullOut -= 100m;
                             CurrCounterOut++;
                             TBCountOut_100.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -79,8 +79,8 @@ namespace ObdeRo
                         }
                         if (InOutMode == "Reserve" || InOutMode == "Safe")
                         {
-                            TotalCashInHandOut += 50.0m;
-                            TotalCashInHandFullOut -= 50.0m;
+                            TotalCashInHandOut += 50m;
+                            TotalCashInHandFullOut -= 50m;
                             CurrCounterOut++;
                             TBCountOut_50.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -88,8 +88,8 @@ namespace ObdeRo
                         }
                         else if (InOutMode == "Register" || InOutMode == "SelfRegister")
                         {
-                            TotalCashInHandOut += 50.0m;
-                            TotalCashInHandFullOut -= 50.0m;
+                            TotalCashInHandOut += 50m;
+                            TotalCashInHandFullOut -= 50m;
                             CurrCounterOut++;
                             TBCountOut_50.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -108,8 +108,8 @@ namespace ObdeRo
                         }
                         if (InOutMode == "Reserve" || InOutMode == "Safe")
                         {
-                            TotalCashInHandOut += 20.0m;
-                            TotalCashInHandFullOut -= 20.0m;
+                            TotalCashInHandOut += 20m;
+                            TotalCashInHandFullOut -= 20m;
                             CurrCounterOut++;
                             TBCountOut_20.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -117,8 +117,8 @@ namespace ObdeRo
                         }
                         else if (InOutMode == "Register" || InOutMode == "SelfRegister")
                         {
-                            TotalCashInHandOut += 20.0m;
-                            TotalCashInHandFullOut -= 20.0m;
+                            TotalCashInHandOut += 20m;
+                            TotalCashInHandFullOut -= 20m;
                             CurrCounterOut++;
                             TBCountOut_20.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -137,8 +137,8 @@ namespace ObdeRo
                         }
                         if (InOutMode == "Reserve" || InOutMode == "Safe")
                         {
-                            TotalCashInHandOut += 10.0m;
-                            TotalCashInHandFullOut -= 10.0m;
+                            TotalCashInHandOut += 10m;
+                            TotalCashInHandFullOut -= 10m;
                             CurrCounterOut++;
                             TBCountOut_10.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -146,8 +146,8 @@ namespace ObdeRo
                         }
                         else if (InOutMode == "Register" || InOutMode == "SelfRegister")
                         {
-                            TotalCashInHandOut += 10.0m;
-                            TotalCashInHandFullOut -= 10.0m;
+                            TotalCashInHandOut += 10m;
+                            TotalCashInHandFullOut -= 10m;
                             CurrCounterOut++;
                             TBCountOut_10.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -166,8 +166,8 @@ namespace ObdeRo
                         }
                         if (InOutMode == "Reserve" || InOutMode == "Safe")
                         {
-                            TotalCashInHandOut += 5.0m;
-                            TotalCashInHandFullOut -= 5.0m;
+                            TotalCashInHandOut += 5m;
+                            TotalCashInHandFullOut -= 5m;
                             CurrCounterOut++;
                             TBCountOut_5.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -175,8 +175,8 @@ namespace ObdeRo
                         }
                         else if (InOutMode == "Register" || InOutMode == "SelfRegister")
                         {
-                            TotalCashInHandOut += 5.0m;
-                            TotalCashInHandFullOut -= 5.0m;
+                            TotalCashInHandOut += 5m;
+                            TotalCashInHandFullOut -= 5m;
                             CurrCounterOut++;
                             TBCountOut_5.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -195,8 +195,8 @@ namespace ObdeRo
                         }
                         if (InOutMode == "Reserve" || InOutMode == "Safe")
                         {
-                            TotalCashInHandOut += 1.0m;
-                            TotalCashInHandFullOut -= 1.0m;
+                            TotalCashInHandOut += 1m;
+                            TotalCashInHandFullOut -= 1m;
                             CurrCounterOut++;
                             TBCountOut_1.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -204,8 +204,8 @@ namespace ObdeRo
                         }
                         else if (InOutMode == "Register" || InOutMode == "SelfRegister")
                         {
-                            TotalCashInHandOut += 1.0m;
-                            TotalCashInHandFullOut -= 1.0m;
+                            TotalCashInHandOut += 1m;
+                            TotalCashInHandFullOut -= 1m;
                             CurrCounterOut++;
                             TBCountOut_1.Text = CurrCounterOut.ToString();
                             TBUpdationAmtOut.Text = TotalCashInHandOut.ToString();
@@ -379,13 +379,13 @@ namespace ObdeRo
                         // totals untouched.
                         if (TotalCashInHandOut > 0.0m && CurrCounterOut > 0)
                         {
-                            TotalCashInHandOut -= 100.0m;
+                            TotalCashInHandOut -= 100m;
                         }
                         // The remaining total gets the face value back with every count taken back,
                         // even when an over-count has left it at zero or below.
                         if (CurrCounterOut > 0)
                         {
-                            TotalCashInHandFullOut += 100.0m;
+                            TotalCashInHandFullOut += 100m;
                         }
                         // The count never goes below zero; with an empty or "0" count box the tap
                         // only rewrites the three boxes with their current values.
@@ -411,11 +411,11 @@ namespace ObdeRo
                         }
                         if (TotalCashInHandOut > 0.0m && CurrCounterOut > 0)
                         {
-                            TotalCashInHandOut -= 50.0m;
+                            TotalCashInHandOut -= 50m;
                         }
                         if (CurrCounterOut > 0)
                         {
-                            TotalCashInHandFullOut += 50.0m;
+                            TotalCashInHandFullOut += 50m;
                         }
                         if (CurrCounterOut > 0)
                         {
@@ -437,11 +437,11 @@ namespace ObdeRo
                         }
                         if (TotalCashInHandOut > 0.0m && CurrCounterOut > 0)
                         {
-                            TotalCashInHandOut -= 20.0m;
+                            TotalCashInHandOut -= 20m;
                         }
                         if (CurrCounterOut > 0)
                         {
-                            TotalCashInHandFullOut += 20.0m;
+                            TotalCashInHandFullOut += 20m;
                         }
                         if (CurrCounterOut > 0)
                         {
@@ -463,11 +463,11 @@ namespace ObdeRo
                         }
                         if (TotalCashInHandOut > 0.0m && CurrCounterOut > 0)
                         {
-                            TotalCashInHandOut -= 10.0m;
+                            TotalCashInHandOut -= 10m;
                         }
                         if (CurrCounterOut > 0)
                         {
-                            TotalCashInHandFullOut += 10.0m;
+                            TotalCashInHandFullOut += 10m;
                         }
                         if (CurrCounterOut > 0)
                         {
@@ -489,11 +489,11 @@ namespace ObdeRo
                         }
                         if (TotalCashInHandOut > 0.0m && CurrCounterOut > 0)
                         {
-                            TotalCashInHandOut -= 5.0m;
+                            TotalCashInHandOut -= 5m;
                         }
                         if (CurrCounterOut > 0)
                         {
-                            TotalCashInHandFullOut += 5.0m;
+                            TotalCashInHandFullOut += 5m;
                         }
                         if (CurrCounterOut > 0)
                         {
@@ -516,11 +516,11 @@ namespace ObdeRo
                         }
                         if (TotalCashInHandOut > 0.0m && CurrCounterOut > 0)
                         {
-                            TotalCashInHandOut -= 1.0m;
+                            TotalCashInHandOut -= 1m;
                         }
                         if (CurrCounterOut > 0)
                         {
-                            TotalCashInHandFullOut += 1.0m;
+                            TotalCashInHandFullOut += 1m;
                         }
                         if (CurrCounterOut > 0)
                         {
